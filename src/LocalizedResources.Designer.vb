@@ -1,0 +1,34 @@
+Option Strict On
+Option Explicit On
+
+'''<summary>
+'''  A strongly-typed resource class, for looking up localized strings, etc.
+'''</summary>
+<Global.System.CodeDom.Compiler.GeneratedCodeAttribute("System.Resources.Tools.StronglyTypedResourceBuilder", "2.0.0.0"), _
+ Global.System.Diagnostics.DebuggerNonUserCodeAttribute(), _
+ Global.Microsoft.VisualBasic.HideModuleNameAttribute()> _
+Friend Module LocalizedResources
+
+    Private resourceMan As Global.System.Resources.ResourceManager
+
+    Private resourceCulture As Global.System.Globalization.CultureInfo
+
+    '''<summary>
+    '''  Returns the cached ResourceManager instance used by this class.
+    '''</summary>
+    Friend Function GetResourceManager() As Global.System.Resources.ResourceManager
+        If Object.ReferenceEquals(resourceMan, Nothing) Then
+            Dim temp As Global.System.Resources.ResourceManager = New Global.System.Resources.ResourceManager("UAT.Languages.Resources", GetType(LocalizedResources).Assembly)
+            resourceMan = temp
+        End If
+        Return resourceMan
+    End Function
+
+    Friend Function GetCulture() As Global.System.Globalization.CultureInfo
+        Return resourceCulture
+    End Function
+
+    Friend Sub SetCulture(ByVal value As Global.System.Globalization.CultureInfo)
+        resourceCulture = value
+    End Sub
+End Module

@@ -1,0 +1,119 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmPastDue
+    Inherits System.Windows.Forms.Form
+
+    'Form overrides dispose to clean up the component list.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Required by the Windows Form Designer
+    Private components As System.ComponentModel.IContainer
+
+    'NOTE: The following procedure is required by the Windows Form Designer
+    'It can be modified using the Windows Form Designer.  
+    'Do not modify it using the code editor.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(frmPastDue))
+        Me.lblBody = New System.Windows.Forms.Label
+        Me.lblButtonPressed = New System.Windows.Forms.Label
+        Me.lblButtonNormal = New System.Windows.Forms.Label
+        Me.lblButtonActive = New System.Windows.Forms.Label
+        Me.lblButton = New System.Windows.Forms.Label
+        Me.SuspendLayout()
+        '
+        'lblBody
+        '
+        Me.lblBody.BackColor = System.Drawing.Color.Transparent
+        Me.lblBody.Location = New System.Drawing.Point(181, 24)
+        Me.lblBody.Name = "lblBody"
+        Me.lblBody.Size = New System.Drawing.Size(307, 104)
+        Me.lblBody.TabIndex = 3
+        Me.lblBody.Text = resources.GetString("lblBody.Text")
+        Me.lblBody.TextAlign = System.Drawing.ContentAlignment.TopCenter
+        '
+        'lblButtonPressed
+        '
+        Me.lblButtonPressed.BackColor = System.Drawing.Color.Transparent
+        Me.lblButtonPressed.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.lblButtonPressed.Image = CType(resources.GetObject("lblButtonPressed.Image"), System.Drawing.Image)
+        Me.lblButtonPressed.Location = New System.Drawing.Point(16, 96)
+        Me.lblButtonPressed.Name = "lblButtonPressed"
+        Me.lblButtonPressed.Size = New System.Drawing.Size(139, 33)
+        Me.lblButtonPressed.TabIndex = 14
+        Me.lblButtonPressed.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblButtonPressed.Visible = False
+        '
+        'lblButtonNormal
+        '
+        Me.lblButtonNormal.BackColor = System.Drawing.Color.Transparent
+        Me.lblButtonNormal.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.lblButtonNormal.Image = CType(resources.GetObject("lblButtonNormal.Image"), System.Drawing.Image)
+        Me.lblButtonNormal.Location = New System.Drawing.Point(16, 16)
+        Me.lblButtonNormal.Name = "lblButtonNormal"
+        Me.lblButtonNormal.Size = New System.Drawing.Size(139, 33)
+        Me.lblButtonNormal.TabIndex = 13
+        Me.lblButtonNormal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblButtonNormal.Visible = False
+        '
+        'lblButtonActive
+        '
+        Me.lblButtonActive.BackColor = System.Drawing.Color.Transparent
+        Me.lblButtonActive.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.lblButtonActive.Image = CType(resources.GetObject("lblButtonActive.Image"), System.Drawing.Image)
+        Me.lblButtonActive.Location = New System.Drawing.Point(16, 56)
+        Me.lblButtonActive.Name = "lblButtonActive"
+        Me.lblButtonActive.Size = New System.Drawing.Size(139, 33)
+        Me.lblButtonActive.TabIndex = 12
+        Me.lblButtonActive.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblButtonActive.Visible = False
+        '
+        'lblButton
+        '
+        Me.lblButton.BackColor = System.Drawing.Color.Transparent
+        Me.lblButton.Font = New System.Drawing.Font("Verdana", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.lblButton.ForeColor = System.Drawing.Color.White
+        Me.lblButton.Image = CType(resources.GetObject("lblButton.Image"), System.Drawing.Image)
+        Me.lblButton.Location = New System.Drawing.Point(180, 120)
+        Me.lblButton.Name = "lblButton"
+        Me.lblButton.Size = New System.Drawing.Size(139, 33)
+        Me.lblButton.TabIndex = 11
+        Me.lblButton.Text = "OK"
+        Me.lblButton.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'frmPastDue
+        '
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
+        Me.BackgroundImage = CType(resources.GetObject("$this.BackgroundImage"), System.Drawing.Image)
+        Me.ClientSize = New System.Drawing.Size(500, 176)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.lblButton)
+        Me.Controls.Add(Me.lblBody)
+        Me.Controls.Add(Me.lblButtonPressed)
+        Me.Controls.Add(Me.lblButtonNormal)
+        Me.Controls.Add(Me.lblButtonActive)
+        Me.Font = New System.Drawing.Font("Verdana", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
+        Me.KeyPreview = True
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmPastDue"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
+        Me.TransparencyKey = System.Drawing.Color.Magenta
+        Me.ResumeLayout(False)
+
+    End Sub
+    Friend WithEvents lblBody As System.Windows.Forms.Label
+    Friend WithEvents lblButtonPressed As System.Windows.Forms.Label
+    Friend WithEvents lblButtonNormal As System.Windows.Forms.Label
+    Friend WithEvents lblButtonActive As System.Windows.Forms.Label
+    Friend WithEvents lblButton As System.Windows.Forms.Label
+End Class
