@@ -35,7 +35,7 @@ Public NotInheritable Class SoundPlayer
             ' report through MsgBox instead of crashing.
             If OggManager Is Nothing Then
                 Try
-                    OggManager = New TG.Sound.OggPlayManager(My.Forms.ei, True, CType(1, TG.Sound.OggPlayManager.SampleSize))
+                    OggManager = New TG.Sound.OggPlayManager(My.Forms.frmGame, True, CType(1, TG.Sound.OggPlayManager.SampleSize))
                 Catch ex As Exception
                     MsgBox(ex.Message)
                 End Try
@@ -65,10 +65,10 @@ Public NotInheritable Class SoundPlayer
             End With
         ElseIf fileName.EndsWith(StringTable.ih(-820955665)) Or fileName.EndsWith(StringTable.ih(-820955678)) Or fileName.EndsWith(StringTable.ih(-820955626)) Then
             ' The three MCI commands must be sent in this order. Only the last one passes a window
-            ' handle, My.Forms.ed.Handle, as the callback window.
+            ' handle, My.Forms.frmGame.Handle, as the callback window.
             mciSendStringA(StringTable.ih(-820955639), String.Empty, 0, IntPtr.Zero)
             mciSendStringA(StringTable.ih(-820955591) & fileName & StringTable.ih(-820955603), String.Empty, 0, IntPtr.Zero)
-            mciSendStringA(StringTable.ih(-820955569), String.Empty, 0, My.Forms.ed.Handle)
+            mciSendStringA(StringTable.ih(-820955569), String.Empty, 0, My.Forms.frmGame.Handle)
         ElseIf fileName.EndsWith(StringTable.ih(-820955529)) Then
             GameState.ua.URL = fileName
             GameState.ua.controls.play()
@@ -89,7 +89,7 @@ Public NotInheritable Class SoundPlayer
     Public Shared Function PlayOggTrack(ByVal fileName As String, ByVal mode As PlayMode) As Integer
         If OggManager Is Nothing Then
             Try
-                OggManager = New TG.Sound.OggPlayManager(My.Forms.ei, True, CType(1, TG.Sound.OggPlayManager.SampleSize))
+                OggManager = New TG.Sound.OggPlayManager(My.Forms.frmGame, True, CType(1, TG.Sound.OggPlayManager.SampleSize))
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
@@ -269,6 +269,7 @@ Public NotInheritable Class SoundPlayer
         bgBattleTKDB = 9
         bgWelcome = 10
         bgOutBattle = 11
+        Normal = 12
     End Enum
     ''' <summary>
     ''' The Select Case blocks match by name, so the numeric order here does not matter.

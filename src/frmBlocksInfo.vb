@@ -43,8 +43,8 @@ Public Class frmBlocksInfo
     Private tbInfo06 As RecordSet
     Private tbInfo05 As RecordSet
 
-    Private linGrad As Drawing2D.LinearGradientBrush
-    Private linCapitalistGrad As Drawing2D.LinearGradientBrush
+    Private linGrad As Brush
+    Private linCapitalistGrad As Brush
     Private blnOn As Boolean = False
     Private intPlayer() As Integer
     Private sngHistogramY As Single
@@ -131,26 +131,26 @@ Public Class frmBlocksInfo
 
 #Region "Actions"
     ''' <summary>
-    ''' Runs on a click on lblCommunistSymbol and calls frmBlocks.lblCapitalistSymbol_Click; the
-    ''' next handler is the mirror image for lblCapitalistSymbol. Both pass Nothing for sender and
-    ''' e, so the called handlers must not read them. My.Forms.frmBlocks is the default instance and
-    ''' is created anew if it no longer exists.
+    ''' Runs on a click on lblCapitalistSymbol and calls lblCapitalistSymbol_Click of the
+    ''' frmBlocksInfo default instance; the next handler is the mirror image for lblCommunistSymbol.
+    ''' Both pass Nothing for sender and e, so the called handlers must not read them. The default
+    ''' instance is created anew if it no longer exists.
     ''' </summary>
-    Private Sub lblCapitalistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCommunistSymbol.Click
+    Public Sub lblCapitalistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCapitalistSymbol.Click
         AppHelpers.StartPlayback()
-        My.Forms.frmBlocks.lblCapitalistSymbol_Click(Nothing, Nothing)
+        My.Forms.frmBlocksInfo.lblCapitalistSymbol_Click(Nothing, Nothing)
         Me.Close()
     End Sub
-    Private Sub lblCommunistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCapitalistSymbol.Click
+    Public Sub lblCommunistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCommunistSymbol.Click
         AppHelpers.StartPlayback()
-        My.Forms.frmBlocks.lblCommunistSymbol_Click(Nothing, Nothing)
+        My.Forms.frmBlocksInfo.lblCommunistSymbol_Click(Nothing, Nothing)
         Me.Close()
     End Sub
 
     Private Sub lblClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
         AppHelpers.StartPlayback()
-        ' Closes the frmBlocks default instance as well as this screen.
-        My.Forms.frmBlocks.Close()
+        ' Closes the frmBlocksInfo default instance as well as this screen.
+        My.Forms.frmBlocksInfo.Close()
         Me.Close()
     End Sub
 
@@ -234,7 +234,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linGrad, intPlayer(1), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Blue, intPlayer(1), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo06.GetValue("VAL_PLAYER03", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -251,8 +251,8 @@ Public Class frmBlocksInfo
                 .FillRectangle(linGrad, intPlayer(2), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Blue, intPlayer(2), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo06.GetValue("Player6Name", 0, 0, 0.0))
-                sngBarHeight = CSng(tbInfo08.GetValue("Player6Name", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER04", 0, 0, 0.0))
+                sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
                     sngBarHeight = 1
@@ -260,7 +260,7 @@ Public Class frmBlocksInfo
                 If sngBarHeight > sngCapitalistY Then
                     sngBarHeight = sngCapitalistY
                 End If
-                strText = tbInfo08.GetValue("Player6Name", 0, 0, 0.0).ToString("**#,##0")
+                strText = tbInfo08.GetValue("VAL_PLAYER04", 0, 0, 0.0).ToString("**#,##0")
                 sngX = .MeasureString(strText, fntPlayer).Width
                 sngX = intPlayer(3) - (sngX - intBarWidth) / 2
                 .DrawString(strText, fntPlayer, Brushes.White, sngX, sngValueHistogramY - sngBarHeight - 20.0F)
@@ -268,7 +268,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linGrad, intPlayer(3), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Blue, intPlayer(3), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo06.GetValue("VAL_PLAYER05", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -285,7 +285,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linGrad, intPlayer(4), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Blue, intPlayer(4), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo06.GetValue("VAL_PLAYER06", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -353,7 +353,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linGrad, intPlayer(8), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Blue, intPlayer(8), sngValueHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo06.GetValue("Player10Name", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -421,7 +421,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linCapitalistGrad, intPlayer(1), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Yellow, intPlayer(1), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo05.GetValue("VAL_PLAYER03", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -438,8 +438,8 @@ Public Class frmBlocksInfo
                 .FillRectangle(linCapitalistGrad, intPlayer(2), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Yellow, intPlayer(2), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo05.GetValue("Player6Name", 0, 0, 0.0))
-                sngBarHeight = CSng(tbInfo07.GetValue("Player6Name", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER04", 0, 0, 0.0))
+                sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
                     sngBarHeight = 1
@@ -447,7 +447,7 @@ Public Class frmBlocksInfo
                 If sngBarHeight > sngCapitalistY Then
                     sngBarHeight = sngCapitalistY
                 End If
-                strText = tbInfo07.GetValue("Player6Name", 0, 0, 0.0).ToString("**#,##0")
+                strText = tbInfo07.GetValue("VAL_PLAYER04", 0, 0, 0.0).ToString("**#,##0")
                 sngX = .MeasureString(strText, fntPlayer).Width
                 sngX = intPlayer(3) - (sngX - intBarWidth) / 2
                 .DrawString(strText, fntPlayer, Brushes.White, sngX, sngCapitalistHistogramY - sngBarHeight - 20.0F)
@@ -455,7 +455,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linCapitalistGrad, intPlayer(3), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Yellow, intPlayer(3), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo05.GetValue("VAL_PLAYER05", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -472,7 +472,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linCapitalistGrad, intPlayer(4), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Yellow, intPlayer(4), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo05.GetValue("VAL_PLAYER06", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then
@@ -540,7 +540,7 @@ Public Class frmBlocksInfo
                 .FillRectangle(linCapitalistGrad, intPlayer(8), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
                 .DrawRectangle(Pens.Yellow, intPlayer(8), sngCapitalistHistogramY - sngBarHeight, intBarWidth, sngBarHeight)
 
-                sngMaxValue = CSng(tbInfo05.GetValue("Player10Name", 0, 0, 0.0))
+                sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
                 If sngBarHeight < 1 Then

@@ -28,6 +28,15 @@ Public Class frmDialogLarge
 
     End Sub
 
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmDialogLarge_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+
+        MousePos = New Point(-e.X, -e.Y)
+
+    End Sub
+
     Private Sub frmDialogLarge_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
 
         WindowX = e.X

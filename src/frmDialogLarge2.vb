@@ -14,7 +14,15 @@ Public Class frmDialogLarge2
         'Dieser Aufruf ist für den Windows-Formular-Designer erforderlich.
         InitializeComponent()
 
-        AddHandler MyBase.MouseDown, AddressOf OnMouseDown
+        AddHandler MyBase.MouseDown, AddressOf OnMouseDown2
+    End Sub
+
+    ''' <summary>
+    ''' Named apart from Form.OnMouseDown(e), which lacks the sender an event handler takes.
+    ''' Stores the form's corner relative to the cursor; OnMouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub OnMouseDown2(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mousePnt = New Point(-e.X, -e.Y)
     End Sub
 
 
@@ -60,6 +68,21 @@ Public Class frmDialogLarge2
     Public Sub CreateOKDialog()
         ShowDialog()
     End Sub
+
+    ''' <summary>
+    ''' The headline label.
+    ''' </summary>
+    Public Function __n53ddac1bbe7d734ea71d1890() As Label
+        Return lblHeadline
+    End Function
+
+    Public Function GetNameLabel() As Label
+        Return lblName
+    End Function
+
+    Public Function GetInfoTextLabel() As Label
+        Return lblInfoText
+    End Function
 
 
     '#### Window event ##########################################################################

@@ -21,6 +21,13 @@ Partial Public Class frmDialogLarge3
     End Sub
 
 
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        drag = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub frmDialog_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
         x = e.X
         y = e.Y
@@ -39,7 +46,7 @@ Partial Public Class frmDialogLarge3
     ''' <summary>
     ''' big_fonts reuses the headline font; a Nothing icon keeps the designer picture.
     ''' </summary>
-    Public Sub CreateDialog(ByVal caption As String, ByVal message As String, ByVal button_caption As String, Optional ByVal big_fonts As Boolean = False, Optional ByVal icon As Image = Nothing)
+    Public Sub CreateDialog(ByVal caption As String, ByVal message As String, Optional ByVal button_caption As String = "", Optional ByVal big_fonts As Boolean = False, Optional ByVal icon As Image = Nothing)
 
         lblHeadline.Text = caption
         lblBody.Text = message

@@ -13,11 +13,18 @@ Partial Public Class frmDialogSmall
         ' The window is made topmost, then placed 185,280 from the main form's corner: a main form
         ' at 100,50 puts it at 285,330.
         Call GameState.SetWindowPos(Me.Handle, GameState.HWND_TOPMOST, 185, 280, 0, 0, 3)
-        Me.Left = My.Forms.frmMain.Left + 185
-        Me.Top = My.Forms.frmMain.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
     End Sub
 
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        origin = New Point(-e.X, -e.Y)
+    End Sub
 
     ''' <summary>
     ''' Every move repaints the whole form; while the left button is held the window follows the

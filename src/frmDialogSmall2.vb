@@ -37,13 +37,20 @@ Partial Public Class frmDialogSmall2
         End If
 
         'Стартовое положение
-        If fMain.Visible Then
-            Me.Left = fMain.Left + 185
-            Me.Top = fMain.Top + 280
+        If frmGame.Visible Then
+            Me.Left = frmGame.Left + 185
+            Me.Top = frmGame.Top + 280
         End If
 
         Focus()
 
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub DialogSmall2_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        MoveOffset = New Point(-e.X, -e.Y)
     End Sub
 
     'Обработка перемещения
@@ -93,6 +100,22 @@ Partial Public Class frmDialogSmall2
         ' All labels must be filled before this call, which blocks until the dialog closes.
         Me.ShowDialog()
     End Sub
+
+    Public Function GetTitleLabel() As Label
+        Return lblTitle
+    End Function
+
+    Public Function GetDescriptionLabel() As Label
+        Return lblBody
+    End Function
+
+    Public Function GetButtonLabel() As Label
+        Return lblButton
+    End Function
+
+    Public Function GetAgentPicture() As PictureBox
+        Return picAgent
+    End Function
 
     'Обработка перемещения в кнопке-1
     Private Sub lblButton_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)

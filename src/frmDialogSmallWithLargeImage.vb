@@ -33,6 +33,13 @@ Public Class frmDialogSmallWithLargeImage
         Me.Focus()
     End Sub
 
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub formDialogOK_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        MoveOffset = New Point(-e.X, -e.Y)
+    End Sub
+
     Private Sub formDialogOK_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         mouseOffsetX = e.X
         mouseOffsetY = e.Y

@@ -26,9 +26,16 @@ Public Class frmEndTurnProceedDialog
         Me.lblNo.Text = MessageText.GetMessage(MessageCode.No)
 
         ' Fixed offset from the main window, e.g. main at (100,50) places this at (285,330).
-        Me.Left = My.Forms.frmMain.Left + 185
-        Me.Top = My.Forms.frmMain.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; FormMouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub FormMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        msg = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub FormMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
@@ -43,6 +50,7 @@ Public Class frmEndTurnProceedDialog
     End Sub
 
     Public Sub CreateOKDialog(ByVal message As String)
+        Me.lblBody.Text = message
         Me.ShowDialog()
     End Sub
 
@@ -50,6 +58,30 @@ Public Class frmEndTurnProceedDialog
         Me.lblBody.Text = message
         Me.ShowDialog()
     End Sub
+
+    Public Function GetSymbolPicture() As PictureBox
+        Return picSymbol
+    End Function
+
+    Public Function GetRedPicture() As PictureBox
+        Return picRed
+    End Function
+
+    Public Function GetBluePicture() As PictureBox
+        Return picBlue
+    End Function
+
+    Public Function GetBodyLabel() As Label
+        Return lblBody
+    End Function
+
+    Public Function GetYesLabel() As Label
+        Return lblYes
+    End Function
+
+    Public Function GetNoLabel() As Label
+        Return lblNo
+    End Function
 
     Private Sub lblTitle_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
         x = e.X

@@ -91,12 +91,12 @@ Partial Public Class frmGame
             ' the same for Us. ShowDialog blocks until the dialog is closed.
             If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Them Then
                 With My.Forms.frmResearch
-                    .lblResearchHeader.ForeColor = Color.Black
-                    .lblStealDesigns.ForeColor = Color.Red
-                    .lblStealTech.ForeColor = Color.Black
-                    .pnlBioWeapons.Visible = False
+                    .lblSpaceRace.ForeColor = Color.Black
+                    .lblNuclearWeapons.ForeColor = Color.Red
+                    .lblDevices.ForeColor = Color.Black
+                    .pnlSpaceRace.Visible = False
                     .GetContentPanel().Visible = True
-                    .pnlFortress.Visible = False
+                    .pnlDevices.Visible = False
                     .ShowDialog()
                 End With
             End If
@@ -164,12 +164,12 @@ Partial Public Class frmGame
             End If
             If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Us Then
                 With My.Forms.frmResearch
-                    .lblResearchHeader.ForeColor = Color.Black
-                    .lblStealDesigns.ForeColor = Color.Red
-                    .lblStealTech.ForeColor = Color.Black
-                    .pnlBioWeapons.Visible = False
+                    .lblSpaceRace.ForeColor = Color.Black
+                    .lblNuclearWeapons.ForeColor = Color.Red
+                    .lblDevices.ForeColor = Color.Black
+                    .pnlSpaceRace.Visible = False
                     .GetContentPanel().Visible = True
-                    .pnlFortress.Visible = False
+                    .pnlDevices.Visible = False
                     .ShowDialog()
                 End With
             End If
@@ -271,12 +271,12 @@ Partial Public Class frmGame
                 SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.BasePath, CStr(GameState.SoundTheme) & StringTable.GetString(-820907441)}), True)
             End With
             With My.Forms.frmResearch
-                .lblResearchHeader.ForeColor = Color.Black
-                .lblStealDesigns.ForeColor = Color.Black
-                .lblStealTech.ForeColor = Color.Red
-                .pnlBioWeapons.Visible = False
+                .lblSpaceRace.ForeColor = Color.Black
+                .lblNuclearWeapons.ForeColor = Color.Black
+                .lblDevices.ForeColor = Color.Red
+                .pnlSpaceRace.Visible = False
                 .GetContentPanel().Visible = False
-                .pnlFortress.Visible = True
+                .pnlDevices.Visible = True
                 .ShowDialog()
             End With
             ShowCombatReport = blnReported

@@ -12,7 +12,7 @@ Partial Public Class frmGame
     ''' charging anything.
     ''' </summary>
     Private Sub ResolveTurn2()
-        Dim turnData As GameEntity = Nothing
+        Dim turnData As RecordSet = Nothing
         Dim turnCount As Integer
 
         turnCount = Database.ExecuteInt(StringTable.ih(-820919328) & CStr(GameState.Rules.ahc), Nothing)
@@ -183,7 +183,7 @@ Partial Public Class frmGame
     ''' and applies fatigue after any outcome.
     ''' </summary>
     Private Sub ResolveTurnPrimary()
-        Dim actionData As GameEntity = Nothing
+        Dim actionData As RecordSet = Nothing
 
         Do
             actionData = Database.FillProcedureDataSet(StringTable.ih(-820934202))
@@ -331,7 +331,7 @@ Partial Public Class frmGame
     ''' own statement. The low failure band also takes its event id from ny.
     ''' </summary>
     Private Sub ResolveTurnSecondary()
-        Dim actionData As GameEntity = Nothing
+        Dim actionData As RecordSet = Nothing
 
         Do
             actionData = Database.FillProcedureDataSet(StringTable.ih(-820935531))

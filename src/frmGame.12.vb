@@ -247,16 +247,16 @@ Partial Public Class frmGame
         Else
             Dim failThreshold As Double = 100 - requestBid + GameState.GameVariables.jc(StringTable.ih(-820934428), 0, 0, 0)
             Dim failRoll As Integer = AppHelpers.RandomBetween(1, 100)
-            ' Here a failRoll at or above the threshold gives event 89. The branch at 201
-            ' covers everything below it, so exactly one of the two runs.
-            If failRoll >= failThreshold Then
+            ' Here a failRoll at or below the threshold gives event 89. The branch at 201
+            ' covers everything above it, so exactly one of the two runs.
+            If failRoll <= failThreshold Then
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.ih(-820934084)}))
                 ShowSpecialEvent(89, GameState.GameVariables.jc(StringTable.ih(-820932475), 0, 0, 0), New String() {StringTable.ih(-820932312), GameState.GameVariables.je(StringTable.ih(-820920136), 0, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing)})
                 Database.ExecuteInTransaction(String.Format(StringTable.ih(-820936374), GameState.GameVariables.je(StringTable.ih(-820932475), 0, 0, String.Empty)), Nothing)
             End If
             ' Only this outcome raises stats. Example: requestBid 60 adds 2.0 to cunning and
             ' 4.0 to charisma, with both capped at 99.
-            If failRoll < failThreshold Then
+            If failRoll > failThreshold Then
                 ShowSpecialEvent(91, GameState.GameVariables.jc(StringTable.ih(-820932475), 0, 0, 0), New String() {StringTable.ih(-820932312), GameState.GameVariables.je(StringTable.ih(-820920136), 0, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing), StringTable.ih(-820936527), MessageText.GetMessage(MessageText.MessageCode.hussar)})
                 Dim cunning As Double = GameState.GameVariables.jb(StringTable.ih(-820932775), 0, 0, 0.0)
                 Dim charisma As Double = GameState.GameVariables.jb(StringTable.ih(-820908054), 0, 0, 0.0)

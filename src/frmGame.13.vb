@@ -272,12 +272,12 @@ Partial Public Class frmGame
                         Next
                     End If
 
-                    ' Only normal turns touch this counter. The decrement after it runs on
-                    ' both kinds of turn.
+                    ' Only normal turns touch these counters. On special turns GameVariables holds a
+                    ' leader, whose id does not key this table.
                     If Not specialTurn Then
                         Database.AdjustCounter(StringTable.GetText(-820934339), StringTable.GetText(-820932821), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820932475), 0, 0, String.Empty), 1)
+                        Database.DecrementCounter(StringTable.GetText(-820918069), StringTable.GetText(-820932821), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820932475), 0, 0, String.Empty), 1)
                     End If
-                    Database.DecrementCounter(StringTable.GetText(-820918069), StringTable.GetText(-820932821), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820932475), 0, 0, String.Empty), 1)
 
                 End If
 

@@ -65,8 +65,8 @@ Partial Public Class frmGame
                     ' Moves 5 points from one influence counter to the other. The gain stops at
                     ' 100 and the loss stops at 0. For example, 97 and 2 become 100 and 0, so the
                     ' pair does not always keep its total.
-                    Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), 5, 100)
-                    Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), 5, 0)
+                    Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & targetCountry, 5, 100)
+                    Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & targetCountry, 5, 0)
 
                     blockUnits = New RecordSet(String.Format(StringTable.ih(-820937637), targetCountry, targetBlock))
 
@@ -297,7 +297,7 @@ Partial Public Class frmGame
         If attackType = String.Empty Or attackerID = String.Empty Or targetID = String.Empty Then Exit Sub
 
         ' These shared values are replaced with the attacker and target rows. Any later code that
-        ' reads them, including the won-battle counter update above, will see these rows.
+        ' reads them will see these rows.
         GameState.GameVariables = Database.QueryDataSet(StringTable.ih(-820932879) & attackerID, Nothing)
         GameState.ny = Database.QueryDataSet(StringTable.ih(-820932879) & targetID, Nothing)
 

@@ -22,10 +22,10 @@ Partial Public Class frmGame
                 ' before any other step.
                 GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & rs1.GetString(StringTable.GetString(-820932274), 0, 0, String.Empty), Nothing)
                 rowBlockID = rs1.GetInteger(StringTable.GetString(-820934294), 0, 0, 0)
-                ' Block 101 gets no roll while IsFrancoInSpain is true. Continue Do jumps to the
-                ' Loop Until test, which still reads the rs1 fetched on this pass.
+                ' Block 101 gets no roll while IsFrancoInSpain is true. Exit Do leaves this row,
+                ' and any after it, for a later call, as PlayTurn does.
                 If IsFrancoInSpain() And rowBlockID = 101 Then
-                    Continue Do
+                    Exit Do
                 End If
 
                 Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.Rules.GetTurnPhase(), rs1.GetInteger(StringTable.GetString(-820934313), 0, 0, 0))
@@ -221,7 +221,7 @@ Partial Public Class frmGame
                 End If
 
                 ' This runs after both success and failure. It does not run for a row skipped by
-                ' Continue Do.
+                ' Exit Do.
                 ApplyFatigue(GameState.GameVariables, ChanceOfRev)
             End If
         Loop Until rs1.GetCount(0) = 0

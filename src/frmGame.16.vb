@@ -10,9 +10,9 @@ Partial Public Class frmGame
     Inherits System.Windows.Forms.Form
 
     Private Sub RunTurnAction(ByVal procedureName As String)
-        Dim unitSet As GameEntity = Nothing, unitLabel As String = String.Empty
+        Dim unitSet As RecordSet = Nothing, unitLabel As String = String.Empty
         Dim unitId As String, unitName As String, killCount As Integer?, roll As Integer
-        Dim hrtSet As GameEntity, defense As Double?, psy As Integer, attack As Double?, otherShare As Integer, mainShare As Integer, otherColumn As String, mainColumn As String
+        Dim hrtSet As RecordSet, defense As Double?, psy As Integer, attack As Double?, otherShare As Integer, mainShare As Integer, otherColumn As String, mainColumn As String
         Dim failChance As Double?, failRoll As Integer, bonusDefense As Double?, bonusAttack As Double?
         Dim expNone As Integer, baseShare As Double, stockShare As Double, divisor As Double
 
@@ -34,8 +34,8 @@ Partial Public Class frmGame
                 killCount = unitSet.GetNullableInt("KILL_COUNT", 0, 0, 0)
                 ' VB's And binds tighter than Or, so the de_Gaulle test is one group. None of
                 ' these operands short-circuit, so IsDeGaulleInFrance runs on every pass. A
-                ' skipped row goes straight to the loop test, which queries again.
-                If unitId = String.Empty Or unitName = String.Empty Or Not killCount.HasValue Or unitLabel = "Medium Infantry" And unitName = "de_Gaulle" And IsDeGaulleInFrance() Then Continue Do
+                ' skipped row ends the loop, as in ExecuteAction.
+                If unitId = String.Empty Or unitName = String.Empty Or Not killCount.HasValue Or unitLabel = "Medium Infantry" And unitName = "de_Gaulle" And IsDeGaulleInFrance() Then Exit Do
                 ' The kill count is capped at 100 so it reads as a percent chance against a roll
                 ' drawn from 1 to 100.
                 If killCount > 100 Then killCount = 100
@@ -85,10 +85,10 @@ Partial Public Class frmGame
                         Case "Rocket Artillery"
                             Database.ExecuteInTransaction("UPDATE hrt SET ART = " & CInt(hrtSet.GetDouble("ART", 0, 0, 0) + hrtSet.GetDouble("ART_STOCK", 0, 0, 0) / 100 * killCount) & "  WHERE COUNTRY = " & GameState.GameVariables.GetString("COUNTRY", 0, 0, String.Empty), Nothing)
                     End Select
-                    Database.ExecuteProcedure("DELETE FROM unit WHERE ID = ", New String() {})
-                    Database.ExecuteProcedure("DELETE FROM emp WHERE ID = ", New String() {})
-                    Database.ExecuteProcedure("DELETE FROM sup WHERE ID = ", New String() {})
-                    Database.ExecuteProcedure("DELETE FROM aig WHERE ID = ", New String() {})
+                    Database.ExecuteProcedure(StringTable.ih(-820936703), New String() {})
+                    Database.ExecuteProcedure(StringTable.ih(-820936669), New String() {})
+                    Database.ExecuteProcedure(StringTable.ih(-820936577), New String() {})
+                    Database.ExecuteProcedure(StringTable.ih(-820936549), New String() {})
                     ' The board and country stats are refreshed only after the database writes
                     ' above, so they show the new values.
                     ResetBoardView()
@@ -162,7 +162,7 @@ Partial Public Class frmGame
     ''' This applies only to units with a profects row and a score below 50. Any exception is
     ''' swallowed, so a failing step silently skips the rest.
     ''' </summary>
-    Private Sub ApplyFatigue(ByVal unitData As GameEntity, ByVal nDeff As Double)
+    Private Sub ApplyFatigue(ByVal unitData As RecordSet, ByVal nDeff As Double)
 
         Dim s As Double
 

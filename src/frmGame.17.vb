@@ -25,7 +25,7 @@ Partial Public Class frmGame
           SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820938489)}))
           ' The form is hidden rather than closed, so the closing animation does not run here.
           Me.Hide()
-          My.Forms.frmLoader.Show()
+          My.Forms.frmMenu.Show()
         End If
 
       Case Windows.Forms.Keys.Return
@@ -46,28 +46,28 @@ Partial Public Class frmGame
         End If
 
       Case Windows.Forms.Keys.C
-        AppHelpers.ShowFormModal(My.Forms.frmCountry)
+        ShowCountriesPage(Nothing, Nothing)
 
       Case Windows.Forms.Keys.N
-        AppHelpers.ShowFormModal(My.Forms.frmProvinces)
+        ShowNetworkPanel(Nothing, Nothing)
 
       Case Windows.Forms.Keys.U
-        AppHelpers.ShowFormModal(My.Forms.frmUnits)
+        ShowUnitsPage(Nothing, Nothing)
 
       Case Windows.Forms.Keys.B
         ahrefMinistersClick(Nothing, Nothing)
 
       Case Windows.Forms.Keys.T
-        AppHelpers.ShowFormModal(My.Forms.frmTechnology)
+        AppHelpers.ShowFormModal(My.Forms.frmResearch)
 
       Case Windows.Forms.Keys.W
         Dim frmR As frmResearch = My.Forms.frmResearch
-        frmR.btnSW.ForeColor = Color.Black
-        frmR.btnSU.ForeColor = Color.Red
-        frmR.btnSC.ForeColor = Color.Black
-        frmR.lblSW.Visible = False
+        frmR.lblSpaceRace.ForeColor = Color.Black
+        frmR.lblNuclearWeapons.ForeColor = Color.Red
+        frmR.lblDevices.ForeColor = Color.Black
+        frmR.pnlSpaceRace.Visible = False
         frmR.GetContentPanel.Visible = True
-        frmR.lblSC.Visible = False
+        frmR.pnlDevices.Visible = False
         frmR.ShowDialog()
         frmR = Nothing
 
@@ -77,12 +77,12 @@ Partial Public Class frmGame
 
       Case Windows.Forms.Keys.S
         Dim frmR As frmResearch = My.Forms.frmResearch
-        frmR.btnSW.ForeColor = Color.Red
-        frmR.btnSU.ForeColor = Color.Black
-        frmR.btnSC.ForeColor = Color.Black
-        frmR.lblSW.Visible = True
+        frmR.lblSpaceRace.ForeColor = Color.Red
+        frmR.lblNuclearWeapons.ForeColor = Color.Black
+        frmR.lblDevices.ForeColor = Color.Black
+        frmR.pnlSpaceRace.Visible = True
         frmR.GetContentPanel.Visible = False
-        frmR.lblSC.Visible = False
+        frmR.pnlDevices.Visible = False
         frmR.ShowDialog()
         frmR = Nothing
 
@@ -90,12 +90,12 @@ Partial Public Class frmGame
 
       Case Windows.Forms.Keys.D
         Dim frmR As frmResearch = My.Forms.frmResearch
-        frmR.btnSW.ForeColor = Color.Black
-        frmR.btnSU.ForeColor = Color.Black
-        frmR.btnSC.ForeColor = Color.Red
-        frmR.lblSW.Visible = False
+        frmR.lblSpaceRace.ForeColor = Color.Black
+        frmR.lblNuclearWeapons.ForeColor = Color.Black
+        frmR.lblDevices.ForeColor = Color.Red
+        frmR.pnlSpaceRace.Visible = False
         frmR.GetContentPanel.Visible = False
-        frmR.lblSC.Visible = True
+        frmR.pnlDevices.Visible = True
         frmR.ShowDialog()
         frmR = Nothing
 
@@ -106,7 +106,7 @@ Partial Public Class frmGame
         bbbritishEmpire2ADBClick(Nothing, Nothing)
 
       Case Windows.Forms.Keys.F1
-        AppHelpers.ShowFormModal(My.Forms.frmOptions)
+        AppHelpers.ShowFormModal(My.Forms.frmConsole)
 
       Case Windows.Forms.Keys.F2
         If GameState.IsFullScreen Then
@@ -156,11 +156,11 @@ Partial Public Class frmGame
 
     ' The window mode is copied from the loader, so the windowed or full-screen choice carries
     ' over.
-    Me.FormBorderStyle = My.Forms.frmLoader.FormBorderStyle
-    Me.MinimizeBox = My.Forms.frmLoader.MinimizeBox
-    Me.MaximizeBox = My.Forms.frmLoader.MaximizeBox
-    Me.Size = New Size(My.Forms.frmLoader.Size.Width, My.Forms.frmLoader.Size.Height)
-    Me.Location = My.Forms.frmLoader.Location
+    Me.FormBorderStyle = My.Forms.frmMenu.FormBorderStyle
+    Me.MinimizeBox = My.Forms.frmMenu.MinimizeBox
+    Me.MaximizeBox = My.Forms.frmMenu.MaximizeBox
+    Me.Size = New Size(My.Forms.frmMenu.Size.Width, My.Forms.frmMenu.Size.Height)
+    Me.Location = My.Forms.frmMenu.Location
 
     GameState.InitializeGame()
     ResetBoardView()
@@ -381,7 +381,7 @@ Partial Public Class frmGame
             HideNamedControls()
             GameState.JustCentred = True
             ViewPowerBarClick(Nothing, Nothing)
-            SetupTileMap()
+            GameStatusUpdate(Nothing, Nothing)
             SetupDisplayWhenPlacingUnitsFromForcePool(CInt(SelectedCountry.ID))
             ResetBoardView()
           Else
@@ -426,6 +426,12 @@ Partial Public Class frmGame
     End Try
 
 
+  End Sub
+  ''' <summary>
+  ''' Records the form's corner relative to the cursor; OnMapHover's middle-drag keeps that offset.
+  ''' </summary>
+  Private Sub OnMapMouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseDown
+    _dragOffset = New Point(-e.X, -e.Y)
   End Sub
   Private Sub OnMapHover(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
     ' Middle-dragging moves the window to the cursor plus _dragOffset, and all open forms follow.

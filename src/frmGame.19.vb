@@ -92,9 +92,11 @@ Partial Public Class frmGame
         Next
     End Sub
 
-    Private Sub OnPortraitClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPortraitClick(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles picKissinger.Click, picPope.Click, picHoover.Click, picFidel.Click, _
+        picMao.Click, picChe.Click
         Dim picture As PictureBox
-        Dim executive As GameEntity
+        Dim executive As RecordSet
         Dim executiveSide As GameState.PlayerSide
         Dim countryLabel As Label
         Dim penalty As Integer
@@ -115,7 +117,7 @@ Partial Public Class frmGame
         _hasSelection = True
         GetSelectedUnit().Refresh()
 
-        executive = CType(picture.Tag, GameEntity)
+        executive = CType(picture.Tag, RecordSet)
         ' A missing side value reads as 0 and is cast to that member of PlayerSide.
         executiveSide = CType(executive.GetIntValue(StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
 
@@ -337,7 +339,9 @@ Partial Public Class frmGame
 
     End Sub
 
-    Private Sub OnPortraitHover(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPortraitHover(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles picKissinger.MouseEnter, picPope.MouseEnter, picHoover.MouseEnter, picFidel.MouseEnter, _
+        picMao.MouseEnter, picChe.MouseEnter
         Dim picture As PictureBox
 
         picture = CType(sender, PictureBox)
@@ -346,7 +350,7 @@ Partial Public Class frmGame
         If _assassinationMode AndAlso picture.Image IsNot Nothing Then
             Dim executiveSide As GameState.PlayerSide
 
-            executiveSide = CType(DataSetValues.GetIntOrDefault(New GameEntity(CType(picture.Tag, GameEntity)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
+            executiveSide = CType(DataSetValues.GetIntOrDefault(New RecordSet(CType(picture.Tag, RecordSet)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
 
             If GameState.Session.GetPlayerSide() <> executiveSide Then
                 CType(sender, PictureBox).Cursor = New Cursor(AppHelpers.CombinePaths(New String() {GameState.ResourceDirectory, StringTable.GetString(-820940227)}))
@@ -354,20 +358,26 @@ Partial Public Class frmGame
         End If
     End Sub
 
-    Private Sub OnPortraitLeave(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPortraitLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles picKissinger.MouseLeave, picPope.MouseLeave, picHoover.MouseLeave, picFidel.MouseLeave, _
+        picMao.MouseLeave, picChe.MouseLeave
         CType(sender, PictureBox).Cursor = Cursors.Default
     End Sub
     ''' <summary>
     ''' The three checks run independently. Any active mode gives a rival portrait the special
     ''' cursor. Nothing here restores the default, which OnPortraitCursorReset does on leave.
     ''' </summary>
-    Private Sub UpdatePortraitCursors(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub UpdatePortraitCursors(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles picSpyRed.MouseEnter, picSpyBlue.MouseEnter, picAssassinRed.MouseEnter, picAssassinBlue.MouseEnter, _
+        picPoliticalExpertRed.MouseEnter, picPoliticalExpertBlue.MouseEnter, picTechnologyExpertRed.MouseEnter, picTechnologyExpertBlue.MouseEnter, _
+        picResourceExpertRed.MouseEnter, picResourceExpertBlue.MouseEnter, picFinancialExpertRed.MouseEnter, picFinancialExpertBlue.MouseEnter, _
+        picMilitaryExpertRed.MouseEnter, picMilitaryExpertBlue.MouseEnter
         Dim picture As PictureBox
         Dim executiveSide As GameState.PlayerSide
 
         picture = CType(sender, PictureBox)       'Cast the object back to a picbox
         If _canSelectAlly AndAlso picture.Image IsNot Nothing Then
-            executiveSide = CType(DataSetValues.GetIntOrDefault(New GameEntity(CType(picture.Tag, GameEntity)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
+            executiveSide = CType(DataSetValues.GetIntOrDefault(New RecordSet(CType(picture.Tag, RecordSet)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
 
             If GameState.Session.GetPlayerSide() <> executiveSide Then
                 CType(sender, PictureBox).Cursor = New Cursor(AppHelpers.CombinePaths(New String() {GameState.ResourceDirectory, StringTable.GetString(-820940227)}))
@@ -375,21 +385,25 @@ Partial Public Class frmGame
         End If
 
         If _canSelectRival AndAlso picture.Image IsNot Nothing Then
-            executiveSide = CType(DataSetValues.GetIntOrDefault(New GameEntity(CType(picture.Tag, GameEntity)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
+            executiveSide = CType(DataSetValues.GetIntOrDefault(New RecordSet(CType(picture.Tag, RecordSet)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
             If GameState.Session.GetPlayerSide() <> executiveSide Then
                 CType(sender, PictureBox).Cursor = New Cursor(AppHelpers.CombinePaths(New String() {GameState.ResourceDirectory, StringTable.GetString(-820940227)}))
             End If
         End If
 
         If _assassinationMode AndAlso picture.Image IsNot Nothing Then
-            executiveSide = CType(DataSetValues.GetIntOrDefault(New GameEntity(CType(picture.Tag, GameEntity)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
+            executiveSide = CType(DataSetValues.GetIntOrDefault(New RecordSet(CType(picture.Tag, RecordSet)), StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
             If GameState.Session.GetPlayerSide() <> executiveSide Then
                 CType(sender, PictureBox).Cursor = New Cursor(AppHelpers.CombinePaths(New String() {GameState.ResourceDirectory, StringTable.GetString(-820940227)}))
             End If
         End If
 
     End Sub
-    Private Sub OnPortraitCursorReset(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnPortraitCursorReset(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles picSpyRed.MouseLeave, picSpyBlue.MouseLeave, picAssassinRed.MouseLeave, picAssassinBlue.MouseLeave, _
+        picPoliticalExpertRed.MouseLeave, picPoliticalExpertBlue.MouseLeave, picTechnologyExpertRed.MouseLeave, picTechnologyExpertBlue.MouseLeave, _
+        picResourceExpertRed.MouseLeave, picResourceExpertBlue.MouseLeave, picFinancialExpertRed.MouseLeave, picFinancialExpertBlue.MouseLeave, _
+        picMilitaryExpertRed.MouseLeave, picMilitaryExpertBlue.MouseLeave
         CType(sender, PictureBox).Cursor = Cursors.Default
     End Sub
 End Class

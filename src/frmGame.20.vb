@@ -7,9 +7,13 @@ Partial Public Class frmGame
     ''' assassination. A mode that completes exits early; otherwise the details panel is rebuilt
     ''' with the covert choices allowed for that country.
     ''' </summary>
-    Private Sub HandlePictureClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub HandlePictureClick(ByVal sender As System.Object, ByVal e As System.EventArgs) _
+        Handles picSpyRed.Click, picSpyBlue.Click, picAssassinRed.Click, picAssassinBlue.Click, _
+        picPoliticalExpertRed.Click, picPoliticalExpertBlue.Click, picTechnologyExpertRed.Click, picTechnologyExpertBlue.Click, _
+        picResourceExpertRed.Click, picResourceExpertBlue.Click, picFinancialExpertRed.Click, picFinancialExpertBlue.Click, _
+        picMilitaryExpertRed.Click, picMilitaryExpertBlue.Click
         Dim selectedSide As GameState.PlayerSide
-        Dim country As GameEntity
+        Dim country As RecordSet
         Dim refreshNeeded As Boolean
         Dim pic As PictureBox = CType(sender, PictureBox)
         refreshNeeded = False
@@ -25,7 +29,7 @@ Partial Public Class frmGame
 
         GetSelectedUnit().Refresh()
 
-        country = New GameEntity(CType(pic.Tag, DataSet))
+        country = New RecordSet(CType(pic.Tag, DataSet))
         Dim countrySide As GameState.PlayerSide = CType(country.GetInt(StringTable.GetString(-820917622), 0, 0, 0), GameState.PlayerSide)
         selectedSide = CType(SelectedCountry.Government, GameState.PlayerSide)
         _baseY = country.GetInt(StringTable.GetString(-820932475), 0, 0, 0)
@@ -149,7 +153,7 @@ Partial Public Class frmGame
         ' id. The details page is not shown on this path.
         If refreshNeeded Then
             pic.Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & country.GetText(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
-            country = New GameEntity(CType(pic.Tag, DataSet))
+            country = New RecordSet(CType(pic.Tag, DataSet))
             ShowNetworkPanel(Nothing, Nothing)
             NetworkLabel_Click(GetNetworkPanelLabelByText(Database.ExecuteScalar(StringTable.GetString(-820941716) & _actionText, Nothing).ToString()), Nothing)
             ResetBoardView()

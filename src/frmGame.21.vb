@@ -160,8 +160,8 @@ Partial Public Class frmGame
                 _countryCount = CInt(Database.ExecuteScalar("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.pg.Width \ 2
                 _pieceY = CInt(Database.ExecuteScalar("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.pg.Height \ 2
 
-                bgy()
-                bgz()
+                ShowCountryDetails()
+                ShowCountryForces()
             Finally
                 ' Repaints even when loading the flag or a query throws; with no Catch, the
                 ' exception still propagates.
@@ -215,15 +215,15 @@ Partial Public Class frmGame
         ' click sound plays for every label, matched or not.
         Select Case oLabel.Name
             Case "__nd2c129286cb954cab579c295"
-                ' The selected unit's Tag must hold a GameEntity, or CType throws.
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                ' The selected unit's Tag must hold a RecordSet, or CType throws.
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 ' Only arms ally selection; no dialog opens here.
                 _canSelectAlly = True
             Case "__n1f70fc2d233814ee1c9fde82"
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 SetPendingAction()
             Case "__n858d0c3f57a7a31fbec58593"
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 _canSelectRival = True
             Case "__n032e9b8ea0290c38266edf1b"
                 InitializeData()
@@ -235,7 +235,7 @@ Partial Public Class frmGame
             ' clicked.
             Case "__n1898c8bd6f1cf7806666cc63", "__n8d0bbb90a135d3c883025b54", "__nf5cda5805fa4ac14b43a63de", "__na5ababd0adb9e376cf3ea5cb", "__n563af147c4dff983c87dbe05"
                 'Upgrade button
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
                     ResolveSabotage(oLabel.Name, True)
                 Else
@@ -243,7 +243,7 @@ Partial Public Class frmGame
                 End If
             Case "4228ba84-5817-4a72-9a7f-b15a09f03690"
                 'Model selection dialog
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
                     ShowRevolutionAllocation(True)
                 Else
@@ -252,13 +252,13 @@ Partial Public Class frmGame
             Case "__n37a5c33d6acb6727eda9ff95"
                 ResolveMilitaryIntervention()
             Case "__nbcb6b681247c390db4ae849c"
-                GameState.GameVariables = CType(GetSelectedUnit().Tag, GameEntity)
+                GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 AllocateResearchFunds()
         End Select
     End Sub
 #End Region
 
-    Private Sub ShowArrestDialog(ByVal target As GameEntity)
+    Private Sub ShowArrestDialog(ByVal target As RecordSet)
         'Allow us to get a project unit
         Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.ahc, Nothing)
 
@@ -426,7 +426,7 @@ Partial Public Class frmGame
     Private Sub SetPendingAction()
         _assassinationMode = True
     End Sub
-    Private Sub ShowBribeDialog(ByVal target As GameEntity)
+    Private Sub ShowBribeDialog(ByVal target As RecordSet)
 
         'Allow us to bribe units
         Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.ahc, Nothing)
@@ -460,7 +460,7 @@ Partial Public Class frmGame
                     If Database.QueryDataSet(String.Format("SELECT CountTotal As result FROM Previous_State WHERE CategoryId = {0} AND RaceId = {1} AND CountryId=@@id@@", GameState.ny.je("NumGuns", 0, 0, String.Empty), GameState.GameVariables.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing).jh(0) > 0 Then
 
                         Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1186" & str_target_model, Nothing)
-                        bkk(Nothing, Nothing)
+                        GameStatusUpdate(Nothing, Nothing)
                     Else
                         SimulateLeftClick(GameState.ny.jc("CountryId", 0, 0, 0))
                     End If

@@ -368,7 +368,7 @@ Partial Public Class frmGame
     ''' frame is drawn only when the selected unit has an image and _hasSelection is set.
     ''' </summary>
     <DebuggerStepThrough()>
-    Private Sub DrawSelectedFlag(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub DrawSelectedFlag(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SelectedUnit.Paint
 
         If GetSelectedUnit().Image Is Nothing Then
         ElseIf _hasSelection = True Then
@@ -521,7 +521,7 @@ Partial Public Class frmGame
                 If Database.ExecuteInt(StringTable.GetString(-820942217) & GameState.Session.GetSideKey(), Nothing) <= 0 Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.MediaFolder, StringTable.GetString(-820942204)))
                     Application.DoEvents()
-                    My.Forms.frmMessageDialog.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.GameOverTitle), MessageText.GetMessage(MessageText.MessageCode.GameOverText))
+                    My.Forms.frmDialogLarge3.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.GameOverTitle), MessageText.GetMessage(MessageText.MessageCode.GameOverText))
                 End If
 
                 SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(GameState.MediaFolder, CStr(GameState.CurrentMusicTrack) & StringTable.GetString(-820907441)), True)
@@ -543,9 +543,9 @@ Partial Public Class frmGame
 
         ' Both calls pass the same point and button, as a press and release pair, before the menu
         ' is shown.
-        My.Forms.frmMainMenu.MainMenuMouseDown(Nothing, New MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 253, 557, 0))
-        My.Forms.frmMainMenu.MainMenuMouseUp(Nothing, New MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 253, 557, 0))
-        My.Forms.frmMainMenu.Show()
+        My.Forms.frmMenu.HandleMouseMove(Nothing, New MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 253, 557, 0))
+        My.Forms.frmMenu.HandleMouseClick(Nothing, New MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, 253, 557, 0))
+        My.Forms.frmMenu.Show()
 
     End Sub
 

@@ -166,7 +166,7 @@ Partial Public Class frmGame
         Return arg
     End Function
 
-    Private Sub ShowTurnEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal replacements As String())
+    Private Sub ShowTurnEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
         Dim eventData As RecordSet = Database.QueryDataSet(StringTable.ih(-820920064) & eventId, Nothing)
         Dim categoryId As Integer = eventData.jc(StringTable.ih(-820919983), 0, 0, 0)
         Dim showPopup As Boolean = Database.ExecuteInt(StringTable.ih(-820919999) & categoryId, Nothing) = 1
@@ -207,7 +207,7 @@ Partial Public Class frmGame
         End With
     End Sub
 
-    Private Sub ShowSpecialEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal replacements As String())
+    Private Sub ShowSpecialEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
         Dim eventData As RecordSet = Database.QueryDataSet(StringTable.ih(-820920064) & eventId, Nothing)
         Dim categoryId As Integer = eventData.jc(StringTable.ih(-820919983), 0, 0, 0)
         Dim showPopup As Boolean = Database.ExecuteInt(StringTable.ih(-820919999) & categoryId, Nothing) = 1

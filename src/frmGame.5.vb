@@ -135,9 +135,9 @@ Partial Public Class frmGame
         Next iCoy
 
         ' Runs only after every unit is inserted. It writes rowstartgame minus coltemp for this
-        ' game, so 120 and 20 give 100. The game name is quote-escaped again.
-        Database.ExecuteInTransaction(StringTable.GetString(-820926206) & (rowstartgame - coltemp) & StringTable.GetString(-820926118) & Replace(GameState.Session.GetGameName(), "'", "''"), Nothing)
-        ' Keyed by player id alone, unlike the update above, which is keyed by game name.
+        ' player, so 120 and 20 give 100.
+        Database.ExecuteInTransaction(StringTable.GetString(-820926206) & (rowstartgame - coltemp) & StringTable.GetString(-820926118) & GameState.Session.GetPlayerId(), Nothing)
+        ' Keyed by player id, like the update above.
         Database.ExecuteInTransaction(StringTable.GetString(-820926139) & GameState.Session.GetPlayerId(), Nothing)
         ' The flag is raised before the refresh call, so it is already set when
         ' RefreshOrderOfBattle runs.

@@ -312,12 +312,12 @@ Partial Public Class frmGame
                 ' Only the Federation side gets the research screen here, after the first event.
                 ' Other sides continue straight on.
                 With My.Forms.frmResearch
-                    .GetDefenseLabel().ForeColor = Color.Red
-                    .GetOffenseLabel().ForeColor = Color.Black
-                    .GetTitleLabel().ForeColor = Color.Black
-                    .GetDefensePanel().Visible = True
+                    .lblSpaceRace.ForeColor = Color.Red
+                    .lblNuclearWeapons.ForeColor = Color.Black
+                    .lblDevices.ForeColor = Color.Black
+                    .pnlSpaceRace.Visible = True
                     .GetContentPanel().Visible = False
-                    .GetOffensePanel().Visible = False
+                    .pnlDevices.Visible = False
                     ' ShowDialog blocks, so the second tech event is not even fetched until the
                     ' research screen is closed.
                     .ShowDialog()
@@ -376,12 +376,12 @@ Partial Public Class frmGame
                 ' Only the Dominion side gets the research screen here. It opens with the same
                 ' panel and label settings as the first block.
                 With My.Forms.frmResearch
-                    .GetDefenseLabel().ForeColor = Color.Red
-                    .GetOffenseLabel().ForeColor = Color.Black
-                    .GetTitleLabel().ForeColor = Color.Black
-                    .GetDefensePanel().Visible = True
+                    .lblSpaceRace.ForeColor = Color.Red
+                    .lblNuclearWeapons.ForeColor = Color.Black
+                    .lblDevices.ForeColor = Color.Black
+                    .pnlSpaceRace.Visible = True
                     .GetContentPanel().Visible = False
-                    .GetOffensePanel().Visible = False
+                    .pnlDevices.Visible = False
                     .ShowDialog()
                 End With
             End If

@@ -69,19 +69,19 @@ Partial Public Class frmGame
     ''' </summary>
     Private _pageIndex As Integer
     Private _turnCounter As Integer
-    Private _countryData As GameEntity
+    Private _countryData As RecordSet
     ''' <summary>
     ''' This is a public field, so any code can replace it without the form being told. No event
     ''' fires on change, so controls that show the country do not update on their own.
     ''' </summary>
     Public SelectedCountry As Country
-    Private _board As GameEntity
+    Private _board As RecordSet
     ''' <summary>
     ''' Point is a structure, so it starts at (0, 0). Assigning it copies the coordinates, and
     ''' changing the copy leaves this field unchanged.
     ''' </summary>
     Private _dragOffset As System.Drawing.Point
-    Private _pendingEntity As GameEntity
+    Private _pendingEntity As RecordSet
     ''' <summary>
     ''' Multiplying an Integer by this Single yields a Single. Converting the result back with CInt
     ''' rounds halves to even, so 2.5 becomes 2 and 3.5 becomes 4, which can move a drawn position

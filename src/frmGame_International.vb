@@ -69,7 +69,7 @@ Partial Public Class frmGame
                     ' A follow-up form is shown only when the query counts at least one matching
                     ' row.
                     If Database.ExecuteInt(String.Format(StringTable.ih(-820941209), GameState.Session.ahf(), CPK), Nothing) > 0 Then
-                        My.Forms.eu.ShowDialog()
+                        My.Forms.frmResearch.ShowDialog()
                     End If
                 Else
 

@@ -14,6 +14,10 @@ Public Class frmMasterPlan
     Private sng_TitleWidth As Single
     Private sng_TitleOffset_Start As Single
     Private sng_TitleOffset_Right As Single
+    ''' <summary>
+    ''' The screen's background picture, a file in the GameState.imgRES_BKG folder.
+    ''' </summary>
+    Private Const imgBKG_MasterPlan As String = "MasterPlan.png"
 
 #Region "New"
     Public Sub New()
@@ -33,6 +37,13 @@ Public Class frmMasterPlan
             Case Keys.Escape
                 lblCancel_Click(Nothing, Nothing)
         End Select
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor, as the other dialogs do for dragging.
+    ''' </summary>
+    Private Sub frmMasterPlan_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        Pos = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub frmMasterPlan_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
@@ -59,7 +70,7 @@ Public Class frmMasterPlan
         lblCancel.Image = GameState.icon_OK
 
         ' Place the dialog 40 px right of and 150 px below the main window's top-left corner.
-        Location = New Point(My.Forms.frmMain.Left + 40, My.Forms.frmMain.Top + 150)
+        Location = New Point(My.Forms.frmGame.Left + 40, My.Forms.frmGame.Top + 150)
         sMPTitle = MessageText.GetMessage(MessageText.MessageCode.MasterPlanTitle)
         sMPPolitical = MessageText.GetMessage(MessageText.MessageCode.tPolitical)
         sMPResource = MessageText.GetMessage(MessageText.MessageCode.tResource)
@@ -167,13 +178,13 @@ Public Class frmMasterPlan
             ' Text is drawn after the images so that the title stays on top of the separator.
             With .Graphics
                 .DrawString(sMPTitle, ft, Brushes.White, sng_TitleOffset_Right, 20.0!)
-                .DrawString(sMPPolitical, fd, Brushes.White, 108, 80)
-                .DrawString(sMPAssassination, fd, Brushes.White, 108, 112)
-                .DrawString(sMPFinancial, fd, Brushes.White, 108, 133)
-                .DrawString(sMPMilitary, fd, Brushes.White, 108, 167)
-                .DrawString(sMPResource, fd, Brushes.White, 108, 209)
-                .DrawString(sMPTechnology, fd, Brushes.White, 108, 250)
-                .DrawString(sMPRevolution, fd, Brushes.White, 108, 295)
+                .DrawString(sMPPolitical, fd, Brushes.White, 108, 133)
+                .DrawString(sMPAssassination, fd, Brushes.White, 108, 80)
+                .DrawString(sMPFinancial, fd, Brushes.White, 108, 209)
+                .DrawString(sMPMilitary, fd, Brushes.White, 108, 250)
+                .DrawString(sMPResource, fd, Brushes.White, 108, 167)
+                .DrawString(sMPTechnology, fd, Brushes.White, 108, 295)
+                .DrawString(sMPRevolution, fd, Brushes.White, 108, 112)
             End With
         End With
 

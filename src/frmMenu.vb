@@ -36,7 +36,7 @@ Public Class frmMenu
                     SoundPlayer.StopWmp()
                     SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(GameState.DataPath, CStr(GameState.MenuSoundIndex) & StringTable.GetString(-820907441)), True)
                     Me.Hide()
-                    My.Forms.frmTgSetupDialogs.ShowDialog()
+                    My.Forms.frmConsole.ShowDialog()
                 End If
             Case Keys.F2
                 AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.lolanguageinfo), StringTable.GetString(-820904643), False, Nothing)

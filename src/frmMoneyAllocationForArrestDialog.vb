@@ -28,9 +28,15 @@ Public Class frmMoneyAllocationForArrestDialog
         End If
         ' Reassigning recomputes the value and probability labels from _value once the form loads.
         Value = Value
-        Left = My.Forms.frmMain.Left + 185
-        Top = My.Forms.frmMain.Top + 280
+        Left = My.Forms.frmGame.Left + 185
+        Top = My.Forms.frmGame.Top + 280
         Me.Focus()
+    End Sub
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmMoneyAllocationForArrestDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        pos = New Point(-e.X, -e.Y)
     End Sub
     Private Sub frmMoneyAllocationForArrestDialog_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         deltaX = e.X
@@ -45,6 +51,9 @@ Public Class frmMoneyAllocationForArrestDialog
             Me.Location = curPos
         End If
     End Sub
+    Public Function GetCancelLabel() As Label
+        Return lblCancel
+    End Function
     Public Sub CreateOKDialog(ByVal message As String)
         ShowDialog()
     End Sub
@@ -139,7 +148,7 @@ Public Class frmMoneyAllocationForArrestDialog
         End Get
         Set(ByVal val As Int64)
             ' Groups digits in threes, e.g. 150000 shows as "150 000 рублей".
-            lblValue.Text = val.ToString("### ### ###") & " рублей"
+            lblValue.Text = val.ToString("### ### ##0") & " рублей"
             lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("arrest_probability", GetArrestProbability())
         End Set
     End Property
@@ -176,7 +185,7 @@ Public Class frmMoneyAllocationForArrestDialog
         total += corruption_coefficient
         ' The adherents coefficient is added only when the base value has no dictator_adherents
         ' entry or reading it throws.
-        If CInt(GameState.Session.GetDictatorshipType()) = My.Forms.frmMain.SelectedCountry.Government Then
+        If CInt(GameState.Session.GetDictatorshipType()) = My.Forms.frmGame.SelectedCountry.Government Then
             Dim has_adherents As Boolean
             Try
                 If Not GameState.BaseVariables.GetObjectAsDouble("dictator_adherents", 0, 0, 0).HasValue Then

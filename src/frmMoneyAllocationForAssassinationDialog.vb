@@ -31,10 +31,17 @@ Public Class frmMoneyAllocationForAssassinationDialog
 
         ' This overrides CenterScreen and places the dialog at a fixed offset from the main
         ' window.
-        Me.Left = My.Forms.frmMain.Left + 185
-        Me.Top = My.Forms.frmMain.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
 
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub Form_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        AnchorPoint = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub Form_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
@@ -55,6 +62,20 @@ Public Class frmMoneyAllocationForAssassinationDialog
             Me.Location = Offset
         End If
     End Sub
+
+    ''' <summary>
+    ''' The one label CreateDialog leaves alone, which the country-target caller fills before it.
+    ''' </summary>
+    Public Function GetPromptLabel() As Label
+        Return lblCancel
+    End Function
+
+    ''' <summary>
+    ''' The same label as GetPromptLabel, filled by the hero-target caller.
+    ''' </summary>
+    Public Function GetDonationLabel() As Label
+        Return lblCancel
+    End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
         Me.ShowDialog()
@@ -195,7 +216,7 @@ Public Class frmMoneyAllocationForAssassinationDialog
             ' The defense bonus applies only when the session government matches the selected
             ' country's. It is added when the enemy's Volunteers15 is missing or its lookup
             ' throws.
-            If CInt(GameState.Session.GetGovernment()) = My.Forms.frmMain.SelectedCountry.Government Then
+            If CInt(GameState.Session.GetGovernment()) = My.Forms.frmGame.SelectedCountry.Government Then
                 Try
                     If Not GameState.EnemyVariables.GetNullableValue("Volunteers15", 0, 0, 0).HasValue Then
                         fHasValue = False

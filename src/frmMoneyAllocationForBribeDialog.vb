@@ -22,9 +22,16 @@ Public Class frmMoneyAllocationForBribeDialog
     Private Sub OnLoad(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         If lblProceed.Text = String.Empty Then lblProceed.Text = MessageText.GetMessage(MessageText.MessageCode.OKWord)
         ' This places the dialog relative to the main window, overriding CenterScreen.
-        Me.Left = My.Forms.frmMain.Left + 185
-        Me.Top = My.Forms.frmMain.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmMoneyAllocationForBribeDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        offset = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub OnMouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
@@ -37,6 +44,10 @@ Public Class frmMoneyAllocationForBribeDialog
             Me.Location = location
         End If
     End Sub
+
+    Public Function GetCancelLabel() As Label
+        Return lblCancel
+    End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
         Me.ShowDialog()

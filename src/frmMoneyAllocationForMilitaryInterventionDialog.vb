@@ -25,11 +25,18 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     End Select
   End Sub
   Private Sub frmCustomDialog_Load(ByVal Sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-    Left = frmMain.Left + 185
-    Top = frmMain.Top + 280
+    Left = frmGame.Left + 185
+    Top = frmGame.Top + 280
     Focus()
   End Sub
 
+
+  ''' <summary>
+  ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+  ''' </summary>
+  Private Sub frmCustomDialog_MouseDown(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    mouse_location = New Point(-e.X, -e.Y)
+  End Sub
 
   Private Sub frmCustomDialog_MouseMove(ByVal Sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles MyBase.MouseMove
     tx = e.X : ty = e.Y
@@ -81,7 +88,7 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
   End Sub
   Private Function GetNeededMoney() As String
     Dim ret_val As Double
-    Dim c As Country = frmMain.SelectedCountry
+    Dim c As Country = frmGame.SelectedCountry
     ' The queried value is scaled by 250000, so 3 gives 750000.
     ret_val = Database.ExecuteDouble(StringTable.ih(-820947863) & c.ID, Nothing) * 250000.0
     ' The cost is halved only when Government is 1 and the second query returns this country's ID.
@@ -95,7 +102,7 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
   End Function
   Private Function GetPressureProbabilityCorrection() As String
     Dim ret_val As Double
-    Dim c As Country = frmMain.SelectedCountry
+    Dim c As Country = frmGame.SelectedCountry
     ' Worked example: a first query of 400 and a second of 60 give 100 + 20 - (80 - 60) = 100.
     ret_val = 100 + Database.ExecuteDouble(StringTable.ih(-820947771) & c.ID, Nothing) / 20.0 - (80 - Database.ExecuteDouble(StringTable.ih(-820947689) & GameState.NationsOrder(CInt(c.ID)) & StringTable.ih(-820947707) & c.ID, Nothing))
     ' Clamped to 1..100 so the shown chance is never zero and never above certainty.

@@ -30,9 +30,16 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
         Value = Value
         ' This runs after the CenterScreen start position is applied, so the window ends up placed
         ' relative to CityWindow.
-        Me.Left = My.Forms.CityWindow.Left + 185
-        Me.Top = My.Forms.CityWindow.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmMoneyAllocationForRevolutionDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        _drag_point = New Point(-e.X, -e.Y)
     End Sub
 
     Private Sub frmMoneyAllocationForRevolutionDialog_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
@@ -48,6 +55,14 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
             Me.Location = new_location
         End If
     End Sub
+
+    Public Function GetTitleLabel() As Label
+        Return lblTitle
+    End Function
+
+    Public Function GetCancelLabel() As Label
+        Return lblCancel
+    End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
         Me.ShowDialog()
@@ -175,7 +190,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
                 Me._value / 50000 + .GetIntValue(StringTable.GetString(-820934428), 0, 0, 0) / 2) * _
                 (.GetIntValue(StringTable.GetString(-820940500), 0, 0, 0) / 80)
             ' The bonus is added before the cap below, so the result still never goes above 100.
-            If My.Forms.CityWindow.IsHoChiMinhInNorthVietnam() And GameState.GetGovernmentType(militia_count) = 2 Then rebels_count_influence_needed += GameState.DefensiveBonus
+            If My.Forms.frmGame.IsHoChiMinhInNorthVietnam() And GameState.GetGovernmentType(militia_count) = 2 Then rebels_count_influence_needed += GameState.DefensiveBonus
         End With
         If rebels_count_influence_needed > 100 Then rebels_count_influence_needed = 100
         ' Above 99 the right arrow is hidden, so the player cannot add money that would gain

@@ -13,6 +13,18 @@ Public Class frmMoneyAllocationForSabotageDialog
 
     Public SabotageType As String
 
+    ''' <summary>
+    ''' The query text before and after the adviser rank in DetermineSabotageTarget. It did not
+    ''' survive decompilation, so these hold none.
+    ''' </summary>
+    Private rank_data, rank_currency_holder_of_office As String
+
+    ''' <summary>
+    ''' Keys of the acting agent's stats read in CalculateProbability. Their text did not survive
+    ''' decompilation, so these hold none.
+    ''' </summary>
+    Private p_ap_advisor_bodyguard_minister_int, p_ap_covert_operations_int, p_ap_advisor_head_of_intelligence_int, p_ap_sabotage_int, p_ap_evil_int As String
+
 
     Public Sub New()
         InitializeComponent()
@@ -50,7 +62,7 @@ Public Class frmMoneyAllocationForSabotageDialog
 
         ' With an unknown type, no lookup runs and Target keeps its previous value, initially -1.
         If adviserRank <> String.Empty Then
-            Target = Database.ExecuteInt(rank_data & adviserRank & rank_currency_holder_of_office & My.Forms.frmMain.SelectedCountry.ID, Nothing)
+            Target = Database.ExecuteInt(rank_data & adviserRank & rank_currency_holder_of_office & My.Forms.frmGame.SelectedCountry.ID, Nothing)
         End If
 
         If SabotageType = "Revolution" Then
@@ -77,9 +89,16 @@ Public Class frmMoneyAllocationForSabotageDialog
 
         ' This overrides the CenterScreen start position and places the dialog relative to the
         ' main window.
-        Me.Left = My.Forms.frmMain.Left + 185
-        Me.Top = My.Forms.frmMain.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         Me.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmMoneyAllocationForSabotageDialog_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        mouse_location = New Point(-e.X, -e.Y)
     End Sub
 
     ''' <summary>
@@ -100,6 +119,14 @@ Public Class frmMoneyAllocationForSabotageDialog
             Me.Location = p
         End If
     End Sub
+
+    Public Function GetTitleLabel() As Label
+        Return lblTitle
+    End Function
+
+    Public Function GetCancelLabel() As Label
+        Return lblCancel
+    End Function
 
     ''' <summary>
     ''' Create OK dialog
@@ -239,10 +266,10 @@ Public Class frmMoneyAllocationForSabotageDialog
         With GameState.GameVariables
             ' Each 50,000 spent adds one point before the evil factor. For example, with every
             ' other variable 0, evil 80 and 1,000,000 spent: (0 + 0 + 20) * 80 / 80 = 20.
-            x = ((.GetValue(p_ap_advisor_bodyguard_minister_int.Name, 0, 0, 0) * 1.5 _
-                    + .GetValue(p_ap_covert_operations_int.Name, 0, 0, 0) + .GetValue(p_ap_advisor_head_of_intelligence_int.Name, 0, 0, 0)) / 2.5 _
-                    + .GetValue(p_ap_sabotage_int.Name, 0, 0, 0) * 2 _
-                    + Value / 50000) * (.GetValue(p_ap_evil_int.Name, 0, 0, 0) / 80)
+            x = ((.GetValue(p_ap_advisor_bodyguard_minister_int, 0, 0, 0) * 1.5 _
+                    + .GetValue(p_ap_covert_operations_int, 0, 0, 0) + .GetValue(p_ap_advisor_head_of_intelligence_int, 0, 0, 0)) / 2.5 _
+                    + .GetValue(p_ap_sabotage_int, 0, 0, 0) * 2 _
+                    + Value / 50000) * (.GetValue(p_ap_evil_int, 0, 0, 0) / 80)
         End With
 
         ' Only the upper bound is clamped here.
@@ -268,7 +295,7 @@ Public Class frmMoneyAllocationForSabotageDialog
             Case 1
                 ' Target 1 returns a worded band instead of a number.
                 Select Case x
-                    Case Is < 20
+                    Case Is <= 20
                         Return MessageText.GetMessage(CType(219, MessageText.MessageCode))
 
                     Case 20.00001 To 40

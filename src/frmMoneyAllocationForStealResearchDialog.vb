@@ -43,11 +43,18 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
         ' and probability labels and sets the arrow visibility before the form is first drawn.
         Value = Value
         'Размещение окна в определенном месте
-        Me.Left = My.Forms.frmEarth.Left + 185
-        Me.Top = My.Forms.frmEarth.Top + 280
+        Me.Left = My.Forms.frmGame.Left + 185
+        Me.Top = My.Forms.frmGame.Top + 280
         'Позволяем окну "шевелиться"
         Me.Focus()
 
+    End Sub
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub Me_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        m_position = New Point(-e.X, -e.Y)
     End Sub
 
     'Процедура для перемещения окна по форме
@@ -72,6 +79,13 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
 
         End If
     End Sub
+
+    ''' <summary>
+    ''' The one label CreateDialog leaves alone, which the caller fills before it.
+    ''' </summary>
+    Public Function __n504bd8b5b521266b543fdad0() As Label
+        Return lblCancel
+    End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
 
@@ -220,12 +234,12 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
             tech_change_probability = ((GameState.GameVariables.map_get_double("science_change_probability_modifier", 0, 0, 0.0) _
                 + GameState.GameVariables.map_get_double("attack_research_probability_modifier", 0, 0, 0.0) _
                 + GameState.GameVariables.map_get_double("defence_research_probability_modifier", 0, 0, 0.0)) * 1.7 _
-                / Database.ExecuteDouble("planet_tech_level_map" & My.Forms.frmEarth.SelectedCountry.ID, Nothing) ^ 0.5 _
+                / Database.ExecuteDouble("planet_tech_level_map" & My.Forms.frmGame.SelectedCountry.ID, Nothing) ^ 0.5 _
                 + Value / 50000.0 _
                 + GameState.GameVariables.map_get_double("number_of_researchers_double", 0, 0, 0.0) / 2.0) _
                 * (GameState.GameVariables.map_get_double("sci_mult", 0, 0, 0.0) / 80.0) _
                 + (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.GameVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing) _
-                - (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.GameVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing))) * 5.0
+                - (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.EnemyVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing))) * 5.0
         End With
 
         ' The value is capped at 100 so the label never shows more than certainty.

@@ -8,7 +8,7 @@ Public Class frmPastDue
     Private Sub frmMissionAccomplished_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Clears the flag set in Load on every close path: button, Enter, Escape or any other
         ' close.
-        frmHud.bde = False
+        frmGame.bde = False
     End Sub
 
     Private Sub frmMissionAccomplished_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
@@ -22,7 +22,7 @@ Public Class frmPastDue
     End Sub
 
     Private Sub frmMissionAccomplished_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        frmHud.bde = True
+        frmGame.bde = True
         ' Only runs if the designer's "OK" text was cleared.
         If lblButton.Text = String.Empty Then
             lblButton.Text = MessageText.GetMessage(MessageText.MessageCode.STR_OK)
@@ -30,14 +30,21 @@ Public Class frmPastDue
 
         ' Load runs before the form is shown, so this HUD-relative position replaces CenterScreen;
         ' a HUD at (100, 50) puts the dialog at (285, 330).
-        Me.Left = frmHud.Left + 185
-        Me.Top = frmHud.Top + 280
+        Me.Left = frmGame.Left + 185
+        Me.Top = frmGame.Top + 280
         Me.Focus()
     End Sub
 
     Private ptOffset As Point
     Private xOffset, yOffset As Integer
     Private initialValue As Integer = 203
+
+    ''' <summary>
+    ''' Stores the form's corner relative to the cursor; MouseMove keeps that offset while dragging.
+    ''' </summary>
+    Private Sub frmMissionAccomplished_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        ptOffset = New Point(-e.X, -e.Y)
+    End Sub
 
     Private Sub frmMissionAccomplished_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles Me.MouseMove
         xOffset = e.X
@@ -53,6 +60,7 @@ Public Class frmPastDue
     End Sub
 
     Public Sub CreateOKDialog(ByVal message As String)
+        lblBody.Text = message
         Me.ShowDialog()
     End Sub
 

@@ -3,39 +3,169 @@ Partial Public Class frmResearch
 
 #Region "Form Variables"
 
-    Friend WithEvents _nuclearTitle2Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTechUnits2Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearMonths2Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTitle4Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTechUnits4Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearMonths4Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTitle5Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTechUnits5Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearMonths5Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTitle6Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearTechUnits6Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearMonths6Label As System.Windows.Forms.Label
-    Friend WithEvents _usaFlagSmallLabel As System.Windows.Forms.Label
-    Friend WithEvents _cccpFlagSmallLabel As System.Windows.Forms.Label
-    Friend WithEvents _nuclearWeaponsPanel As System.Windows.Forms.Panel
-    Friend WithEvents _nuclearFlagCccp5Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagUsa5Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagCccp6Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagUsa6Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagCccp4Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagUsa4Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagCccp1Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagUsa1Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagCccp2Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagUsa2Label As System.Windows.Forms.Label
-    Friend WithEvents _nuclearFlagCccp3Label As System.Windows.Forms.Label
-    Friend WithEvents _openPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _lockedPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _devicesLockPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _nuclearLockPictureBox As System.Windows.Forms.PictureBox
-    Friend WithEvents _spaceRaceLockPictureBox As System.Windows.Forms.PictureBox
+    ' A second set of names for designer fields of frmResearch.vb: each returns that field, so
+    ' every control exists once.
+    Friend ReadOnly Property _nuclearTitle2Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTitle2
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTechUnits2Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTechUnits2
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearMonths2Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearMonths2
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTitle4Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTitle4
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTechUnits4Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTechUnits4
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearMonths4Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearMonths4
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTitle5Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTitle5
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTechUnits5Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTechUnits5
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearMonths5Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearMonths5
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTitle6Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTitle6
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearTechUnits6Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearTechUnits6
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearMonths6Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearMonths6
+        End Get
+    End Property
+    Friend ReadOnly Property _usaFlagSmallLabel As System.Windows.Forms.Label
+        Get
+            Return lblUSAFlagSmall
+        End Get
+    End Property
+    Friend ReadOnly Property _cccpFlagSmallLabel As System.Windows.Forms.Label
+        Get
+            Return lblCCCPFlagSmall
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearWeaponsPanel As System.Windows.Forms.Panel
+        Get
+            Return pnlNuclearWeapons
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp5Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP5
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagUsa5Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagUSA5
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp6Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP6
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagUsa6Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagUSA6
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp4Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP4
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagUsa4Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagUSA4
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp1Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP1
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagUsa1Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagUSA1
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp2Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP2
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagUsa2Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagUSA2
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearFlagCccp3Label As System.Windows.Forms.Label
+        Get
+            Return lblNuclearFlagCCCP3
+        End Get
+    End Property
+    Friend ReadOnly Property _openPictureBox As System.Windows.Forms.PictureBox
+        Get
+            Return picOpen
+        End Get
+    End Property
+    Friend ReadOnly Property _lockedPictureBox As System.Windows.Forms.PictureBox
+        Get
+            Return picLocked
+        End Get
+    End Property
+    Friend ReadOnly Property _devicesLockPictureBox As System.Windows.Forms.PictureBox
+        Get
+            Return picDevicesLock
+        End Get
+    End Property
+    Friend ReadOnly Property _nuclearLockPictureBox As System.Windows.Forms.PictureBox
+        Get
+            Return picNuclearLock
+        End Get
+    End Property
+    Friend ReadOnly Property _spaceRaceLockPictureBox As System.Windows.Forms.PictureBox
+        Get
+            Return picSpaceRaceLock
+        End Get
+    End Property
 
-    Private WithEvents _researchItems As List(Of LabelItem)
+    Private ReadOnly Property _researchItems As List(Of LabelItem)
+        Get
+            Return lblResearchItems
+        End Get
+    End Property
 
 #End Region
 
@@ -46,7 +176,7 @@ Partial Public Class frmResearch
     ''' </summary>
     Private Sub OnFormClosingSaveState(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        My.Forms.frmMain.fShouldProcessMouseEnterInButtons = False
+        My.Forms.frmGame.fShouldProcessMouseEnterInButtons = False
 
         ' The closing sound file depends on the current music theme. The theme number is joined
         ' directly to the name suffix before the path is combined with the application path.
@@ -130,36 +260,36 @@ Partial Public Class frmResearch
 
         AppHelpers.CopyFormSettings(Me)
 
-        Me._devicesTabLabel.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchDevices)
-        Me._nuclearTabLabel.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchNuclear)
-        Me._spaceRaceTabLabel.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchSpaceRace)
-        Me._backLabel.Text = MessageText.GetMessage(MessageText.MessageCode.Back)
-        Me._techUnitsLabel.Text = MessageText.GetMessage(MessageText.MessageCode.TechUnits)
+        Me.lblDevices.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchDevices)
+        Me.lblNuclearWeapons.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchNuclear)
+        Me.lblSpaceRace.Text = MessageText.GetMessage(MessageText.MessageCode.ResearchSpaceRace)
+        Me.lblClose.Text = MessageText.GetMessage(MessageText.MessageCode.Back)
+        Me.lblTechnologyAllocated.Text = MessageText.GetMessage(MessageText.MessageCode.TechUnits)
 
         dsActionMap = Database.QueryDataSet(StringTable.GetString(-820952853), Nothing)
 
         ' Rows 0 to 3 of the first column feed the four summary labels. String.Empty is the
         ' fallback for each read, so a missing row leaves its label blank.
-        Me._summary1Label.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 0, 0, String.Empty)
-        Me._summary2Label.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 1, 0, String.Empty)
-        Me._summary3Label.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 2, 0, String.Empty)
-        Me._summary4Label.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 3, 0, String.Empty)
+        Me.lblRSurveillance.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 0, 0, String.Empty)
+        Me.lblRWeapons.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 1, 0, String.Empty)
+        Me.lblRAssassination.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 2, 0, String.Empty)
+        Me.lblRInterrogation.Text = DataSetValues.GetStringOrDefault(dsActionMap, StringTable.GetString(-820952782), 3, 0, String.Empty)
 
         ' All three category panels sit at the same point, 66 pixels from the top, so they overlap
         ' in one area below the tabs.
-        With _devicesPanel
+        With pnlDevices
             .Parent = Me
             .Left = 0
             .Top = 66
         End With
 
-        With _nuclearWeaponsPanel
+        With pnlNuclearWeapons
             .Parent = Me
             .Left = 0
             .Top = 66
         End With
 
-        With _spaceRacePanel
+        With pnlSpaceRace
             .Parent = Me
             .Left = 0
             .Top = 66
@@ -214,10 +344,10 @@ Partial Public Class frmResearch
 
         On Error GoTo ErrorHandler
 
-        Me._backgroundPanel.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952711)}))
-        Me._devicesPanel.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952732)}))
-        Me._nuclearWeaponsPanel.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952681)}))
-        Me._spaceRacePanel.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952702)}))
+        Me.pnlPanels.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952711)}))
+        Me.pnlDevices.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952732)}))
+        Me.pnlNuclearWeapons.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952681)}))
+        Me.pnlSpaceRace.BackgroundImage = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.AppPath, StringTable.GetString(-820952702)}))
 
         Exit Sub
 
@@ -232,7 +362,7 @@ ErrorHandler:
     ''' Tracks are stopped before Close because Close raises FormClosing, which starts the closing
     ''' sound.
     ''' </summary>
-    Private Sub OnCloseButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnCloseButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblClose.Click
 
         AppHelpers.StartPlayback()
 
@@ -247,32 +377,32 @@ ErrorHandler:
     End Sub
 
     ''' <summary>
-    ''' Each progress value is a fraction for the current turn, read from row "turn minus 1", so
-    ''' turn 1 reads row 0. The marker moves up to 220 pixels right of its row offset. For example,
-    ''' 0.25 gives 55 pixels and a label showing 25.
+    ''' Each progress value is a fraction read from the player's row, the player number that
+    ''' OnLabelMouseUp writes under. The marker moves up to 220 pixels right of its row offset.
+    ''' For example, 0.25 gives 55 pixels and a label showing 25.
     ''' </summary>
     Private Sub PositionProgressLabels()
 
-        Dim dsProgress As GameEntity = Database.QueryDataSet(StringTable.GetString(-820931986), Nothing)
+        Dim dsProgress As RecordSet = Database.QueryDataSet(StringTable.GetString(-820931986), Nothing)
 
         ' Markers 1 and 2 add _topRowY, markers 3 and 4 add _lowerRowY, and markers 5 and 6 add
         ' _devicesRowY. Each value is read twice, once for the marker and once for the text.
-        Me._progressMarker1.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931962), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _topRowY)
-        Me._progressPercent1Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931962), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
-        Me._progressMarker2.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931852), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _topRowY)
-        Me._progressPercent2Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931852), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
-        Me._progressMarker3.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931914), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _lowerRowY)
-        Me._progressPercent3Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931914), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
-        Me._progressMarker4.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931867), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _lowerRowY)
-        Me._progressPercent4Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931867), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
-        Me._progressMarker5.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931936), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _devicesRowY)
-        Me._progressPercent5Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931936), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
-        Me._progressMarker6.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931824), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 220 + _devicesRowY)
-        Me._progressPercent6Label.Text = (dsProgress.GetDouble(StringTable.GetString(-820931824), GameState.Session.GetCurrentTurn() - 1, 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceTechnologySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931962), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _topRowY)
+        Me.lblSpaceRaceTechnologyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931962), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceMoneySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931852), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _topRowY)
+        Me.lblSpaceRaceMoneyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931852), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblNuclearWeaponsTechnologySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931914), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _lowerRowY)
+        Me.lblNuclearWeaponsTechnologyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931914), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblNuclearWeaponsMoneySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931867), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _lowerRowY)
+        Me.lblNuclearWeaponsMoneyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931867), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblDevicesTechnologySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931936), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _devicesRowY)
+        Me.lblDevicesTechnologyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931936), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
+        Me.lblDevicesMoneySlider.Left = CInt(dsProgress.GetDouble(StringTable.GetString(-820931824), GameState.Session.GetPlayerNumber(), 0, 0) * 220 + _devicesRowY)
+        Me.lblDevicesMoneyValue.Text = (dsProgress.GetDouble(StringTable.GetString(-820931824), GameState.Session.GetPlayerNumber(), 0, 0) * 100).ToString(StringTable.GetString(-820906988)) & StringTable.GetString(-820938948)
 
         ' These are the same side-specific queries that SetFirstSectionTexts and
         ' SetSecondSectionTexts use.
-        Dim dsRecords As GameEntity
+        Dim dsRecords As RecordSet
 
         If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Cccp Then
             dsRecords = Database.QueryDataSet(StringTable.GetString(-820952659), Nothing)
@@ -302,9 +432,9 @@ ErrorHandler:
     ''' </summary>
     Private Sub SetFirstSectionTexts()
 
-        Dim dsStatus As GameEntity = Database.QueryDataSet(StringTable.GetString(-820952437), Nothing)
+        Dim dsStatus As RecordSet = Database.QueryDataSet(StringTable.GetString(-820952437), Nothing)
 
-        Dim dsRecords As GameEntity
+        Dim dsRecords As RecordSet
 
         If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Cccp Then
             dsRecords = Database.QueryDataSet(StringTable.GetString(-820952659), Nothing)
@@ -312,19 +442,19 @@ ErrorHandler:
             dsRecords = Database.QueryDataSet(StringTable.GetString(-820952579), Nothing)
         End If
 
-        Me._deviceTitle1Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName1)
-        Me._deviceTitle2Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName2)
-        Me._deviceTitle3Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName3)
-        Me._deviceTitle4Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName4)
-        Me._deviceTitle5Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName5)
-        Me._deviceTitle6Label.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName6)
+        Me.lblSpaceRaceTitle1.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName1)
+        Me.lblSpaceRaceTitle2.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName2)
+        Me.lblSpaceRaceTitle3.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName3)
+        Me.lblSpaceRaceTitle4.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName4)
+        Me.lblSpaceRaceTitle5.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName5)
+        Me.lblSpaceRaceTitle6.Text = MessageText.GetMessage(MessageText.MessageCode.DeviceName6)
 
-        Me._deviceTechUnits1Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 0, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._deviceTechUnits2Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 1, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._deviceTechUnits3Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 2, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._deviceTechUnits4Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 3, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._deviceTechUnits5Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 4, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._deviceTechUnits6Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 5, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits1.Text = dsRecords.GetText(StringTable.GetString(-820936272), 0, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits2.Text = dsRecords.GetText(StringTable.GetString(-820936272), 1, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits3.Text = dsRecords.GetText(StringTable.GetString(-820936272), 2, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits4.Text = dsRecords.GetText(StringTable.GetString(-820936272), 3, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits5.Text = dsRecords.GetText(StringTable.GetString(-820936272), 4, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblSpaceRaceTechUnits6.Text = dsRecords.GetText(StringTable.GetString(-820936272), 5, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
 
         Dim intIndex As Integer
 
@@ -351,10 +481,10 @@ ErrorHandler:
                 ' Each device has one flag label. The Soviet flag wins when both columns are set,
                 ' and the label is hidden when neither is set.
                 If dsStatus.GetInteger(StringTable.GetString(-820952279), intIndex, 0, 0) <> 0 Then
-                    GetSecondaryLabel(intIndex).Image = Me._cccpFlagLabel.Image
+                    GetSecondaryLabel(intIndex).Image = Me.lblCCCPFlag.Image
                     GetSecondaryLabel(intIndex).Visible = True
                 ElseIf dsStatus.GetInteger(StringTable.GetString(-820952232), intIndex, 0, 0) <> 0 Then
-                    GetSecondaryLabel(intIndex).Image = Me._usaFlagLabel.Image
+                    GetSecondaryLabel(intIndex).Image = Me.lblUSAFlag.Image
                     GetSecondaryLabel(intIndex).Visible = True
                 Else
                     GetSecondaryLabel(intIndex).Image = Nothing
@@ -365,12 +495,12 @@ ErrorHandler:
         End With
 
         ' The chance text uses the same suffix as the progress percentages.
-        Me._deviceChance1Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 0, 0, String.Empty) & StringTable.GetString(-820938948)
-        Me._deviceChance2Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 1, 0, String.Empty) & StringTable.GetString(-820938948)
-        Me._deviceChance3Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 2, 0, String.Empty) & StringTable.GetString(-820938948)
-        Me._deviceChance4Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 3, 0, String.Empty) & StringTable.GetString(-820938948)
-        Me._deviceChance5Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 4, 0, String.Empty) & StringTable.GetString(-820938948)
-        Me._deviceChance6Label.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 5, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd1.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 0, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd2.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 1, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd3.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 2, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd4.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 3, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd5.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 4, 0, String.Empty) & StringTable.GetString(-820938948)
+        Me.lblSpaceRaceAdd6.Text = StringTable.GetString(-820952242) & dsRecords.GetText(StringTable.GetString(-820952250), 5, 0, String.Empty) & StringTable.GetString(-820938948)
 
     End Sub
 
@@ -379,9 +509,9 @@ ErrorHandler:
     ''' </summary>
     Private Sub SetSecondSectionTexts()
 
-        Dim dsStatus As GameEntity = Database.QueryDataSet(StringTable.GetString(-820952200), Nothing)
+        Dim dsStatus As RecordSet = Database.QueryDataSet(StringTable.GetString(-820952200), Nothing)
 
-        Dim dsRecords As GameEntity
+        Dim dsRecords As RecordSet
 
         If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Cccp Then
             dsRecords = Database.QueryDataSet(StringTable.GetString(-820952564), Nothing)
@@ -391,19 +521,19 @@ ErrorHandler:
 
         ' Nuclear titles come from database queries, not from the message table used for device
         ' names.
-        Me._nuclearTitle1Label.Text = Database.ExecuteString(StringTable.GetString(-820952088), Nothing)
-        Me._nuclearTitle2Label.Text = Database.ExecuteString(StringTable.GetString(-820954054), Nothing)
-        Me._nuclearTitle3Label.Text = Database.ExecuteString(StringTable.GetString(-820954044), Nothing)
-        Me._nuclearTitle4Label.Text = Database.ExecuteString(StringTable.GetString(-820953962), Nothing)
-        Me._nuclearTitle5Label.Text = Database.ExecuteString(StringTable.GetString(-820953952), Nothing)
-        Me._nuclearTitle6Label.Text = Database.ExecuteString(StringTable.GetString(-820953870), Nothing)
+        Me.lblNuclearTitle1.Text = Database.ExecuteString(StringTable.GetString(-820952088), Nothing)
+        Me.lblNuclearTitle2.Text = Database.ExecuteString(StringTable.GetString(-820954054), Nothing)
+        Me.lblNuclearTitle3.Text = Database.ExecuteString(StringTable.GetString(-820954044), Nothing)
+        Me.lblNuclearTitle4.Text = Database.ExecuteString(StringTable.GetString(-820953962), Nothing)
+        Me.lblNuclearTitle5.Text = Database.ExecuteString(StringTable.GetString(-820953952), Nothing)
+        Me.lblNuclearTitle6.Text = Database.ExecuteString(StringTable.GetString(-820953870), Nothing)
 
-        Me._nuclearTechUnits1Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 1, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._nuclearTechUnits2Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 2, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._nuclearTechUnits3Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 3, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._nuclearTechUnits4Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 4, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._nuclearTechUnits5Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 5, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
-        Me._nuclearTechUnits6Label.Text = dsRecords.GetText(StringTable.GetString(-820936272), 6, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits1.Text = dsRecords.GetText(StringTable.GetString(-820936272), 1, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits2.Text = dsRecords.GetText(StringTable.GetString(-820936272), 2, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits3.Text = dsRecords.GetText(StringTable.GetString(-820936272), 3, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits4.Text = dsRecords.GetText(StringTable.GetString(-820936272), 4, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits5.Text = dsRecords.GetText(StringTable.GetString(-820936272), 5, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
+        Me.lblNuclearTechUnits6.Text = dsRecords.GetText(StringTable.GetString(-820936272), 6, 0, String.Empty) & StringTable.GetString(-820903988) & MessageText.GetMessage(MessageText.MessageCode.TechUnits) & StringTable.GetString(-820946183)
 
         Dim intIndex As Integer
 
@@ -429,12 +559,12 @@ ErrorHandler:
                 ' once. Together the four checks leave each flag visible exactly when its column
                 ' is nonzero.
                 If dsStatus.GetInteger(StringTable.GetString(-820952279), intIndex, 0, 0) <> 0 Then
-                    GetQuinaryLabel(intIndex).Image = Me._cccpFlagSmallLabel.Image
+                    GetQuinaryLabel(intIndex).Image = Me.lblCCCPFlagSmall.Image
                     GetQuinaryLabel(intIndex).Visible = True
                 End If
 
                 If dsStatus.GetInteger(StringTable.GetString(-820952232), intIndex, 0, 0) <> 0 Then
-                    GetQuaternaryLabel(intIndex).Image = Me._usaFlagSmallLabel.Image
+                    GetQuaternaryLabel(intIndex).Image = Me.lblUSAFlagSmall.Image
                     GetQuaternaryLabel(intIndex).Visible = True
                 End If
 

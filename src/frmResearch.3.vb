@@ -163,17 +163,17 @@ Partial Public Class frmResearch
     Private Function GetSecondaryLabel(ByVal N As Integer) As Label
         Select Case N
             Case 0
-                Return GetValueLabel1()
+                Return GetCardImage1()
             Case 1
-                Return GetValueLabel2()
+                Return GetCardImage2()
             Case 2
-                Return GetValueLabel3()
+                Return GetCardImage3()
             Case 3
-                Return GetValueLabel4()
+                Return GetCardImage4()
             Case 4
-                Return GetValueLabel5()
+                Return GetCardImage5()
             Case 5
-                Return GetValueLabel6()
+                Return GetCardImage6()
             Case Else
                 Return Nothing
         End Select
@@ -276,7 +276,7 @@ Partial Public Class frmResearch
 
 
 
-    Private Sub OnCategoryOneClick(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub OnCategoryOneClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles lblRSurveillance.Click
         AppHelpers.StartPlayback()
         ' All four category handlers set the shared category before loading, and only the chosen
         ' heading turns red.
@@ -289,7 +289,7 @@ Partial Public Class frmResearch
         Refresh()
     End Sub
 
-    Private Sub OnCategoryTwoClick(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub OnCategoryTwoClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles lblRWeapons.Click
         AppHelpers.StartPlayback()
         GameState.CurrentCategory = GameState.Category.Government
         GetCategoryOneLabel().ForeColor = Color.Black
@@ -300,7 +300,7 @@ Partial Public Class frmResearch
         Refresh()
     End Sub
 
-    Private Sub OnCategoryThreeClick(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub OnCategoryThreeClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles lblRAssassination.Click
         AppHelpers.StartPlayback()
         GameState.CurrentCategory = GameState.Category.Religion
         GetCategoryOneLabel().ForeColor = Color.Black
@@ -311,7 +311,7 @@ Partial Public Class frmResearch
         Refresh()
     End Sub
 
-    Private Sub OnCategoryFourClick(ByVal sender As System.Object, ByVal e As EventArgs)
+    Private Sub OnCategoryFourClick(ByVal sender As System.Object, ByVal e As EventArgs) Handles lblRInterrogation.Click
         AppHelpers.StartPlayback()
         GameState.CurrentCategory = GameState.Category.Culture
         GetCategoryOneLabel().ForeColor = Color.Black
@@ -322,7 +322,7 @@ Partial Public Class frmResearch
         Refresh()
     End Sub
 
-    Public Sub lblSpaceRace_Click(sender As Object, e As EventArgs)
+    Public Sub lblSpaceRace_Click(sender As Object, e As EventArgs) Handles lblSpaceRace.Click
         AppHelpers.StartPlayback()
         GetSpaceRaceLabel().ForeColor = Color.Red
         GetNuclearWeaponsLabel().ForeColor = Color.Black
@@ -333,7 +333,7 @@ Partial Public Class frmResearch
         GetDevicesPanel().Visible = False
 
     End Sub
-    Public Sub lblNuclearWeapons_Click(sender As Object, e As EventArgs)
+    Public Sub lblNuclearWeapons_Click(sender As Object, e As EventArgs) Handles lblNuclearWeapons.Click
         AppHelpers.StartPlayback()
         GetSpaceRaceLabel().ForeColor = Color.Black
         GetNuclearWeaponsLabel().ForeColor = Color.Red
@@ -343,7 +343,7 @@ Partial Public Class frmResearch
         GetDevicesPanel().Visible = False
 
     End Sub
-    Public Sub lblDevices_Click(sender As Object, e As EventArgs)
+    Public Sub lblDevices_Click(sender As Object, e As EventArgs) Handles lblDevices.Click
         AppHelpers.StartPlayback()
         GetSpaceRaceLabel().ForeColor = Color.Black
         GetNuclearWeaponsLabel().ForeColor = Color.Black
@@ -354,10 +354,35 @@ Partial Public Class frmResearch
 
     End Sub
 
-    Private Sub OnSliderMouseMove(sender As Object, e As MouseEventArgs)
-        ' Names listed in this string are AllocationSlider controls, and a locked slider ignores
-        ' drags. Contains is a substring test on one string.
-        If StringTable.GetString(-820953241).Contains(CType(sender, Control).Name) Then
+    ''' <summary>
+    ''' Starts a drag on a budget handle. It records what OnSliderMouseMove and the rebalancing
+    ''' read: the handle and its percent label, the handle again as the start of the row's
+    ''' GetCurrentLabel cycle, the ends of its column's 220-pixel track, and where on the handle
+    ''' the mouse took hold.
+    ''' </summary>
+    Private Sub OnSliderMouseDown(ByVal sender As Object, ByVal e As MouseEventArgs) Handles lblSpaceRaceMoneySlider.MouseDown, lblSpaceRaceTechnologySlider.MouseDown, lblNuclearWeaponsMoneySlider.MouseDown, lblNuclearWeaponsTechnologySlider.MouseDown, lblDevicesMoneySlider.MouseDown, lblDevicesTechnologySlider.MouseDown
+        _hoverLabel = CType(sender, Label)
+        _hoverDescriptionLabel = GetLabelByName(_hoverLabel)
+        _activeLabel = _hoverLabel
+        _dragOffset = New Point(-e.X, -e.Y)
+
+        ' Space race handles run from _topRowY to _middleRowY, nuclear ones from _lowerRowY to
+        ' _nuclearRowY and device ones from _devicesRowY to _spaceRowY.
+        If _hoverLabel Is lblSpaceRaceMoneySlider OrElse _hoverLabel Is lblSpaceRaceTechnologySlider Then
+            _currentRow = _topRowY
+            _columnCount = _middleRowY
+        ElseIf _hoverLabel Is lblNuclearWeaponsMoneySlider OrElse _hoverLabel Is lblNuclearWeaponsTechnologySlider Then
+            _currentRow = _lowerRowY
+            _columnCount = _nuclearRowY
+        Else
+            _currentRow = _devicesRowY
+            _columnCount = _spaceRowY
+        End If
+    End Sub
+
+    Private Sub OnSliderMouseMove(sender As Object, e As MouseEventArgs) Handles lblSpaceRaceMoneySlider.MouseMove, lblSpaceRaceTechnologySlider.MouseMove, lblNuclearWeaponsMoneySlider.MouseMove, lblNuclearWeaponsTechnologySlider.MouseMove, lblDevicesMoneySlider.MouseMove, lblDevicesTechnologySlider.MouseMove
+        ' Only the AllocationSlider handles can be locked, and a locked slider ignores drags.
+        If TypeOf sender Is AllocationSlider Then
             If CType(sender, AllocationSlider).IsLocked() Then Exit Sub
         End If
 
@@ -385,7 +410,7 @@ Partial Public Class frmResearch
         End If
     End Sub
 
-    Private Sub OnLabelMouseUp(sender As Object, e As MouseEventArgs)
+    Private Sub OnLabelMouseUp(sender As Object, e As MouseEventArgs) Handles lblSpaceRaceMoneySlider.MouseUp, lblSpaceRaceTechnologySlider.MouseUp, lblNuclearWeaponsMoneySlider.MouseUp, lblNuclearWeaponsTechnologySlider.MouseUp, lblDevicesMoneySlider.MouseUp, lblDevicesTechnologySlider.MouseUp
         Dim dpb As Label
 
         ' Slider names are cast as AllocationSlider so the lockable branches below can read their
@@ -400,22 +425,22 @@ Partial Public Class frmResearch
         ' The three plain labels rebalance among themselves, and the three sliders among
         ' themselves.
         Select Case dpb.Name
-            Case Is = "lblWonder"
+            Case Is = GetWonderLabel().Name
 
                 RebalanceLabels(dpb, GetTechLabel(), GetStateLabel())
-            Case Is = "lblTech"
+            Case Is = GetTechLabel().Name
 
                 RebalanceLabels(dpb, GetWonderLabel(), GetStateLabel())
-            Case Is = "lblState"
+            Case Is = GetStateLabel().Name
 
                 RebalanceLabels(dpb, GetWonderLabel(), GetTechLabel())
-            Case Is = "lblWonderBackground"
+            Case Is = GetWonderBackgroundLabel().Name
 
                 RebalanceLockableLabels(CType(dpb, AllocationSlider), GetPtLabel(), GetStateBackgroundLabel())
-            Case Is = "lblPt"
+            Case Is = GetPtLabel().Name
 
                 RebalanceLockableLabels(CType(dpb, AllocationSlider), GetWonderBackgroundLabel(), GetStateBackgroundLabel())
-            Case Is = "lblStateBackground"
+            Case Is = GetStateBackgroundLabel().Name
 
                 RebalanceLockableLabels(CType(dpb, AllocationSlider), GetWonderBackgroundLabel(), GetPtLabel())
         End Select

@@ -64,35 +64,35 @@ Partial Public Class frmResearch
     ''' </summary>
     Private Function GetLabelByName(ByVal LabelName As Label) As Label
         Select Case LabelName.Name
-            Case "lblMorale" : Return lblMoraleElement
-            Case "lblEquipment" : Return lblEquipmentElement
-            Case "lblNumbers" : Return lblNumbersElement
-            Case "lblLogistics" : Return lblLogisticsElement
-            Case "lblArtillery" : Return lblArtilleryElement
-            Case "lblFortification" : Return lblFortificationElement
+            Case GetWonderLabel().Name : Return GetWonderMeasureLabel()
+            Case GetTechLabel().Name : Return GetTechMeasureLabel()
+            Case GetStateLabel().Name : Return GetStateMeasureLabel()
+            Case GetPtLabel().Name : Return GetPtMeasureLabel()
+            Case GetStateBackgroundLabel().Name : Return GetStateBackgroundMeasureLabel()
+            Case GetWonderBackgroundLabel().Name : Return GetWonderBackgroundMeasureLabel()
             Case Else
         End Select
         Return Nothing
     End Function
 
     ''' <summary>
-    ''' This returns the header whose name matches _activeLabel, or Nothing for other names. It
-    ''' throws if _activeLabel is Nothing.
+    ''' This returns the handle after _activeLabel in its row, cycling through the row's three
+    ''' handles, or Nothing for other names. It throws if _activeLabel is Nothing.
     ''' </summary>
     Private Function GetCurrentLabel() As Label
         Select Case Me._activeLabel.Name
-            Case "lblMorale" : Return lblMorale
-            Case "lblEquipment" : Return lblEquipment
-            Case "lblNumbers" : Return lblNumbers
-            Case "lblLogistics" : Return lblLogistics
-            Case "lblArtillery" : Return lblArtillery
-            Case "lblFortification" : Return lblFortification
+            Case GetWonderLabel().Name : Return GetTechLabel()
+            Case GetTechLabel().Name : Return GetStateLabel()
+            Case GetStateLabel().Name : Return GetWonderLabel()
+            Case GetPtLabel().Name : Return GetStateBackgroundLabel()
+            Case GetStateBackgroundLabel().Name : Return GetWonderBackgroundLabel()
+            Case GetWonderBackgroundLabel().Name : Return GetPtLabel()
             Case Else
         End Select
         Return Nothing
     End Function
 
-    Private Sub OnMouseDownItem(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub OnMouseDownItem(ByVal sender As Object, ByVal e As MouseEventArgs) Handles pnlDevices.MouseDown
 
         ' The first item whose top lies within _escapeKeyCode pixels above the click takes it.
         For x As Integer = 0 To GetResearchItems().Count - 1
@@ -110,7 +110,7 @@ Partial Public Class frmResearch
         Next
     End Sub
 
-    Private Sub OnPaintItems(ByVal sender As Object, ByVal e As PaintEventArgs)
+    Private Sub OnPaintItems(ByVal sender As Object, ByVal e As PaintEventArgs) Handles pnlDevices.Paint
         For Each obj As LabelItem In Me.GetResearchItems()
             Try
                 ' A drawing error shows a message, and the remaining items are still drawn.
@@ -125,40 +125,40 @@ Partial Public Class frmResearch
     ''' When the option is switched off, PictureBox5 gets PictureBox1's image; when it is switched
     ''' on, it gets PictureBox2's.
     ''' </summary>
-    Private Sub ToggleOption1(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleOption1(ByVal sender As Object, ByVal e As EventArgs) Handles picSpaceRaceLock.Click
 
         AppHelpers.StartPlayback()
-        If lblFortification.GetChecked() Then
-            lblFortification.SetChecked(False)
+        If lblSpaceRaceTechnologySlider.GetChecked() Then
+            lblSpaceRaceTechnologySlider.SetChecked(False)
             GetPictureBox5.Image = GetPictureBox1.Image
         Else
-            lblFortification.SetChecked(True)
+            lblSpaceRaceTechnologySlider.SetChecked(True)
             GetPictureBox5.Image = GetPictureBox2.Image
         End If
 
     End Sub
 
-    Private Sub ToggleOption2(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleOption2(ByVal sender As Object, ByVal e As EventArgs) Handles picNuclearLock.Click
 
         AppHelpers.StartPlayback()
-        If lblLogistics.GetChecked() Then
-            lblLogistics.SetChecked(False)
+        If lblNuclearWeaponsTechnologySlider.GetChecked() Then
+            lblNuclearWeaponsTechnologySlider.SetChecked(False)
             GetPictureBox4.Image = GetPictureBox1.Image
         Else
-            lblLogistics.SetChecked(True)
+            lblNuclearWeaponsTechnologySlider.SetChecked(True)
             GetPictureBox4.Image = GetPictureBox2.Image
         End If
 
     End Sub
 
-    Private Sub ToggleOption3(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ToggleOption3(ByVal sender As Object, ByVal e As EventArgs) Handles picDevicesLock.Click
 
         AppHelpers.StartPlayback()
-        If lblArtillery.GetChecked() Then
-            lblArtillery.SetChecked(False)
+        If lblDevicesTechnologySlider.GetChecked() Then
+            lblDevicesTechnologySlider.SetChecked(False)
             GetPictureBox3.Image = GetPictureBox1.Image
         Else
-            lblArtillery.SetChecked(True)
+            lblDevicesTechnologySlider.SetChecked(True)
             GetPictureBox3.Image = GetPictureBox2.Image
         End If
 

@@ -1372,4 +1372,882 @@ Partial Class frmResearch
         Me.ResumeLayout(False)
 
     End Sub
+
+#Region "Designer accessors"
+
+    ' InitializeComponent creates and lays out every control through these pairs; each pair
+    ' stands for one designer field of frmResearch.vb.
+
+    Private Function GetEconomyTab() As Label
+        Return lblRSurveillance
+    End Function
+    Private Sub SetEconomyTab(ByVal value As Label)
+        lblRSurveillance = value
+    End Sub
+
+    Private Function GetUnitTab() As Label
+        Return lblRWeapons
+    End Function
+    Private Sub SetUnitTab(ByVal value As Label)
+        lblRWeapons = value
+    End Sub
+
+    Private Function GetTechnologyTab() As Label
+        Return lblRAssassination
+    End Function
+    Private Sub SetTechnologyTab(ByVal value As Label)
+        lblRAssassination = value
+    End Sub
+
+    Private Function GetBuildingTab() As Label
+        Return lblRInterrogation
+    End Function
+    Private Sub SetBuildingTab(ByVal value As Label)
+        lblRInterrogation = value
+    End Sub
+
+    Private Function GetDetailPanel() As Panel
+        Return pnlDevices
+    End Function
+    Private Sub SetDetailPanel(ByVal value As Panel)
+        pnlDevices = value
+    End Sub
+
+    Private Function GetPictureBox2() As PictureBox
+        Return picLocked
+    End Function
+    Private Sub SetPictureBox2(ByVal value As PictureBox)
+        picLocked = value
+    End Sub
+
+    Private Function GetPictureBox1() As PictureBox
+        Return picOpen
+    End Function
+    Private Sub SetPictureBox1(ByVal value As PictureBox)
+        picOpen = value
+    End Sub
+
+    Private Function GetDetailLabel1() As Label
+        Return lblMonthsToDeliver
+    End Function
+    Private Sub SetDetailLabel1(ByVal value As Label)
+        lblMonthsToDeliver = value
+    End Sub
+
+    Private Function GetDetailLabel2() As Label
+        Return lblTechUnits
+    End Function
+    Private Sub SetDetailLabel2(ByVal value As Label)
+        lblTechUnits = value
+    End Sub
+
+    Private Function GetDetailPictureBox() As PictureBox
+        Return picItem
+    End Function
+    Private Sub SetDetailPictureBox(ByVal value As PictureBox)
+        picItem = value
+    End Sub
+
+    Private Function GetDetailTitleLabel() As Label
+        Return lblResearching
+    End Function
+    Private Sub SetDetailTitleLabel(ByVal value As Label)
+        lblResearching = value
+    End Sub
+
+    Private Function GetDetailSubtitleLabel() As Label
+        Return lblSelectedItemName
+    End Function
+    Private Sub SetDetailSubtitleLabel(ByVal value As Label)
+        lblSelectedItemName = value
+    End Sub
+
+    Private Function GetDetailTextLabel() As Label
+        Return lblDescription
+    End Function
+    Private Sub SetDetailTextLabel(ByVal value As Label)
+        lblDescription = value
+    End Sub
+
+    Private Function GetTopPanel() As Panel
+        Return pnlPanels
+    End Function
+    Private Sub SetTopPanel(ByVal value As Panel)
+        pnlPanels = value
+    End Sub
+
+    Private Function GetPictureBox3() As PictureBox
+        Return picDevicesLock
+    End Function
+    Private Sub SetPictureBox3(ByVal value As PictureBox)
+        picDevicesLock = value
+    End Sub
+
+    Private Function GetPictureBox4() As PictureBox
+        Return picNuclearLock
+    End Function
+    Private Sub SetPictureBox4(ByVal value As PictureBox)
+        picNuclearLock = value
+    End Sub
+
+    Private Function GetPictureBox5() As PictureBox
+        Return picSpaceRaceLock
+    End Function
+    Private Sub SetPictureBox5(ByVal value As PictureBox)
+        picSpaceRaceLock = value
+    End Sub
+
+    Private Function GetSlider1() As AllocationSlider
+        Return lblDevicesTechnologySlider
+    End Function
+    Private Sub SetSlider1(ByVal value As AllocationSlider)
+        lblDevicesTechnologySlider = value
+    End Sub
+
+    Private Function GetIconLabel1() As Label
+        Return lblDevicesMoneySlider
+    End Function
+    Private Sub SetIconLabel1(ByVal value As Label)
+        lblDevicesMoneySlider = value
+    End Sub
+
+    Private Function GetSlider2() As AllocationSlider
+        Return lblNuclearWeaponsTechnologySlider
+    End Function
+    Private Sub SetSlider2(ByVal value As AllocationSlider)
+        lblNuclearWeaponsTechnologySlider = value
+    End Sub
+
+    Private Function GetIconLabel2() As Label
+        Return lblNuclearWeaponsMoneySlider
+    End Function
+    Private Sub SetIconLabel2(ByVal value As Label)
+        lblNuclearWeaponsMoneySlider = value
+    End Sub
+
+    Private Function GetValueLabel1() As Label
+        Return lblDevicesTechnologyValue
+    End Function
+    Private Sub SetValueLabel1(ByVal value As Label)
+        lblDevicesTechnologyValue = value
+    End Sub
+
+    Private Function GetValueLabel2() As Label
+        Return lblDevicesMoneyValue
+    End Function
+    Private Sub SetValueLabel2(ByVal value As Label)
+        lblDevicesMoneyValue = value
+    End Sub
+
+    Private Function GetValueLabel3() As Label
+        Return lblNuclearWeaponsTechnologyValue
+    End Function
+    Private Sub SetValueLabel3(ByVal value As Label)
+        lblNuclearWeaponsTechnologyValue = value
+    End Sub
+
+    Private Function GetValueLabel4() As Label
+        Return lblNuclearWeaponsMoneyValue
+    End Function
+    Private Sub SetValueLabel4(ByVal value As Label)
+        lblNuclearWeaponsMoneyValue = value
+    End Sub
+
+    Private Function GetTotalLabel1() As Label
+        Return lblTechnologyAllocated
+    End Function
+    Private Sub SetTotalLabel1(ByVal value As Label)
+        lblTechnologyAllocated = value
+    End Sub
+
+    Private Function GetTotalLabel2() As Label
+        Return lblMoneyAllocated
+    End Function
+    Private Sub SetTotalLabel2(ByVal value As Label)
+        lblMoneyAllocated = value
+    End Sub
+
+    Private Function GetValueLabel5() As Label
+        Return lblSpaceRaceTechnologyValue
+    End Function
+    Private Sub SetValueLabel5(ByVal value As Label)
+        lblSpaceRaceTechnologyValue = value
+    End Sub
+
+    Private Function GetValueLabel6() As Label
+        Return lblSpaceRaceMoneyValue
+    End Function
+    Private Sub SetValueLabel6(ByVal value As Label)
+        lblSpaceRaceMoneyValue = value
+    End Sub
+
+    Private Function GetCloseLabel() As Label
+        Return lblClose
+    End Function
+    Private Sub SetCloseLabel(ByVal value As Label)
+        lblClose = value
+    End Sub
+
+    Private Function GetSlider3() As AllocationSlider
+        Return lblSpaceRaceTechnologySlider
+    End Function
+    Private Sub SetSlider3(ByVal value As AllocationSlider)
+        lblSpaceRaceTechnologySlider = value
+    End Sub
+
+    Private Function GetIconLabel3() As Label
+        Return lblSpaceRaceMoneySlider
+    End Function
+    Private Sub SetIconLabel3(ByVal value As Label)
+        lblSpaceRaceMoneySlider = value
+    End Sub
+
+    Private Function GetHeaderTab1() As Label
+        Return lblSpaceRace
+    End Function
+    Private Sub SetHeaderTab1(ByVal value As Label)
+        lblSpaceRace = value
+    End Sub
+
+    Private Function GetHeaderTab2() As Label
+        Return lblNuclearWeapons
+    End Function
+    Private Sub SetHeaderTab2(ByVal value As Label)
+        lblNuclearWeapons = value
+    End Sub
+
+    Private Function GetHeaderTab3() As Label
+        Return lblDevices
+    End Function
+    Private Sub SetHeaderTab3(ByVal value As Label)
+        lblDevices = value
+    End Sub
+
+    Private Function GetCardPanel() As Panel
+        Return pnlSpaceRace
+    End Function
+    Private Sub SetCardPanel(ByVal value As Panel)
+        pnlSpaceRace = value
+    End Sub
+
+    Private Function GetMarkerImage1() As Label
+        Return lblUSAFlag
+    End Function
+    Private Sub SetMarkerImage1(ByVal value As Label)
+        lblUSAFlag = value
+    End Sub
+
+    Private Function GetMarkerImage2() As Label
+        Return lblCCCPFlag
+    End Function
+    Private Sub SetMarkerImage2(ByVal value As Label)
+        lblCCCPFlag = value
+    End Sub
+
+    Private Function GetCardImage1() As Label
+        Return lblSpaceRaceFlag1
+    End Function
+    Private Sub SetCardImage1(ByVal value As Label)
+        lblSpaceRaceFlag1 = value
+    End Sub
+
+    Private Function GetCard1Line4() As Label
+        Return lblSpaceRaceAdd1
+    End Function
+    Private Sub SetCard1Line4(ByVal value As Label)
+        lblSpaceRaceAdd1 = value
+    End Sub
+
+    Private Function GetCard1Line3() As Label
+        Return lblSpaceRaceMonths1
+    End Function
+    Private Sub SetCard1Line3(ByVal value As Label)
+        lblSpaceRaceMonths1 = value
+    End Sub
+
+    Private Function GetCard1Line2() As Label
+        Return lblSpaceRaceTechUnits1
+    End Function
+    Private Sub SetCard1Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits1 = value
+    End Sub
+
+    Private Function GetCard1Line1() As Label
+        Return lblSpaceRaceTitle1
+    End Function
+    Private Sub SetCard1Line1(ByVal value As Label)
+        lblSpaceRaceTitle1 = value
+    End Sub
+
+    Private Function GetCardImage2() As Label
+        Return lblSpaceRaceFlag2
+    End Function
+    Private Sub SetCardImage2(ByVal value As Label)
+        lblSpaceRaceFlag2 = value
+    End Sub
+
+    Private Function GetCard2Line4() As Label
+        Return lblSpaceRaceAdd2
+    End Function
+    Private Sub SetCard2Line4(ByVal value As Label)
+        lblSpaceRaceAdd2 = value
+    End Sub
+
+    Private Function GetCard2Line3() As Label
+        Return lblSpaceRaceMonths2
+    End Function
+    Private Sub SetCard2Line3(ByVal value As Label)
+        lblSpaceRaceMonths2 = value
+    End Sub
+
+    Private Function GetCard2Line2() As Label
+        Return lblSpaceRaceTechUnits2
+    End Function
+    Private Sub SetCard2Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits2 = value
+    End Sub
+
+    Private Function GetCard2Line1() As Label
+        Return lblSpaceRaceTitle2
+    End Function
+    Private Sub SetCard2Line1(ByVal value As Label)
+        lblSpaceRaceTitle2 = value
+    End Sub
+
+    Private Function GetCardImage3() As Label
+        Return lblSpaceRaceFlag3
+    End Function
+    Private Sub SetCardImage3(ByVal value As Label)
+        lblSpaceRaceFlag3 = value
+    End Sub
+
+    Private Function GetCard3Line4() As Label
+        Return lblSpaceRaceAdd3
+    End Function
+    Private Sub SetCard3Line4(ByVal value As Label)
+        lblSpaceRaceAdd3 = value
+    End Sub
+
+    Private Function GetCard3Line3() As Label
+        Return lblSpaceRaceMonths3
+    End Function
+    Private Sub SetCard3Line3(ByVal value As Label)
+        lblSpaceRaceMonths3 = value
+    End Sub
+
+    Private Function GetCard3Line2() As Label
+        Return lblSpaceRaceTechUnits3
+    End Function
+    Private Sub SetCard3Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits3 = value
+    End Sub
+
+    Private Function GetCard3Line1() As Label
+        Return lblSpaceRaceTitle3
+    End Function
+    Private Sub SetCard3Line1(ByVal value As Label)
+        lblSpaceRaceTitle3 = value
+    End Sub
+
+    Private Function GetCardImage4() As Label
+        Return lblSpaceRaceFlag4
+    End Function
+    Private Sub SetCardImage4(ByVal value As Label)
+        lblSpaceRaceFlag4 = value
+    End Sub
+
+    Private Function GetCard4Line4() As Label
+        Return lblSpaceRaceAdd4
+    End Function
+    Private Sub SetCard4Line4(ByVal value As Label)
+        lblSpaceRaceAdd4 = value
+    End Sub
+
+    Private Function GetCard4Line3() As Label
+        Return lblSpaceRaceMonths4
+    End Function
+    Private Sub SetCard4Line3(ByVal value As Label)
+        lblSpaceRaceMonths4 = value
+    End Sub
+
+    Private Function GetCard4Line2() As Label
+        Return lblSpaceRaceTechUnits4
+    End Function
+    Private Sub SetCard4Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits4 = value
+    End Sub
+
+    Private Function GetCard4Line1() As Label
+        Return lblSpaceRaceTitle4
+    End Function
+    Private Sub SetCard4Line1(ByVal value As Label)
+        lblSpaceRaceTitle4 = value
+    End Sub
+
+    Private Function GetCardImage5() As Label
+        Return lblSpaceRaceFlag5
+    End Function
+    Private Sub SetCardImage5(ByVal value As Label)
+        lblSpaceRaceFlag5 = value
+    End Sub
+
+    Private Function GetCard5Line4() As Label
+        Return lblSpaceRaceAdd5
+    End Function
+    Private Sub SetCard5Line4(ByVal value As Label)
+        lblSpaceRaceAdd5 = value
+    End Sub
+
+    Private Function GetCard5Line3() As Label
+        Return lblSpaceRaceMonths5
+    End Function
+    Private Sub SetCard5Line3(ByVal value As Label)
+        lblSpaceRaceMonths5 = value
+    End Sub
+
+    Private Function GetCard5Line2() As Label
+        Return lblSpaceRaceTechUnits5
+    End Function
+    Private Sub SetCard5Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits5 = value
+    End Sub
+
+    Private Function GetCard5Line1() As Label
+        Return lblSpaceRaceTitle5
+    End Function
+    Private Sub SetCard5Line1(ByVal value As Label)
+        lblSpaceRaceTitle5 = value
+    End Sub
+
+    Private Function GetCardImage6() As Label
+        Return lblSpaceRaceFlag6
+    End Function
+    Private Sub SetCardImage6(ByVal value As Label)
+        lblSpaceRaceFlag6 = value
+    End Sub
+
+    Private Function GetCard6Line4() As Label
+        Return lblSpaceRaceAdd6
+    End Function
+    Private Sub SetCard6Line4(ByVal value As Label)
+        lblSpaceRaceAdd6 = value
+    End Sub
+
+    Private Function GetCard6Line3() As Label
+        Return lblSpaceRaceMonths6
+    End Function
+    Private Sub SetCard6Line3(ByVal value As Label)
+        lblSpaceRaceMonths6 = value
+    End Sub
+
+    Private Function GetCard6Line2() As Label
+        Return lblSpaceRaceTechUnits6
+    End Function
+    Private Sub SetCard6Line2(ByVal value As Label)
+        lblSpaceRaceTechUnits6 = value
+    End Sub
+
+    Private Function GetCard6Line1() As Label
+        Return lblSpaceRaceTitle6
+    End Function
+    Private Sub SetCard6Line1(ByVal value As Label)
+        lblSpaceRaceTitle6 = value
+    End Sub
+
+    Private Function GetInfoLabel1() As Label
+        Return lblNuclearTitle1
+    End Function
+    Private Sub SetInfoLabel1(ByVal value As Label)
+        lblNuclearTitle1 = value
+    End Sub
+
+    Private Function GetInfoLabel2() As Label
+        Return lblNuclearTechUnits1
+    End Function
+    Private Sub SetInfoLabel2(ByVal value As Label)
+        lblNuclearTechUnits1 = value
+    End Sub
+
+    Private Function GetInfoLabel3() As Label
+        Return lblNuclearMonths1
+    End Function
+    Private Sub SetInfoLabel3(ByVal value As Label)
+        lblNuclearMonths1 = value
+    End Sub
+
+    Private Function GetInfoLabel4() As Label
+        Return lblNuclearTitle3
+    End Function
+    Private Sub SetInfoLabel4(ByVal value As Label)
+        lblNuclearTitle3 = value
+    End Sub
+
+    Private Function GetInfoLabel5() As Label
+        Return lblNuclearTechUnits3
+    End Function
+    Private Sub SetInfoLabel5(ByVal value As Label)
+        lblNuclearTechUnits3 = value
+    End Sub
+
+    Private Function GetInfoLabel6() As Label
+        Return lblNuclearMonths3
+    End Function
+    Private Sub SetInfoLabel6(ByVal value As Label)
+        lblNuclearMonths3 = value
+    End Sub
+
+    Private Function GetInfoImageLabel() As Label
+        Return lblNuclearFlagUSA3
+    End Function
+    Private Sub SetInfoImageLabel(ByVal value As Label)
+        lblNuclearFlagUSA3 = value
+    End Sub
+
+    Private Function GetHeaderLabel1() As Label
+        Return lblNuclearTitle2
+    End Function
+    Private Sub SetHeaderLabel1(ByVal value As Label)
+        lblNuclearTitle2 = value
+    End Sub
+
+    Private Function GetHeaderLabel2() As Label
+        Return lblNuclearTechUnits2
+    End Function
+    Private Sub SetHeaderLabel2(ByVal value As Label)
+        lblNuclearTechUnits2 = value
+    End Sub
+
+    Private Function GetHeaderLabel3() As Label
+        Return lblNuclearMonths2
+    End Function
+    Private Sub SetHeaderLabel3(ByVal value As Label)
+        lblNuclearMonths2 = value
+    End Sub
+
+    Private Function GetRowLabel1() As Label
+        Return lblNuclearTitle4
+    End Function
+    Private Sub SetRowLabel1(ByVal value As Label)
+        lblNuclearTitle4 = value
+    End Sub
+
+    Private Function GetRowLabel2() As Label
+        Return lblNuclearTechUnits4
+    End Function
+    Private Sub SetRowLabel2(ByVal value As Label)
+        lblNuclearTechUnits4 = value
+    End Sub
+
+    Private Function GetRowLabel3() As Label
+        Return lblNuclearMonths4
+    End Function
+    Private Sub SetRowLabel3(ByVal value As Label)
+        lblNuclearMonths4 = value
+    End Sub
+
+    Private Function GetRowLabel4() As Label
+        Return lblNuclearTitle5
+    End Function
+    Private Sub SetRowLabel4(ByVal value As Label)
+        lblNuclearTitle5 = value
+    End Sub
+
+    Private Function GetRowLabel5() As Label
+        Return lblNuclearTechUnits5
+    End Function
+    Private Sub SetRowLabel5(ByVal value As Label)
+        lblNuclearTechUnits5 = value
+    End Sub
+
+    Private Function GetRowLabel6() As Label
+        Return lblNuclearMonths5
+    End Function
+    Private Sub SetRowLabel6(ByVal value As Label)
+        lblNuclearMonths5 = value
+    End Sub
+
+    Private Function GetRowLabel7() As Label
+        Return lblNuclearTitle6
+    End Function
+    Private Sub SetRowLabel7(ByVal value As Label)
+        lblNuclearTitle6 = value
+    End Sub
+
+    Private Function GetRowLabel8() As Label
+        Return lblNuclearTechUnits6
+    End Function
+    Private Sub SetRowLabel8(ByVal value As Label)
+        lblNuclearTechUnits6 = value
+    End Sub
+
+    Private Function GetRowLabel9() As Label
+        Return lblNuclearMonths6
+    End Function
+    Private Sub SetRowLabel9(ByVal value As Label)
+        lblNuclearMonths6 = value
+    End Sub
+
+    Private Sub SetRowLabel10(ByVal value As Label)
+        lblUSAFlagSmall = value
+    End Sub
+    ''' <summary>
+    ''' The designer creates this flag as RowLabel10 and lays it out as IconImageBox1.
+    ''' </summary>
+    Private Function GetIconImageBox1() As Label
+        Return lblUSAFlagSmall
+    End Function
+    Private Sub SetRowLabel11(ByVal value As Label)
+        lblCCCPFlagSmall = value
+    End Sub
+    ''' <summary>
+    ''' The designer creates this flag as RowLabel11 and lays it out as IconImageBox2.
+    ''' </summary>
+    Private Function GetIconImageBox2() As Label
+        Return lblCCCPFlagSmall
+    End Function
+
+    Friend Function GetContentPanel() As Panel
+        Return pnlNuclearWeapons
+    End Function
+    Private Sub SetContentPanel(ByVal value As Panel)
+        pnlNuclearWeapons = value
+    End Sub
+
+    Private Function GetRowLabel12() As Label
+        Return lblNuclearFlagCCCP5
+    End Function
+    Private Sub SetRowLabel12(ByVal value As Label)
+        lblNuclearFlagCCCP5 = value
+    End Sub
+
+    Private Function GetRowLabel13() As Label
+        Return lblNuclearFlagUSA5
+    End Function
+    Private Sub SetRowLabel13(ByVal value As Label)
+        lblNuclearFlagUSA5 = value
+    End Sub
+
+    Private Function GetRowLabel14() As Label
+        Return lblNuclearFlagCCCP6
+    End Function
+    Private Sub SetRowLabel14(ByVal value As Label)
+        lblNuclearFlagCCCP6 = value
+    End Sub
+
+    Private Function GetRowLabel15() As Label
+        Return lblNuclearFlagUSA6
+    End Function
+    Private Sub SetRowLabel15(ByVal value As Label)
+        lblNuclearFlagUSA6 = value
+    End Sub
+
+    Private Function GetRowLabel16() As Label
+        Return lblNuclearFlagCCCP4
+    End Function
+    Private Sub SetRowLabel16(ByVal value As Label)
+        lblNuclearFlagCCCP4 = value
+    End Sub
+
+    Private Function GetRowLabel17() As Label
+        Return lblNuclearFlagUSA4
+    End Function
+    Private Sub SetRowLabel17(ByVal value As Label)
+        lblNuclearFlagUSA4 = value
+    End Sub
+
+    Private Function GetRowLabel18() As Label
+        Return lblNuclearFlagCCCP1
+    End Function
+    Private Sub SetRowLabel18(ByVal value As Label)
+        lblNuclearFlagCCCP1 = value
+    End Sub
+
+    Private Function GetRowLabel19() As Label
+        Return lblNuclearFlagUSA1
+    End Function
+    Private Sub SetRowLabel19(ByVal value As Label)
+        lblNuclearFlagUSA1 = value
+    End Sub
+
+    Private Function GetRowLabel20() As Label
+        Return lblNuclearFlagCCCP2
+    End Function
+    Private Sub SetRowLabel20(ByVal value As Label)
+        lblNuclearFlagCCCP2 = value
+    End Sub
+
+    Private Function GetRowLabel21() As Label
+        Return lblNuclearFlagUSA2
+    End Function
+    Private Sub SetRowLabel21(ByVal value As Label)
+        lblNuclearFlagUSA2 = value
+    End Sub
+
+    Private Function GetRowLabel22() As Label
+        Return lblNuclearFlagCCCP3
+    End Function
+    Private Sub SetRowLabel22(ByVal value As Label)
+        lblNuclearFlagCCCP3 = value
+    End Sub
+
+#End Region
+
+#Region "Code accessors"
+
+    ' The screen's code reaches the same designer fields under its own names.
+
+    Private Function GetCategoryOneLabel() As Label
+        Return lblRSurveillance
+    End Function
+
+    Private Function GetCategoryTwoLabel() As Label
+        Return lblRWeapons
+    End Function
+
+    Private Function GetCategoryThreeLabel() As Label
+        Return lblRAssassination
+    End Function
+
+    Private Function GetCategoryFourLabel() As Label
+        Return lblRInterrogation
+    End Function
+
+    Private Function GetSpaceRaceLabel() As Label
+        Return lblSpaceRace
+    End Function
+
+    Private Function GetNuclearWeaponsLabel() As Label
+        Return lblNuclearWeapons
+    End Function
+
+    Private Function GetDevicesLabel() As Label
+        Return lblDevices
+    End Function
+
+    Private Function GetSpaceRacePanel() As Panel
+        Return pnlSpaceRace
+    End Function
+
+    Private Function GetDevicesPanel() As Panel
+        Return pnlDevices
+    End Function
+
+    Private Function GetStatusLabel() As Label
+        Return lblResearching
+    End Function
+
+    Private Function GetNameLabel() As Label
+        Return lblSelectedItemName
+    End Function
+
+    Private Function GetTermLabel() As Label
+        Return lblTechUnits
+    End Function
+
+    Private Function GetEstimateLabel() As Label
+        Return lblMonthsToDeliver
+    End Function
+
+    Private Function GetDescriptionLabel() As Label
+        Return lblDescription
+    End Function
+
+    Private Function GetItemPicture() As PictureBox
+        Return picItem
+    End Function
+
+    Private Function GetTermLeftLabel1() As Label
+        Return lblSpaceRaceMonths1
+    End Function
+
+    Private Function GetTermLeftLabel2() As Label
+        Return lblSpaceRaceMonths2
+    End Function
+
+    Private Function GetTermLeftLabel3() As Label
+        Return lblSpaceRaceMonths3
+    End Function
+
+    Private Function GetTermLeftLabel4() As Label
+        Return lblSpaceRaceMonths4
+    End Function
+
+    Private Function GetTermLeftLabel5() As Label
+        Return lblSpaceRaceMonths5
+    End Function
+
+    Private Function GetTermLeftLabel6() As Label
+        Return lblSpaceRaceMonths6
+    End Function
+
+    Private Function GetTertiaryRowLabel1() As Label
+        Return lblNuclearMonths1
+    End Function
+
+    Private Function GetTertiaryRowLabel3() As Label
+        Return lblNuclearMonths3
+    End Function
+
+    Private Function GetQuaternaryRowLabel3() As Label
+        Return lblNuclearFlagUSA3
+    End Function
+
+    Private Function GetQuaternaryRowLabel5() As Label
+        Return lblNuclearFlagUSA5
+    End Function
+
+    Private Function GetWonderLabel() As Label
+        Return lblSpaceRaceMoneySlider
+    End Function
+
+    Private Function GetTechLabel() As Label
+        Return lblNuclearWeaponsMoneySlider
+    End Function
+
+    Private Function GetStateLabel() As Label
+        Return lblDevicesMoneySlider
+    End Function
+
+    Private Function GetWonderBackgroundLabel() As AllocationSlider
+        Return lblSpaceRaceTechnologySlider
+    End Function
+
+    Private Function GetPtLabel() As AllocationSlider
+        Return lblNuclearWeaponsTechnologySlider
+    End Function
+
+    Private Function GetStateBackgroundLabel() As AllocationSlider
+        Return lblDevicesTechnologySlider
+    End Function
+
+    Private Function GetWonderMeasureLabel() As Label
+        Return lblSpaceRaceMoneyValue
+    End Function
+
+    Private Function GetTechMeasureLabel() As Label
+        Return lblNuclearWeaponsMoneyValue
+    End Function
+
+    Private Function GetStateMeasureLabel() As Label
+        Return lblDevicesMoneyValue
+    End Function
+
+    Private Function GetWonderBackgroundMeasureLabel() As Label
+        Return lblSpaceRaceTechnologyValue
+    End Function
+
+    Private Function GetPtMeasureLabel() As Label
+        Return lblNuclearWeaponsTechnologyValue
+    End Function
+
+    Private Function GetStateBackgroundMeasureLabel() As Label
+        Return lblDevicesTechnologyValue
+    End Function
+
+    Private Function GetResearchItems() As List(Of LabelItem)
+        Return lblResearchItems
+    End Function
+
+#End Region
+
 End Class

@@ -120,7 +120,7 @@ Partial Public Class frmResearch
     Private _lockedImage As System.Drawing.Image
     Private _devicesLockImage As System.Drawing.Image
     Private _nuclearLockImage As System.Drawing.Image
-    Private _dataTable As GameEntity
+    Private _dataTable As RecordSet
     ''' <summary>
     ''' String fields start as Nothing, not as an empty string, so code that reads them before they
     ''' are assigned must handle Nothing.

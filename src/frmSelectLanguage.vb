@@ -31,13 +31,13 @@ Public Class frmSelectLanguage
 
     End Sub
 
-    Private Sub lblEnglish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblEnglish.Click
+    Private Sub lblGreek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGreek.Click
         AppHelpers.StartPlayback()
         GameState.language = "GR"
         Close()
     End Sub
 
-    Private Sub lblGreek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblGreek.Click
+    Private Sub lblEnglish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblEnglish.Click
         AppHelpers.StartPlayback()
         GameState.language = "EN"
         Dim oGBS As RecordSet = Database.QueryDataSet("GBS", Nothing)

@@ -1,0 +1,71 @@
+-- The game's bundled database, built at build time: sqlite3 usandthem.mdb < usandthem.sql.
+-- It holds what the program's plain names and plain SQL read and write; texts are placeholders.
+
+-- Access's saved queries: run by name as procedures (parameters bound by name, @copyFrom).
+CREATE TABLE SavedQuery (Name TEXT PRIMARY KEY, Sql TEXT NOT NULL);
+
+-- Texts in the chosen language (UserText), copied from the English or German column.
+CREATE TABLE UserTexts (ID INTEGER PRIMARY KEY, UserText TEXT, UserENText TEXT, UserDETExt TEXT);
+INSERT INTO UserTexts VALUES
+  (1, 'Menu item 1', 'Menu item 1', 'Menüpunkt 1'),
+  (2, 'Menu item 2', 'Menu item 2', 'Menüpunkt 2'),
+  (3, 'Menu item 3', 'Menu item 3', 'Menüpunkt 3');
+
+-- The master plan's funding per area (frmMasterPlan), in percent.
+CREATE TABLE MasterPlan (Name TEXT PRIMARY KEY, Funding INTEGER NOT NULL);
+INSERT INTO MasterPlan VALUES
+  ('MasterPlanAssassinationFunding', 10), ('MasterPlanRevolutionFunding', 15),
+  ('MasterPlanPoliticalFunding', 20), ('MasterPlanResourceFunding', 15),
+  ('MasterPlanFinanceFunding', 15), ('MasterPlanMilitaryFunding', 15),
+  ('MasterPlanTechnologyFunding', 10);
+
+-- The blocs' statistics (frmBlocksInfo): row 0 of the names is not shown, players are 1 to 10.
+CREATE TABLE Player (Number INTEGER PRIMARY KEY, Name TEXT NOT NULL);
+INSERT INTO Player VALUES (0, ''), (1, 'Player 1'), (2, 'Player 2'), (3, 'Player 3'), (4, 'Player 4'),
+  (5, 'Player 5'), (6, 'Player 6'), (7, 'Player 7'), (8, 'Player 8'), (9, 'Player 9'), (10, 'Player 10');
+-- Bloc 1 is drawn blue, bloc 2 yellow.
+CREATE TABLE BlocStatistics (Bloc INTEGER PRIMARY KEY,
+  VAL_PLAYER01 REAL, VAL_PLAYER02 REAL, VAL_PLAYER03 REAL, VAL_PLAYER04 REAL, VAL_PLAYER05 REAL,
+  VAL_PLAYER06 REAL, VAL_PLAYER07 REAL, VAL_PLAYER08 REAL, VAL_PLAYER09 REAL, VAL_PLAYER10 REAL,
+  MAX_PLAYER01 REAL, MAX_PLAYER02 REAL, MAX_PLAYER03 REAL, MAX_PLAYER04 REAL, MAX_PLAYER05 REAL,
+  MAX_PLAYER06 REAL, MAX_PLAYER07 REAL, MAX_PLAYER08 REAL, MAX_PLAYER09 REAL, MAX_PLAYER10 REAL);
+INSERT INTO BlocStatistics VALUES
+  (1, 1200, 800, 1500, 600, 900, 1100, 400, 700, 1300, 500,
+      2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000),
+  (2, 900, 1400, 700, 1000, 1600, 300, 1200, 800, 500, 1100,
+      2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000, 2000);
+
+-- The map: countries, their sub-regions, flags, provinces, population groups and units.
+CREATE TABLE Country (ID INTEGER PRIMARY KEY, Name TEXT, Government INTEGER, X INTEGER, Y INTEGER,
+  Alignment REAL, Budget INTEGER, Move INTEGER, Popularity INTEGER,
+  TechnologyLevel1 INTEGER, TechnologyLevel2 INTEGER, TechnologyLevel3 INTEGER, TechnologyLevel4 INTEGER, TechnologyLevel5 INTEGER,
+  HideTechnologyLevel1 INTEGER, HideTechnologyLevel2 INTEGER, HideTechnologyLevel3 INTEGER, HideTechnologyLevel4 INTEGER, HideTechnologyLevel5 INTEGER);
+INSERT INTO Country VALUES
+  (1, 'Country A', 1, 300, 250, 10, 500, 1, 60, 3, 2, 4, 3, 2, 3, 3, 3, 3, 3),
+  (2, 'Country B', 2, 520, 330, 20, 400, 1, 45, 2, 3, 2, 4, 3, 3, 3, 3, 3, 3),
+  (3, 'Country C', 1, 700, 420, 15, 300, 1, 55, 1, 2, 3, 2, 4, 3, 3, 3, 3, 3);
+CREATE TABLE Countries (ID INTEGER PRIMARY KEY, Name TEXT, IsActive INTEGER);
+INSERT INTO Countries VALUES (1, 'Country A', 1), (2, 'Country B', 1), (3, 'Country C', 0);
+CREATE TABLE SubRegion (ID INTEGER PRIMARY KEY, CountryID INTEGER, X INTEGER, Y INTEGER);
+INSERT INTO SubRegion VALUES (1, 1, 320, 270), (2, 2, 540, 350), (3, 3, 720, 440);
+CREATE TABLE Game (ID INTEGER PRIMARY KEY, MeterWidth INTEGER, OwnerID INTEGER, X INTEGER, Y INTEGER);
+INSERT INTO Game VALUES (1, 100, 1, 300, 250), (2, 100, 2, 520, 330), (3, 100, 1, 700, 420);
+CREATE TABLE ProvinceCountry (ID INTEGER PRIMARY KEY, CountryID INTEGER, Alignment REAL);
+INSERT INTO ProvinceCountry VALUES (1, 1, 12.5), (2, 1, 10), (3, 2, 8), (4, 3, 5);
+CREATE TABLE PopulationGroups (ID INTEGER PRIMARY KEY, CountryId INTEGER, RaceId INTEGER, Population INTEGER);
+INSERT INTO PopulationGroups VALUES (1, 1, 1, 5000), (2, 2, 2, 4000), (3, 3, 3, 3000);
+CREATE TABLE Unit (ID INTEGER PRIMARY KEY, Unit_ID INTEGER, Unit_Quantity INTEGER, Browser INTEGER, Category INTEGER, Hide INTEGER, ImageName TEXT);
+INSERT INTO Unit VALUES
+  (1, 1, 1, 1, 1, 0, 'AttachmentUnit\Commander'), (2, 2, 3, 1, 2, 0, 'AttachmentUnit\Warheads'),
+  (3, 3, 5, 1, 3, 0, 'AttachmentUnit\Vehicles'), (4, 4, 4, 2, 4, 0, 'AttachmentUnit\Aircrafts'),
+  (5, 5, 2, 2, 5, 0, 'AttachmentUnit\Ships'), (6, 6, 1, 2, 6, 1, 'AttachmentUnit\Bases');
+
+INSERT INTO SavedQuery VALUES
+  -- GBS lists the language procedures, one per table of texts.
+  ('GBS', 'SELECT Name AS UserText FROM SavedQuery WHERE Name LIKE ''Language%'' ORDER BY Name'),
+  ('LanguageUserTexts', 'UPDATE UserTexts SET UserText = CASE @copyFrom WHEN ''UserENText'' THEN UserENText ELSE UserDETExt END'),
+  ('5', 'SELECT MAX_PLAYER01, MAX_PLAYER02, MAX_PLAYER03, MAX_PLAYER04, MAX_PLAYER05, MAX_PLAYER06, MAX_PLAYER07, MAX_PLAYER08, MAX_PLAYER09, MAX_PLAYER10 FROM BlocStatistics WHERE Bloc = 2'),
+  ('6', 'SELECT MAX_PLAYER01, MAX_PLAYER02, MAX_PLAYER03, MAX_PLAYER04, MAX_PLAYER05, MAX_PLAYER06, MAX_PLAYER07, MAX_PLAYER08, MAX_PLAYER09, MAX_PLAYER10 FROM BlocStatistics WHERE Bloc = 1'),
+  ('7', 'SELECT VAL_PLAYER01, VAL_PLAYER02, VAL_PLAYER03, VAL_PLAYER04, VAL_PLAYER05, VAL_PLAYER06, VAL_PLAYER07, VAL_PLAYER08, VAL_PLAYER09, VAL_PLAYER10 FROM BlocStatistics WHERE Bloc = 2'),
+  ('8', 'SELECT VAL_PLAYER01, VAL_PLAYER02, VAL_PLAYER03, VAL_PLAYER04, VAL_PLAYER05, VAL_PLAYER06, VAL_PLAYER07, VAL_PLAYER08, VAL_PLAYER09, VAL_PLAYER10 FROM BlocStatistics WHERE Bloc = 1'),
+  ('10', 'SELECT Name AS PLAYER FROM Player ORDER BY Number');
