@@ -15,19 +15,17 @@ Namespace My
             Me.ShutdownStyle = ShutdownMode.AfterMainFormCloses
         End Sub
 
-        Protected Overrides Sub OnCreateSplashScreen()
-            Me.SplashScreen = My.Forms.frmSplash
-        End Sub
-
         Protected Overrides Sub OnCreateMainForm()
             Me.MainForm = My.Forms.frmMenu
         End Sub
 
         Private Sub MyApplication_Startup(ByVal sender As Object, ByVal e As StartupEventArgs) Handles Me.Startup
             ' The menu's field initialisers and Load read the database, so the language must be
-            ' chosen before the main form is created.
-            Me.HideSplashScreen()
+            ' chosen before the main form is created; the splash stays behind the language choice.
+            My.Forms.frmSplash.Show()
+            My.Forms.frmSplash.Refresh()
             My.Forms.frmSelectLanguage.ShowDialog()
+            My.Forms.frmSplash.Close()
         End Sub
 
         ''' <summary>
