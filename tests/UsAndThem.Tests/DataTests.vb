@@ -1,0 +1,74 @@
+''' <summary>
+''' The language screen, the hidden strings, the database layer and the record sets.
+''' </summary>
+Public Class DataTests
+    Inherits DbTest
+
+    Private Shared Function Texts() As String
+        Return Database.ExecuteString("SELECT group_concat(UserText, '|') FROM UserTexts", Nothing)
+    End Function
+
+    <Fact>
+    Public Sub LanguageChoiceCopiesItsTexts()
+        Assert.True(IO.File.Exists(IO.Path.Combine(GameState.cConfigDir, "usandthem.mdb")))
+        Click(Language.lblGerman)
+        Assert.Equal("DE", GameState.language)
+        Assert.Equal("Menüpunkt 1|Menüpunkt 2|Menüpunkt 3", Texts())
+        Click(New frmSelectLanguage().lblEnglish)
+        Assert.Equal("EN", GameState.language)
+        Assert.Equal("Menu item 1|Menu item 2|Menu item 3", Texts())
+    End Sub
+
+    <Fact>
+    Public Sub HiddenStringsKeepTheirIds()
+        Assert.Equal("-820907441", StringTable.GetString(-820907441))
+        Assert.Equal(StringTable.GetString(5), StringTable.ih(5))
+        Assert.Equal(StringTable.GetString(5), StringTable.GetText(5))
+        Assert.NotEqual(StringTable.GetString(5), StringTable.GetString(6))
+    End Sub
+
+    <Fact>
+    Public Sub CountersStopAtFloorAndCap()
+        Const Row As String = "Name = 'MasterPlanAssassinationFunding'"
+        Database.DecrementCounterFloored("Funding", "MasterPlan", Row, 25, 0)
+        Assert.Equal(0, Funding("MasterPlanAssassinationFunding"))
+        Database.IncrementCounterCapped("Funding", "MasterPlan", Row, 70, 100)
+        Database.IncrementCounterCapped("Funding", "MasterPlan", Row, 70, 100)
+        Assert.Equal(100, Funding("MasterPlanAssassinationFunding"))
+        Assert.Equal(15, Funding("MasterPlanRevolutionFunding"))
+    End Sub
+
+    ''' <summary>
+    ''' SQL that is a hidden id fails as Access would; a failed transaction is rolled back, so the
+    ''' next write still goes through.
+    ''' </summary>
+    <Fact>
+    Public Sub HiddenSqlThrowsAndLeavesTheConnectionUsable()
+        Assert.ThrowsAny(Of Exception)(Function() Database.ExecuteInt(StringTable.GetString(-820953796) & "1", Nothing))
+        Assert.ThrowsAny(Of Exception)(Sub() Database.ExecuteProcedure(StringTable.GetString(-820942332)))
+        Assert.ThrowsAny(Of Exception)(Sub() Database.ExecuteInTransaction(StringTable.GetString(-820953147), Nothing))
+        Database.ExecuteInTransaction("UPDATE MasterPlan SET Funding = 40 WHERE Name = 'MasterPlanMilitaryFunding'", Nothing)
+        Assert.Equal(40, Funding("MasterPlanMilitaryFunding"))
+    End Sub
+
+    <Fact>
+    Public Sub EmptyCellGivesTheDefault()
+        Dim rs As RecordSet = Database.QueryDataSet("SELECT NULL AS A", Nothing)
+        Assert.Equal(7, rs.jc("A", 0, 0, 7))
+        Assert.Equal("x", rs.je("A", 0, 0, "x"))
+        Assert.Equal(2.5, rs.jb("A", 0, 0, 2.5))
+    End Sub
+
+    ''' <summary>
+    ''' The bloc screen's Load reads its charts from saved queries 5 to 10: maxima, values, names.
+    ''' </summary>
+    <Fact>
+    Public Sub BlocChartsComeFromSavedQueries()
+        Assert.Equal(1200, Database.FillProcedureDataSet("8", New String() {}).GetValue("VAL_PLAYER01", 0, 0, 0.0))
+        Assert.Equal(1100, Database.FillProcedureDataSet("7", New String() {}).GetValue("VAL_PLAYER10", 0, 0, 0.0))
+        Assert.Equal(2000, Database.FillProcedureDataSet("6", New String() {}).GetValue("MAX_PLAYER01", 0, 0, 0.0))
+        Assert.Equal(2000, Database.FillProcedureDataSet("5", New String() {}).GetValue("MAX_PLAYER10", 0, 0, 0.0))
+        Assert.Equal("Player 10", Database.FillProcedureDataSet("10", New String() {}).GetInfo("PLAYER", 10, 0, String.Empty))
+    End Sub
+
+End Class
