@@ -90,7 +90,7 @@ Public Class frmBlocksInfo
 
         ' If the logo cannot be read, a dialog is shown and imgLogo stays Nothing.
         Try
-            imgLogo = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.Source, "USTHEM.GIF "}))
+            imgLogo = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.Source, "USTHEM.GIF"}))
         Catch ex As System.Exception
             AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.IMAGE_ERROR).Replace("[ClassName]", "USTHEM.GIF "), "UATHEM.GIF ", False, Nothing)
         End Try
