@@ -860,6 +860,82 @@ Public NotInheritable Class GameState
     Public Shared bSisMenuOpen As Boolean
     Public Shared sGaCurrentRoom As GamePhase2 = GamePhase2.None
 
+    ''' <summary>
+    ''' A menu text in the chosen language: the UserTexts row with this ID.
+    ''' </summary>
+    Private Const MenuTextSql As String = "SELECT UserText FROM UserTexts WHERE ID = @id"
+
+    Private Shared Function GetMenuText(ByVal id As Integer) As String
+        Return Database.ExecuteString(MenuTextSql, New String() {"id", CStr(id)})
+    End Function
+
+    ''' <summary>
+    ''' Gives item its text, a bold font of size pixels, a white brush and its place, and returns it.
+    ''' </summary>
+    Private Shared Function SetUpMenuItem(ByVal item As LabelItem, ByVal text As String, ByVal size As Integer, ByVal x As Integer, ByVal y As Integer) As LabelItem
+        item.SetText(text)
+        item.SetFontSize(size)
+        item.SetBrush(Brushes.White)
+        item.SetLocation(New Point(x, y))
+        Return item
+    End Function
+
+    ''' <summary>
+    ''' Builds the main menu's items and sub-menu lists at the rows frmMenu.HandleMouseClick tests:
+    ''' the main column from X 260, 27 px rows from 365; the sub-menus from X 520, 16 px rows. Until
+    ''' it has run, frmMenu paints the splash image.
+    ''' </summary>
+    Public Shared Sub BuildMenu()
+        SplashImage = CType(New System.ComponentModel.ComponentResourceManager(GetType(frmSplash)).GetObject("$this.BackgroundImage"), Image)
+
+        Dim mainItems() As LabelItem = {oItemResume, oItemResetCampaignProgression, oItemSavePlayerSettings, oItemLoadPlayerSettings, oItemCredits, oItemDatabase, oItemInstructions, oItemOptions, oItemAbout, oItemQuit}
+        MenuItemsSettingsLabels.Clear()
+        For i As Integer = 0 To mainItems.Length - 1
+            MenuItemsSettingsLabels.Add(SetUpMenuItem(mainItems(i), GetMenuText(1001 + i), 18, 260, 365 + 27 * i))
+        Next
+        oItemInstructions.SetItemInfo(Database.QueryDataSet(MenuTextSql, New String() {"id", "1034"}))
+
+        ' Top to bottom as HandleMouseClick tests them, from 320. The rows that only inform carry
+        ' their text (UserTexts ID + 100) as ItemInfo; Players, LevelValue and Back have none.
+        Dim infoItems() As LabelItem = {oItemOptionsInfoDefaults, oItemOptionsInfoAuthors, oItemOptionsInfoLanguages, oItemOptionsInfoSkins, oItemOptionsInfoPlayers, oItemOptionsInfoHelp, oItemOptionsInfoLocationValue, oItemOptionsInfoLevelValue, oItemOptionsInfoScoreValue, oItemOptionsInfoScoreDate, oItemOptionsInfoTips, oItemOptionsInfoPresentLong, oItemOptionsInfoPresentShort, oItemOptionsInfoPresentDate, oItemOptionsInfoPresentList, oItemOptionsInfoBack}
+        MenuItemsOptionInfoSubLabels.Clear()
+        For i As Integer = 0 To infoItems.Length - 1
+            MenuItemsOptionInfoSubLabels.Add(SetUpMenuItem(infoItems(i), GetMenuText(1011 + i), 14, 520, 320 + 16 * i))
+            Dim info As RecordSet = Database.QueryDataSet(MenuTextSql, New String() {"id", CStr(1111 + i)})
+            If info.Tables(0).Rows.Count > 0 Then infoItems(i).SetItemInfo(info)
+        Next
+        ' These two have messages of their own.
+        oItemOptionsInfoLanguages.SetText(MessageText.GetMessage(MessageText.MessageCode.Language))
+        oItemOptionsInfoBack.SetText(MessageText.GetMessage(MessageText.MessageCode.Back))
+
+        ' Each level shows the date of the player's database, where the game keeps its progress.
+        vlLevels.Clear()
+        For i As Integer = 0 To 14
+            vlLevels.Add(SetUpMenuItem(New LabelItem, GetMenuText(1033) & " " & CStr(i + 1), 14, 520, 336 + 16 * i))
+            vlLevels(i).SetSourceFile(New System.IO.FileInfo(AppHelpers.CombinePaths(cConfigDir, "usandthem.mdb")))
+        Next
+
+        vlCampaigns.Clear()
+        For i As Integer = 0 To 2
+            vlCampaigns.Add(SetUpMenuItem(New LabelItem, GetMenuText(1030 + i), 14, 520, 400 + 16 * i))
+        Next
+
+        Dim playItems() As LabelItem = {oItemPlayersPlayNew, oItemPlayersPlaySelect, oItemPlayersPlayLast}
+        MenuItemsPlayersPlaySubLabels.Clear()
+        For i As Integer = 0 To playItems.Length - 1
+            MenuItemsPlayersPlaySubLabels.Add(SetUpMenuItem(playItems(i), GetMenuText(1027 + i), 14, 520, 368 + 16 * i))
+        Next
+
+        ' The players' names, from the same table the blocs' statistics name them from.
+        Dim players As RecordSet = Database.QueryDataSet("SELECT Name FROM Player WHERE Number > 0 ORDER BY Number", Nothing)
+        MenuItemsPlayersNameSubLabels.Clear()
+        For i As Integer = 0 To players.Tables(0).Rows.Count - 1
+            MenuItemsPlayersNameSubLabels.Add(SetUpMenuItem(New LabelItem, players.GetString("Name", i, 0, String.Empty), 14, 520, 368 + 16 * i))
+        Next
+
+        bMenuBgInitOk = True
+    End Sub
+
 #End Region
 
 End Class

@@ -37,8 +37,12 @@ Public Class frmConsole
                         Case "music"
                             Select Case value
                                 Case "on"
+                                    ' om is the flag the menu and the game play their music by.
+                                    GameState.om = True
                                     txtOutput.AppendText("Music on")
                                 Case "off"
+                                    GameState.om = False
+                                    SoundPlayer.StopWmp()
                                     txtOutput.AppendText("Music off")
                             End Select
                         Case "sound"

@@ -37,6 +37,10 @@ Public Class frmMenu
                     SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(GameState.DataPath, CStr(GameState.MenuSoundIndex) & StringTable.GetString(-820907441)), True)
                     Me.Hide()
                     My.Forms.frmConsole.ShowDialog()
+                    ' The console has closed: the menu and its music come back.
+                    GameState.bSisMenuOpen = False
+                    Me.Show()
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820938489)))
                 End If
             Case Keys.F2
                 AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.lolanguageinfo), StringTable.GetString(-820904643), False, Nothing)
@@ -71,6 +75,8 @@ Public Class frmMenu
         If GameState.IsDatabasePresent() = False Then
             Me.Close()
         End If
+        GameState.BuildMenu()
+        JoinMenuItems()
         GameState.AnimateWindow(Me.Handle.ToInt32, 1000, 524288)
 
         ' This synthetic move and click at (253, 449) lands in the main column, in the row
@@ -469,5 +475,153 @@ Public Class frmMenu
 
     Private Sub frmMenu_Shown(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Shown
         SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820938489)))
+    End Sub
+
+    ''' <summary>
+    ''' The player settings are the console's: volume, music and mute, as "name = value" lines in the
+    ''' player's folder (the database there is replaced at every start).
+    ''' </summary>
+    Private ReadOnly playerSettingsFile As String = AppHelpers.CombinePaths(GameState.cConfigDir, "PlayerSettings.txt")
+
+    ''' <summary>
+    ''' Joins each item and sub-menu row that GameState.BuildMenu built to its job. Load runs once,
+    ''' so each is joined once.
+    ''' </summary>
+    Private Sub JoinMenuItems()
+        AddHandler GameState.oItemResume.Changed, AddressOf ResumeGame
+        AddHandler GameState.oItemResetCampaignProgression.Changed, AddressOf ResetCampaignProgression
+        AddHandler GameState.oItemSavePlayerSettings.Changed, AddressOf SavePlayerSettings
+        AddHandler GameState.oItemLoadPlayerSettings.Changed, AddressOf LoadPlayerSettings
+        AddHandler GameState.oItemCredits.Changed, AddressOf ShowCredits
+        AddHandler GameState.oItemDatabase.Changed, Sub() AppHelpers.ShowSmallDialog(GameState.oItemDatabase.GetText(), AppHelpers.CombinePaths(GameState.cConfigDir, "usandthem.mdb"), String.Empty)
+        AddHandler GameState.oItemInstructions.Changed, Sub() ShowItemInfo(GameState.oItemInstructions)
+        AddHandler GameState.oItemOptions.Changed, Sub() OpenSubMenu(StringTable.GetString(-820945131)) 'info
+        AddHandler GameState.oItemAbout.Changed, Sub() AppHelpers.ShowSmallDialog(GameState.oItemAbout.GetText(), Me.Text & " " & My.Application.Info.Version.ToString(), String.Empty)
+        ' Quit asks and ends the program as the Q key does.
+        AddHandler GameState.oItemQuit.Changed, Sub() frmMenu_KeyUp(Me, New KeyEventArgs(Keys.Q))
+
+        For Each row As LabelItem In GameState.MenuItemsOptionInfoSubLabels
+            Dim infoRow As LabelItem = row
+            If infoRow.GetItemInfo() IsNot Nothing Then AddHandler infoRow.Changed, Sub() ShowItemInfo(infoRow)
+        Next
+        AddHandler GameState.oItemOptionsInfoPlayers.Changed, Sub() OpenSubMenu(StringTable.GetString(-820945060)) 'playersPlay
+        AddHandler GameState.oItemOptionsInfoLevelValue.Changed, Sub() OpenSubMenu(StringTable.GetString(-820945145)) 'levels
+        AddHandler GameState.oItemOptionsInfoBack.Changed, Sub() OpenSubMenu(String.Empty)
+
+        AddHandler GameState.oItemPlayersPlayNew.Changed, Sub() OpenSubMenu(StringTable.GetString(-820945098)) 'campaigns
+        AddHandler GameState.oItemPlayersPlaySelect.Changed, Sub() OpenSubMenu(StringTable.GetString(-820945073)) 'players name
+        AddHandler GameState.oItemPlayersPlayLast.Changed, AddressOf PlayLastGame
+        For Each level As LabelItem In GameState.vlLevels
+            AddHandler level.Changed, AddressOf SelectLevel
+        Next
+        For Each campaign As LabelItem In GameState.vlCampaigns
+            AddHandler campaign.Changed, AddressOf StartCampaign
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Shows the sub-menu with this key (String.Empty for none) in the right column.
+    ''' </summary>
+    Private Sub OpenSubMenu(ByVal key As String)
+        GameState.vsQuitmenu = key
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Shows the text BuildMenu put in the item's ItemInfo, under the item's own text.
+    ''' </summary>
+    Private Sub ShowItemInfo(ByVal item As LabelItem)
+        AppHelpers.ShowSmallDialog(item.GetText(), DataSetValues.GetStringOrDefault(item.GetItemInfo(), "UserText", 0, 0, String.Empty), String.Empty, False, Nothing)
+    End Sub
+
+    ''' <summary>
+    ''' Opens the game screen. When a game runs, the screen's Load only focuses it, so this goes back
+    ''' to that game.
+    ''' </summary>
+    Private Sub ResumeGame()
+        SoundPlayer.StopWmp()
+        Me.Hide()
+        My.Forms.frmGame.Show()
+    End Sub
+
+    ''' <summary>
+    ''' A campaign row: HandleMouseClick has set sTsTfullscreen to the row's campaign. A new game
+    ''' starts with it; the game screen's Load runs the start procedures it picks by AiLevel. A game
+    ''' that runs is dropped, so the screen loads anew.
+    ''' </summary>
+    Private Sub StartCampaign()
+        GameState.AiLevel = GameState.sTsTfullscreen
+        GameState.IsSavedGame = False
+        GameState.IsFormLoaded = False
+        My.Forms.frmGame = Nothing
+        ResumeGame()
+    End Sub
+
+    ''' <summary>
+    ''' Plays on with the last game: the one that runs, or else the one in the player's database,
+    ''' loaded without a new start.
+    ''' </summary>
+    Private Sub PlayLastGame()
+        GameState.IsSavedGame = True
+        ResumeGame()
+    End Sub
+
+    ''' <summary>
+    ''' A level row: HandleMouseClick has set oLevel, which is drawn yellow.
+    ''' </summary>
+    Private Sub SelectLevel()
+        For Each level As LabelItem In GameState.vlLevels
+            level.SetBrush(Brushes.White)
+        Next
+        GameState.oLevel.SetBrush(Brushes.Yellow)
+        Me.Invalidate()
+    End Sub
+
+    ''' <summary>
+    ''' Puts the bundled database in place of the player's copy, as the language selection does at
+    ''' the start, and fills its texts in the chosen language again.
+    ''' </summary>
+    Private Sub ResetCampaignProgression()
+        AppHelpers.ReplaceDatabaseFile()
+        Dim oGBS As RecordSet = Database.QueryDataSet("GBS", Nothing)
+        For i As Integer = 0 To oGBS.Tables(0).Rows.Count - 1
+            Database.ExecuteProcedure(DataSetValues.GetStringOrDefault(oGBS, "UserText", i, 0, String.Empty), New String() {"copyFrom", If(GameState.language = "DE", "UserDETExt", "UserENText")})
+        Next
+    End Sub
+
+    Private Sub SavePlayerSettings()
+        System.IO.File.WriteAllLines(playerSettingsFile, New String() {"volume = " & CInt(GameState.Mode), "music = " & GameState.om, "mute = " & SoundPlayer.BackgroundMusic.MuteAll})
+    End Sub
+
+    ''' <summary>
+    ''' Load raises this at the start, so saved settings apply from then on. Until they have been
+    ''' saved once there is nothing to load.
+    ''' </summary>
+    Private Sub LoadPlayerSettings()
+        If Not System.IO.File.Exists(playerSettingsFile) Then Exit Sub
+        For Each line As String In System.IO.File.ReadAllLines(playerSettingsFile)
+            Dim value As String = line.Split("="c)(1).Trim
+            Select Case line.Split("="c)(0).Trim
+                Case "volume"
+                    GameState.Mode = CType(CInt(value), GameState.ModeState)
+                Case "music"
+                    GameState.om = CBool(value)
+                Case "mute"
+                    SoundPlayer.BackgroundMusic.MuteAll = CBool(value)
+            End Select
+        Next
+        ' The menu's music has already started.
+        If Not GameState.om Then SoundPlayer.StopWmp()
+    End Sub
+
+    ''' <summary>
+    ''' The credits open over a picture of the menu as it is on the screen, which frmCredits paints.
+    ''' </summary>
+    Private Sub ShowCredits()
+        GameState.Screenshot = New Bitmap(Me.Width, Me.Height)
+        Using g As Graphics = Graphics.FromImage(GameState.Screenshot)
+            g.CopyFromScreen(Me.Location, Point.Empty, Me.Size)
+        End Using
+        My.Forms.frmCredits.ShowDialog()
     End Sub
 End Class

@@ -69,3 +69,41 @@ INSERT INTO SavedQuery VALUES
   ('7', 'SELECT VAL_PLAYER01, VAL_PLAYER02, VAL_PLAYER03, VAL_PLAYER04, VAL_PLAYER05, VAL_PLAYER06, VAL_PLAYER07, VAL_PLAYER08, VAL_PLAYER09, VAL_PLAYER10 FROM BlocStatistics WHERE Bloc = 2'),
   ('8', 'SELECT VAL_PLAYER01, VAL_PLAYER02, VAL_PLAYER03, VAL_PLAYER04, VAL_PLAYER05, VAL_PLAYER06, VAL_PLAYER07, VAL_PLAYER08, VAL_PLAYER09, VAL_PLAYER10 FROM BlocStatistics WHERE Bloc = 1'),
   ('10', 'SELECT Name AS PLAYER FROM Player ORDER BY Number');
+
+-- The main menu (frmMenu, GameState.BuildMenu). Messages (MessageText.GetMessage) are saved queries
+-- named by their MessageCode number, returning the UserTexts row with that ID.
+INSERT INTO UserTexts VALUES
+  (49, 'Cancel', 'Cancel', 'Abbrechen'), (72, 'OK', 'OK', 'OK'), (316, 'Back', 'Back', 'Zurück'),
+  (318, 'Date', 'Date', 'Datum'), (319, 'Level', 'Level', 'Stufe'), (365, 'Language', 'Language', 'Sprache'),
+  (367, 'The language is chosen when the game starts.', 'The language is chosen when the game starts.', 'Die Sprache wird beim Start des Spiels gewählt.'),
+  (368, 'Quit the game?', 'Quit the game?', 'Spiel beenden?'), (383, 'No', 'No', 'Nein'), (442, 'Yes', 'Yes', 'Ja');
+INSERT INTO SavedQuery SELECT CAST(ID AS TEXT), 'SELECT UserText FROM UserTexts WHERE ID = ' || ID FROM UserTexts
+  WHERE ID IN (49, 72, 316, 318, 319, 365, 367, 368, 383, 442);
+-- Menu labels (1001-1034) and the info rows' texts (info row ID + 100), read by ID.
+INSERT INTO UserTexts VALUES
+  (1001, 'Resume', 'Resume', 'Fortsetzen'), (1002, 'Reset campaign progression', 'Reset campaign progression', 'Kampagnen zurücksetzen'),
+  (1003, 'Save player settings', 'Save player settings', 'Einstellungen speichern'), (1004, 'Load player settings', 'Load player settings', 'Einstellungen laden'),
+  (1005, 'Credits', 'Credits', 'Mitwirkende'), (1006, 'Database', 'Database', 'Datenbank'), (1007, 'Instructions', 'Instructions', 'Anleitung'),
+  (1008, 'Options', 'Options', 'Optionen'), (1009, 'About', 'About', 'Über'), (1010, 'Quit', 'Quit', 'Beenden'),
+  (1011, 'Defaults', 'Defaults', 'Vorgaben'), (1012, 'Authors', 'Authors', 'Autoren'), (1014, 'Skins', 'Skins', 'Aussehen'),
+  (1015, 'Players', 'Players', 'Spieler'), (1016, 'Help', 'Help', 'Hilfe'), (1017, 'Location', 'Location', 'Ort'),
+  (1018, 'Level', 'Level', 'Stufe'), (1019, 'Score', 'Score', 'Punkte'), (1020, 'Score date', 'Score date', 'Punktedatum'),
+  (1021, 'Tips', 'Tips', 'Tipps'), (1022, 'Show long', 'Show long', 'Lang zeigen'), (1023, 'Show short', 'Show short', 'Kurz zeigen'),
+  (1024, 'Show date', 'Show date', 'Datum zeigen'), (1025, 'Show list', 'Show list', 'Liste zeigen'),
+  (1027, 'New', 'New', 'Neu'), (1028, 'Select', 'Select', 'Auswählen'), (1029, 'Last', 'Last', 'Letztes'),
+  (1030, 'Campaign 1', 'Campaign 1', 'Kampagne 1'), (1031, 'Campaign 2', 'Campaign 2', 'Kampagne 2'), (1032, 'Campaign 3', 'Campaign 3', 'Kampagne 3'),
+  (1033, 'Level', 'Level', 'Stufe'),
+  (1034, 'Point at an item and click it. Esc opens the console, F2 the language info, Q quits.', 'Point at an item and click it. Esc opens the console, F2 the language info, Q quits.', 'Auf einen Punkt zeigen und klicken. Esc öffnet die Konsole, F2 die Sprachinfo, Q beendet.'),
+  (1111, 'Music, sound and volume start switched on.', 'Music, sound and volume start switched on.', 'Musik, Ton und Lautstärke sind anfangs an.'),
+  (1112, 'Written by the authors of this game.', 'Written by the authors of this game.', 'Von den Autoren dieses Spiels.'),
+  (1113, 'English and German texts, chosen at the start.', 'English and German texts, chosen at the start.', 'Englische und deutsche Texte, beim Start gewählt.'),
+  (1114, 'The game has one look.', 'The game has one look.', 'Das Spiel hat ein Aussehen.'),
+  (1116, 'Options opens this list; New, Select and Last are under Players.', 'Options opens this list; New, Select and Last are under Players.', 'Optionen öffnet diese Liste; Neu, Auswählen und Letztes stehen unter Spieler.'),
+  (1117, 'Player data is kept in the user''s application data folder.', 'Player data is kept in the user''s application data folder.', 'Spielerdaten liegen im Anwendungsdatenordner des Benutzers.'),
+  (1119, 'The score is kept in the player''s database.', 'The score is kept in the player''s database.', 'Die Punkte stehen in der Spielerdatenbank.'),
+  (1120, 'Dates are those of the player''s database.', 'Dates are those of the player''s database.', 'Die Daten sind die der Spielerdatenbank.'),
+  (1121, 'Save the player settings before quitting.', 'Save the player settings before quitting.', 'Vor dem Beenden die Einstellungen speichern.'),
+  (1122, 'Level dates show day, month and year.', 'Level dates show day, month and year.', 'Stufendaten zeigen Tag, Monat und Jahr.'),
+  (1123, 'Levels are named by their number.', 'Levels are named by their number.', 'Stufen heißen nach ihrer Nummer.'),
+  (1124, 'Each level shows the date of the last save.', 'Each level shows the date of the last save.', 'Jede Stufe zeigt das Datum der letzten Speicherung.'),
+  (1125, 'Options, Level lists fifteen levels.', 'Options, Level lists fifteen levels.', 'Optionen, Stufe listet fünfzehn Stufen.');
