@@ -722,26 +722,27 @@ Public NotInheritable Class GameState
         Return GetAgentImage(id)
     End Function
 
-    ' The game screen's art. Nothing in the code names the files these come from.
-    Public Shared MainMap As Image
-    Public Shared pb As Image
-    Public Shared pc As Image
-    Public Shared pd As Image
-    Public Shared pe As Image
-    Public Shared pf As Image
-    Public Shared pg As Image
-    Public Shared pj As Image
-    Public Shared pl As Image
-    Public Shared pm As Image
-    Public Shared pr As Image
-    Public Shared ps As Image
-    Public Shared ProgressImage As Image
-    Public Shared SelectionFrameImage As Image
-    Public Shared RandomisedExecutivesImage As Image
-    Public Shared ExecutivesNeonImage As Image
-    Public Shared PanelImage01 As Image
-    Public Shared PanelImage02 As Image
-    Public Shared PanelImage03 As Image
+    ' The game screen's art. Nothing in the code names the files these come from, so they start as
+    ' blank placeholders that the screen can draw.
+    Public Shared MainMap As Image = New Bitmap(1024, 768)
+    Public Shared pb As Image = New Bitmap(1, 1)
+    Public Shared pc As Image = New Bitmap(1, 1)
+    Public Shared pd As Image = New Bitmap(1, 1)
+    Public Shared pe As Image = New Bitmap(1, 1)
+    Public Shared pf As Image = New Bitmap(1, 1)
+    Public Shared pg As Image = New Bitmap(1, 1)
+    Public Shared pj As Image = New Bitmap(1, 1)
+    Public Shared pl As Image = New Bitmap(1, 1)
+    Public Shared pm As Image = New Bitmap(1, 1)
+    Public Shared pr As Image = New Bitmap(1, 1)
+    Public Shared ps As Image = New Bitmap(1, 1)
+    Public Shared ProgressImage As Image = New Bitmap(1, 1)
+    Public Shared SelectionFrameImage As Image = New Bitmap(1, 1)
+    Public Shared RandomisedExecutivesImage As Image = New Bitmap(1, 1)
+    Public Shared ExecutivesNeonImage As Image = New Bitmap(1, 1)
+    Public Shared PanelImage01 As Image = New Bitmap(1, 1)
+    Public Shared PanelImage02 As Image = New Bitmap(1, 1)
+    Public Shared PanelImage03 As Image = New Bitmap(1, 1)
     Public Shared fileElectionAd As Image
     Public Shared fileLoyaltyAd As Image
     Public Shared fileDefaultAd As Image

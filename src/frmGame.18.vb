@@ -10,7 +10,7 @@ Partial Public Class frmGame
         ' the source crop is nv pixels wide. For example, with nv = 40 and pd.Width = 300, the bar
         ' is drawn 120 px wide from the first 40 px of the image.
         Dim timeWidth As Integer = CInt(GameState.nv)
-        Dim countries As RecordSet = Database.QueryDataSet("Select MeterWidth FROM Game", Nothing)
+        Dim countries As RecordSet = Database.QueryDataSet("Select MeterWidth, OwnerID, X, Y FROM Game", Nothing)
 
         Dim countryIndex As Integer
         Dim pointIndex As Integer
