@@ -6,10 +6,6 @@ CREATE TABLE SavedQuery (Name TEXT PRIMARY KEY, Sql TEXT NOT NULL);
 
 -- Texts in the chosen language (UserText), copied from the English or German column.
 CREATE TABLE UserTexts (ID INTEGER PRIMARY KEY, UserText TEXT, UserENText TEXT, UserDETExt TEXT);
-INSERT INTO UserTexts VALUES
-  (1, 'Menu item 1', 'Menu item 1', 'Menüpunkt 1'),
-  (2, 'Menu item 2', 'Menu item 2', 'Menüpunkt 2'),
-  (3, 'Menu item 3', 'Menu item 3', 'Menüpunkt 3');
 
 -- The master plan's funding per area (frmMasterPlan), in percent.
 CREATE TABLE MasterPlan (Name TEXT PRIMARY KEY, Funding INTEGER NOT NULL);

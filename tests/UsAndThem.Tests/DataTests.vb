@@ -5,7 +5,7 @@ Public Class DataTests
     Inherits DbTest
 
     Private Shared Function Texts() As String
-        Return Database.ExecuteString("SELECT group_concat(UserText, '|') FROM UserTexts", Nothing)
+        Return Database.ExecuteString("SELECT group_concat(UserText, '|') FROM UserTexts WHERE ID IN (1001, 1010)", Nothing)
     End Function
 
     <Fact>
@@ -13,10 +13,10 @@ Public Class DataTests
         Assert.True(IO.File.Exists(IO.Path.Combine(GameState.cConfigDir, "usandthem.mdb")))
         Click(Language.lblGerman)
         Assert.Equal("DE", GameState.language)
-        Assert.Equal("Menüpunkt 1|Menüpunkt 2|Menüpunkt 3", Texts())
+        Assert.Equal("Fortsetzen|Beenden", Texts())
         Click(New frmSelectLanguage().lblEnglish)
         Assert.Equal("EN", GameState.language)
-        Assert.Equal("Menu item 1|Menu item 2|Menu item 3", Texts())
+        Assert.Equal("Resume|Quit", Texts())
     End Sub
 
     <Fact>
