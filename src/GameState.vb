@@ -31,7 +31,10 @@ Public NotInheritable Class GameState
     End Enum
 
     ''' <summary>
-    ''' The choice labels frmGame can put on its action page.
+    ''' The choice labels frmGame can put on its action page: thirteen options, named in
+    ''' CreateChoiceLabel's order (MoveChange..DiesWin). The unit page asks for them by number
+    ''' (Option1..Option13) and the leader page by other names for the six a leader can take (the
+    ''' five sabotage kinds and the revolution, the two actions that tell a leader's record apart).
     ''' </summary>
     Public Enum OptionId
         MoveChange = 1
@@ -47,25 +50,25 @@ Public NotInheritable Class GameState
         TeamWinBase
         DiesChange
         DiesWin
-        Option1
-        Option2
-        Option3
-        Option4
-        Option5
-        Option6
-        Option7
-        Option8
-        Option9
-        Option10
-        Option11
-        Option12
-        Option13
-        AutoAssassination
-        CoupOpposition
-        Propaganda
-        InciteViolence
-        Assassination
-        Radio
+        Option1 = MoveChange
+        Option2 = MoveMove
+        Option3 = SimpleTeamChangeUnion
+        Option4 = SimpleTeamUnionWin
+        Option5 = SimpleTeamChangeFederation
+        Option6 = SimpleTeamWin
+        Option7 = LeaderChange
+        Option8 = Commander
+        Option9 = LeaderWin
+        Option10 = TeamChangeBase
+        Option11 = TeamWinBase
+        Option12 = DiesChange
+        Option13 = DiesWin
+        AutoAssassination = LeaderChange
+        CoupOpposition = Commander
+        Propaganda = LeaderWin
+        InciteViolence = TeamChangeBase
+        Assassination = TeamWinBase
+        Radio = DiesWin
     End Enum
 
     ''' <summary>
@@ -675,10 +678,9 @@ Public NotInheritable Class GameState
     End Property
 
     ''' <summary>
-    ''' The event picture the start-of-game event puts on the HUD, and whether it is up.
+    ''' The event picture the start-of-game event puts on the HUD (StartupEventShown says it is up).
     ''' </summary>
     Public Shared imgEventPicture As Image
-    Public Shared imgEventTag As Boolean
     Public Shared GenHudVisible As Boolean
 
     Public Shared Sub ToggleGenHUD()

@@ -131,19 +131,21 @@ Public Class frmBlocksInfo
 
 #Region "Actions"
     ''' <summary>
-    ''' Runs on a click on lblCapitalistSymbol and calls lblCapitalistSymbol_Click of the
-    ''' frmBlocksInfo default instance; the next handler is the mirror image for lblCommunistSymbol.
-    ''' Both pass Nothing for sender and e, so the called handlers must not read them. The default
-    ''' instance is created anew if it no longer exists.
+    ''' Runs on a click on lblCapitalistSymbol and hands the click on to lblCapitalistSymbol_Click of
+    ''' the blocs screen, the frmBlocksInfo default instance; the next handler is the mirror image for
+    ''' lblCommunistSymbol. Both pass Nothing for sender and e, so the called handlers must not read
+    ''' them. When this screen is that default instance (as the game screen opens it), the click is
+    ''' already being handled here and is not handed on again, so the symbol plays its sound and
+    ''' closes the screen.
     ''' </summary>
     Public Sub lblCapitalistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCapitalistSymbol.Click
         AppHelpers.StartPlayback()
-        My.Forms.frmBlocksInfo.lblCapitalistSymbol_Click(Nothing, Nothing)
+        If My.Forms.frmBlocksInfo IsNot Me Then My.Forms.frmBlocksInfo.lblCapitalistSymbol_Click(Nothing, Nothing)
         Me.Close()
     End Sub
     Public Sub lblCommunistSymbol_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblCommunistSymbol.Click
         AppHelpers.StartPlayback()
-        My.Forms.frmBlocksInfo.lblCommunistSymbol_Click(Nothing, Nothing)
+        If My.Forms.frmBlocksInfo IsNot Me Then My.Forms.frmBlocksInfo.lblCommunistSymbol_Click(Nothing, Nothing)
         Me.Close()
     End Sub
 

@@ -325,9 +325,10 @@ Partial Public Class frmGame
     ' here, so the map checks below still run.
     If e.X <= 92 AndAlso e.Y <= 44 Then OnKeyDown(Nothing, New System.Windows.Forms.KeyEventArgs(System.Windows.Forms.Keys.Escape))
 
-    ' Clicks above the map or right of it stop the timer and end here.
+    ' Clicks above, right of or below the map stop the timer and end here.
     If e.Y - _cellSize < 0 Then GetTimer41.Enabled = False : Exit Sub
     If e.X - GameState.MainMap.Width >= 0 Then GetTimer41.Enabled = False : Exit Sub
+    If e.Y - _cellSize >= GameState.MainMap.Height Then GetTimer41.Enabled = False : Exit Sub
 
     ' The map is drawn _cellSize pixels below the form's top, so the click is shifted up. With
     ' _cellSize 30, a click at (100, 130) reads pixel (100, 100). The colour under the cursor is

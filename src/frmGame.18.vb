@@ -225,7 +225,7 @@ Partial Public Class frmGame
                 GetInfoLabel09().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel5", 0, 0, 0).ToString("#0")
             End If
 
-            provinces = Database.QueryDataSet("Select Alignment From ProvinceCountry WHERE CountryID = " & SelectedCountry.ID, Nothing)
+            provinces = Database.QueryDataSet("Select CountryID, Alignment From ProvinceCountry WHERE CountryID = " & SelectedCountry.ID, Nothing)
             ' With no province rows, Label402 is not touched and keeps the text of the previously
             ' shown country.
             If provinces.Tables(0).Rows.Count > 0 Then

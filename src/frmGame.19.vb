@@ -208,7 +208,7 @@ Partial Public Class frmGame
                     ' The money is spent before the outcome is known, so a failed attempt costs
                     ' the same as a successful one.
                     Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Session.GetPlayerSide()), CInt(dialog.Value))
-                    UpdateCountryStats(GameState.PlayerSide.Cia)
+                    UpdateCountryStats(GameState.Session.GetPlayerSide())
 
                     ' Assassination mode is cleared only after a confirmed attempt. A cancel
                     ' leaves it on, so the player can pick another target.

@@ -208,32 +208,35 @@ Partial Public Class frmGame
 
 #Region "Aggregate events and delegates - PUBLIC methods"
     'When a unit type is clicked, handle here
-    Private Sub HandleActionClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub HandleActionClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMilitaryIntervention.Click
         Dim oLabel As Label = CType(sender, Label)
         AppHelpers.StartPlayback()
         ' Dispatch is by the label's Name string, so a renamed label silently does nothing. The
-        ' click sound plays for every label, matched or not.
+        ' click sound plays for every label, matched or not. The names are the ones
+        ' CreateChoiceLabel gives the options, in OptionId order: Option1 to Option6 for the
+        ' network unit, Option8 the revolution, Option12 the research theft, the other five the
+        ' sabotage kinds.
         Select Case oLabel.Name
-            Case "__nd2c129286cb954cab579c295"
+            Case StringTable.GetString(-820917921)
                 ' The selected unit's Tag must hold a RecordSet, or CType throws.
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 ' Only arms ally selection; no dialog opens here.
                 _canSelectAlly = True
-            Case "__n1f70fc2d233814ee1c9fde82"
+            Case StringTable.GetString(-820917897)
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 SetPendingAction()
-            Case "__n858d0c3f57a7a31fbec58593"
+            Case StringTable.GetString(-820917860)
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 _canSelectRival = True
-            Case "__n032e9b8ea0290c38266edf1b"
+            Case StringTable.GetString(-820917869)
                 InitializeData()
-            Case "__ncd027f520fb89029ce7909ee"
+            Case StringTable.GetString(-820917835)
                 PromptForInput()
-            Case "__n4d931526514c2d25df1f8449"
+            Case StringTable.GetString(-820917796)
                 AdvanceTurn()
             ' Five labels share this path, and the label name tells ResolveSabotage which one was
             ' clicked.
-            Case "__n1898c8bd6f1cf7806666cc63", "__n8d0bbb90a135d3c883025b54", "__nf5cda5805fa4ac14b43a63de", "__na5ababd0adb9e376cf3ea5cb", "__n563af147c4dff983c87dbe05"
+            Case StringTable.GetString(-820917821), StringTable.GetString(-820917705), StringTable.GetString(-820917653), StringTable.GetString(-820917670), StringTable.GetString(-820917747)
                 'Upgrade button
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
@@ -241,7 +244,7 @@ Partial Public Class frmGame
                 Else
                     ResolveSabotage(oLabel.Name, False)
                 End If
-            Case "4228ba84-5817-4a72-9a7f-b15a09f03690"
+            Case StringTable.GetString(-820917786)
                 'Model selection dialog
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
@@ -249,9 +252,10 @@ Partial Public Class frmGame
                 Else
                     ShowRevolutionAllocation(False)
                 End If
-            Case "__n37a5c33d6acb6727eda9ff95"
+            ' Label42, shown for an inactive country of the player's side.
+            Case GetLabel42().Name
                 ResolveMilitaryIntervention()
-            Case "__nbcb6b681247c390db4ae849c"
+            Case StringTable.GetString(-820917636)
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
                 AllocateResearchFunds()
         End Select
@@ -442,10 +446,12 @@ Partial Public Class frmGame
             .GetCancelLabel().Text = MessageText.GetMessage(49)
             .CreateDialog(MessageText.GetMessage(52), MessageText.GetMessage(72), False)
             If .DialogResult = DialogResult.OK Then
+                ' A confirmed bribe ends the rival pick, as a confirmed arrest ends the ally pick.
+                _canSelectRival = False
                 ' The bribe dialog sets no maximum, so an amount above the population is refused
                 ' here with a message, and nothing is spent or written.
                 If .Value > city_population Then
-                    AppHelpers.ShowSmallDialog(MessageText.GetMessage(52), MessageText.GetMessage(132), "10", False, Nothing)
+                    AppHelpers.ShowSmallDialog(MessageText.GetMessage(52), MessageText.GetMessage(132), MessageText.GetMessage(72), False, Nothing)
                 Else
                     ' The amount spent is subtracted with a floor of 0.
                     Database.DecrementCounterFloored("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.ahc), .Value, 0)

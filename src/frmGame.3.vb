@@ -650,13 +650,6 @@ Partial Public Class frmGame
     End Sub
 
     ''' <summary>
-    ''' Shown only for an inactive country of the player's side (SetupSelectedCountry).
-    ''' </summary>
-    Private Sub lblMilitaryIntervention_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblMilitaryIntervention.Click
-        ResolveMilitaryIntervention()
-    End Sub
-
-    ''' <summary>
     ''' Opens the rename panel on the selected unit's name; Return saves it and Escape closes it
     ''' (OnKeyDown).
     ''' </summary>
@@ -664,6 +657,64 @@ Partial Public Class frmGame
         txtSearch.Text = GetLabel14().Text
         GetKeyPanel().Visible = True
         txtSearch.Focus()
+    End Sub
+
+    ''' <summary>
+    ''' The news button: the news of the last turn again, one dialog per row as at the end of the
+    ''' turn.
+    ''' </summary>
+    Private Sub lblNews_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles lblNews.Click
+        LoadCountryImages()
+    End Sub
+
+    ''' <summary>
+    ''' The countries page's arrows select the previous or next country, as a click on the map
+    ''' would (SimulateLeftClick).
+    ''' </summary>
+    Private Sub picCountriesBrowseLeft_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picCountriesBrowseLeft.Click
+        SimulateLeftClick(CInt(SelectedCountry.ID) - 1)
+    End Sub
+
+    Private Sub picCountriesBrowseRight_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles picCountriesBrowseRight.Click
+        SimulateLeftClick(CInt(SelectedCountry.ID) + 1)
+    End Sub
+
+    ''' <summary>
+    ''' Buttons drawn by images: each shows the image of its hidden twin named after it and the
+    ''' state (lblMasterPlanPressed, picScrollUpActive for picThumbUp, the green world-status
+    ''' looks ...).
+    ''' </summary>
+    Private Sub StateButton_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) _
+        Handles lblMasterPlan.MouseDown, lblShowWorldStatus.MouseDown, lblPlaceUnitsAutomatically.MouseDown, _
+        picCountriesBrowseLeft.MouseDown, picCountriesBrowseRight.MouseDown, picThumbUp.MouseDown, picThumbDown.MouseDown
+        ShowStateImage(CType(sender, Control), "Pressed")
+    End Sub
+
+    Private Sub StateButton_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles lblMasterPlan.MouseEnter, lblShowWorldStatus.MouseEnter, lblPlaceUnitsAutomatically.MouseEnter, _
+        picCountriesBrowseLeft.MouseEnter, picCountriesBrowseRight.MouseEnter, picThumbUp.MouseEnter, picThumbDown.MouseEnter, _
+        lblMasterPlan.MouseUp, lblPlaceUnitsAutomatically.MouseUp, picCountriesBrowseLeft.MouseUp, picCountriesBrowseRight.MouseUp, _
+        picThumbUp.MouseUp, picThumbDown.MouseUp
+        ShowStateImage(CType(sender, Control), "Active")
+    End Sub
+
+    Private Sub StateButton_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) _
+        Handles lblMasterPlan.MouseLeave, lblShowWorldStatus.MouseLeave, lblPlaceUnitsAutomatically.MouseLeave, _
+        picCountriesBrowseLeft.MouseLeave, picCountriesBrowseRight.MouseLeave, picThumbUp.MouseLeave, picThumbDown.MouseLeave, _
+        lblShowWorldStatus.MouseUp
+        ShowStateImage(CType(sender, Control), "Normal")
+    End Sub
+
+    Private Sub ShowStateImage(ByVal button As Control, ByVal state As String)
+        Dim looks As Control() = button.Parent.Controls.Find(button.Name.Replace("picThumb", "picScroll") & state, False)
+        ' The world status has green and gray looks but no active one: the green ones are used.
+        If looks.Length = 0 Then looks = button.Parent.Controls.Find(button.Name & "Green" & state, False)
+        If looks.Length = 0 Then Exit Sub
+        If TypeOf button Is Label Then
+            CType(button, Label).Image = CType(looks(0), Label).Image
+        Else
+            CType(button, PictureBox).Image = CType(looks(0), PictureBox).Image
+        End If
     End Sub
 
     ''' <summary>

@@ -173,9 +173,9 @@ Partial Public Class frmGame
                     ' failed to load.
                     AppHelpers.ShowSmallDialog(StringTable.GetString(-820932519), MessageText.GetMessage(MessageText.MessageCode.EventMessage203).Replace(StringTable.GetString(-820905079), StringTable.GetString(-820932562)), StringTable.GetString(-820904643), False, Nothing)
                 End Try
-                ' The tag is set before the HUD toggle and the timer start, so both see the event
-                ' state already on.
-                GameState.imgEventTag = True
+                ' The flag is set before the HUD toggle and the timer start, so both see the event
+                ' state already on. BeginGame reads it, so the startup event is shown only once.
+                GameState.StartupEventShown = True
                 GameState.ToggleGenHUD()
                 GameState.GetEventTimer().StartTimer()
             End If

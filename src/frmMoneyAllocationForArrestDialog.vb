@@ -66,7 +66,8 @@ Public Class frmMoneyAllocationForArrestDialog
         If big_fonts = True Then
             lblProbability.Font = lblTitle.Font
         End If
-        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("arrest_probability", GetArrestProbability().ToString())
+        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
+        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", GetArrestProbability().ToString())
         ShowDialog()
     End Sub
 
@@ -149,7 +150,7 @@ Public Class frmMoneyAllocationForArrestDialog
         Set(ByVal val As Int64)
             ' Groups digits in threes, e.g. 150000 shows as "150 000 рублей".
             lblValue.Text = val.ToString("### ### ##0") & " рублей"
-            lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("arrest_probability", GetArrestProbability())
+            lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", GetArrestProbability())
         End Set
     End Property
     ''' <summary>

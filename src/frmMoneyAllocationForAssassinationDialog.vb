@@ -87,9 +87,10 @@ Public Class frmMoneyAllocationForAssassinationDialog
         lblValue.Text = value_label_text
         lblProceed.Text = button_caption
         If big_fonts Then lblProbability.Font = lblTitle.Font
+        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
         ' fWeAreTryingToAssassinateAHero must be set before this call, since the probability is
         ' computed here with it.
-        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("<>", CalculateProbabilityPercentage.ToString)
+        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbabilityPercentage.ToString)
 
         If fWeAreTryingToAssassinateAHero Then
             picLeftArrow.Visible = False
@@ -186,7 +187,7 @@ Public Class frmMoneyAllocationForAssassinationDialog
             lblValue.Text = Value.ToString("N0") & " Rub"
             ' This must follow the label update, because CalculateProbabilityPercentage reads the
             ' amount back through Value.
-            lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("<>", CalculateProbabilityPercentage.ToString)
+            lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbabilityPercentage.ToString)
         End Set
     End Property
 

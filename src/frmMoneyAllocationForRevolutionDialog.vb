@@ -76,7 +76,8 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
         If big_fonts Then
             Me.lblProbability.Font = Me.lblTitle.Font
         End If
-        Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%d", getCurrentProbability().ToString)
+        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
+        Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", getCurrentProbability().ToString)
         Me.ShowDialog()
     End Sub
 
@@ -160,7 +161,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
             Me.lblValue.Text = Value.ToString("### ### ##0") & "$"
             ' getCurrentProbability also hides or shows the right arrow and the message, so every
             ' assignment to Value can change what is visible.
-            Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%d", getCurrentProbability())
+            Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", getCurrentProbability())
         End Set
     End Property
 

@@ -104,8 +104,9 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
         If big_fonts = True Then
             lblProbability.Font = lblTitle.Font
         End If
-        ' The "?" in message 90 is replaced by the rounded percentage.
-        lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("?", Format_Probability_Value().ToString())
+        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%",
+        ' with the rounded percentage.
+        lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", Format_Probability_Value().ToString())
 
         'Отображаем диалог
         ShowDialog()
@@ -207,7 +208,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
             ' change m_MoneyPerTurn first and then assign Value. The thousands separator follows
             ' the current culture.
             lblValue.Text = newValue.ToString("#,##0") + " ‡-"
-            lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("?", Format_Probability_Value())
+            lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", Format_Probability_Value())
         End Set
     End Property
 

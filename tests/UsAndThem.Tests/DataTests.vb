@@ -71,4 +71,17 @@ Public Class DataTests
         Assert.Equal("Player 10", Database.FillProcedureDataSet("10", New String() {}).GetInfo("PLAYER", 10, 0, String.Empty))
     End Sub
 
+    ''' <summary>
+    ''' A bloc symbol closes the statistics screen as the game screen opens it (the default
+    ''' instance): the blocs screen its click is handed to is this same screen, so the click is not
+    ''' handed on to itself again.
+    ''' </summary>
+    <Fact>
+    Public Sub BlocSymbolClosesTheStatisticsScreen()
+        Dim screen As frmBlocksInfo = Global.UsAndThem.My.MyProject.Forms.frmBlocksInfo
+        screen.Show()
+        Click(screen.lblCapitalistSymbol)
+        Assert.True(screen.IsDisposed)
+    End Sub
+
 End Class

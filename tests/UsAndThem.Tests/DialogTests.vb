@@ -57,3 +57,23 @@ Public Class DialogTests
     End Sub
 
 End Class
+
+''' <summary>
+''' The master plan screen: Load shows the saved plan, Escape leaves it unsaved.
+''' </summary>
+Public Class MasterPlanDialogTests
+    Inherits DbTest
+
+    <Fact>
+    Public Sub EscapeLeavesTheSavedPlan()
+        Database.ExecuteInTransaction("UPDATE MasterPlan SET Funding = 33 WHERE Name = 'MasterPlanPoliticalFunding'", Nothing)
+        Dim plan As New frmMasterPlan()
+        plan.Show()
+        Assert.Equal(33, plan.sbMPPolitical.Value)
+        plan.sbMPPolitical.Value = 80
+        Raise(plan, "OnKeyUp", New KeyEventArgs(Keys.Escape))
+        Assert.Equal(DialogResult.Cancel, plan.DialogResult)
+        Assert.Equal(33, Funding("MasterPlanPoliticalFunding"))
+    End Sub
+
+End Class

@@ -38,8 +38,7 @@ Public Class ScreenTests
     End Sub
 
     ''' <summary>
-    ''' Continue writes each slider to its own row, read back with Load's statement. (Load itself
-    ''' stops at MessageText.GetMessage, before its reads.)
+    ''' Continue writes each slider to its own row, read back with Load's statement.
     ''' </summary>
     <Fact>
     Public Sub MasterPlanContinueSavesEachArea()
