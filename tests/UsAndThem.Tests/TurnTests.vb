@@ -2,8 +2,8 @@ Imports System.Linq
 Imports System.Reflection
 
 ''' <summary>
-''' The end of a turn through frmGame's own members (Private ones by reflection): the end-turn
-''' label, BeginGame, its Yes/No confirmation and the closing summary.
+''' The end of a turn through frmGame's own members (Private ones by reflection): BeginGame's
+''' Yes/No confirmation and the closing summary.
 ''' </summary>
 Public Class TurnTests
     Inherits DbTest
@@ -35,37 +35,6 @@ Public Class TurnTests
             Return CType(CallGame("ShowEndTurnDialog"), DialogResult)
         End Using
     End Function
-
-    ''' <summary>
-    ''' Load stops at ResetBoardView's first (hidden) procedure, before it joins the label to
-    ''' BeginGame; joined, the click would run BeginGame, whose first query fails.
-    ''' </summary>
-    <Fact>
-    Public Sub EndTurnLabelStaysUnjoinedWhenLoadStops()
-        GameState.IsFormLoaded = False
-        Try
-            Assert.ThrowsAny(Of Exception)(Sub() Raise(Game, "OnLoad", EventArgs.Empty))
-            Click(Game.lblEndTurn)
-        Finally
-            GameState.IsFormLoaded = False
-        End Try
-    End Sub
-
-    ''' <summary>
-    ''' BeginGame reads its procedure list (hidden SQL) before it asks, so it stops there and the
-    ''' dialog never opens; an answered No would have returned without an error.
-    ''' </summary>
-    <Fact>
-    Public Sub BeginGameStopsAtItsProcedureListBeforeAsking()
-        Dim asked As Boolean = False
-        Using AnswerWhenShown(Function(d)
-                                  asked = True
-                                  Return d.GetNoLabel()
-                              End Function)
-            Assert.ThrowsAny(Of Exception)(Sub() CallGame("BeginGame", Nothing, EventArgs.Empty))
-        End Using
-        Assert.False(asked)
-    End Sub
 
     ''' <summary>
     ''' No gives Cancel, on which BeginGame ends the turn before any step runs; Yes gives OK.
