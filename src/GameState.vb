@@ -225,18 +225,6 @@ Public NotInheritable Class GameState
         End Get
     End Property
 
-    Public Shared ReadOnly Property Source As String
-        Get
-            Return DataPath
-        End Get
-    End Property
-
-    Public Shared ReadOnly Property imgRES_BKG As String
-        Get
-            Return DataPath
-        End Get
-    End Property
-
     ''' <summary>
     ''' True when frmSelectLanguage has connected and the database file it connected to exists.
     ''' </summary>
@@ -342,19 +330,7 @@ Public NotInheritable Class GameState
         End Set
     End Property
 
-    Public Shared ReadOnly Property EnemyVariables As RecordSet
-        Get
-            Return TargetVariables
-        End Get
-    End Property
-
     Public Shared ReadOnly Property BaseVariables As RecordSet
-        Get
-            Return TargetVariables
-        End Get
-    End Property
-
-    Public Shared ReadOnly Property PlayerVariables As RecordSet
         Get
             Return TargetVariables
         End Get
@@ -371,26 +347,6 @@ Public NotInheritable Class GameState
         Return CInt(Database.ExecuteScalar(StringTable.ih(-820917348) & countryId, Nothing))
     End Function
 
-    Public Shared Function GetBlockSide(ByVal countryId As Integer) As Integer
-        Return GetCountryBlock(countryId)
-    End Function
-
-    Public Shared Function yw(ByVal countryId As Integer) As Integer
-        Return GetCountryBlock(countryId)
-    End Function
-
-    Public Shared Function yu(ByVal countryId As Integer) As Integer
-        Return GetCountryBlock(countryId)
-    End Function
-
-    Public Shared Function GetGovernmentType(ByVal countryId As Integer) As Integer
-        Return GetCountryBlock(countryId)
-    End Function
-
-    Public Shared Function GetAlliedColumn(ByVal countryId As Integer) As Integer
-        Return GetCountryBlock(countryId)
-    End Function
-
     ''' <summary>
     ''' The support column of the bloc that holds the country: bloc 1's share or bloc 2's share
     ''' (the column pair the engine picks the same way from the same query).
@@ -401,26 +357,6 @@ Public NotInheritable Class GameState
     End Function
 
     Public Shared Function yt(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetSupportColumn(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetAttackerKey(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetSideColumn(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetEntityCode(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
-    Public Shared Function NationsOrder(ByVal countryId As Integer) As String
         Return GetControlColumn(countryId)
     End Function
 
@@ -436,35 +372,11 @@ Public NotInheritable Class GameState
         Return GetOpposingControlColumn(countryId)
     End Function
 
-    Public Shared Function GetOppositionColumn(ByVal countryId As Integer) As String
-        Return GetOpposingControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetDefenderKey(ByVal countryId As Integer) As String
-        Return GetOpposingControlColumn(countryId)
-    End Function
-
-    Public Shared Function GetOtherSideColumn(ByVal countryId As Integer) As String
-        Return GetOpposingControlColumn(countryId)
-    End Function
-
     ''' <summary>
     ''' Added to a coup's or a revolution's chance in bloc-2 countries while Ho Chi Minh rules North
     ''' Vietnam. Nothing in the code sets it.
     ''' </summary>
     Public Shared BlockBonus As Integer
-
-    Public Shared ReadOnly Property RevolutionBonus As Integer
-        Get
-            Return BlockBonus
-        End Get
-    End Property
-
-    Public Shared ReadOnly Property DefensiveBonus As Integer
-        Get
-            Return BlockBonus
-        End Get
-    End Property
 
     ''' <summary>
     ''' The trend (-2 falling to 2 rising) that moves the sabotage dialog's figure by 20%.
@@ -549,18 +461,6 @@ Public NotInheritable Class GameState
         nv = yf()
     End Sub
 
-    Public Shared Sub RefreshData()
-        RefreshGlobals()
-    End Sub
-
-    Public Shared Sub RefreshGameState()
-        RefreshGlobals()
-    End Sub
-
-    Public Shared Sub UpdateWorldState()
-        RefreshGlobals()
-    End Sub
-
     ''' <summary>
     ''' Bloc 1's average share of support over the countries (the country table and share column
     ''' the engine writes).
@@ -602,26 +502,6 @@ Public NotInheritable Class GameState
         Return level
     End Function
 
-    Public Shared Function yh(ByVal level As Integer) As Integer
-        Return GetLevelMarks(level)
-    End Function
-
-    Public Shared Function yi(ByVal level As Integer) As Integer
-        Return GetLevelMarks(level)
-    End Function
-
-    Public Shared Function yj(ByVal level As Integer) As Integer
-        Return GetLevelMarks(level)
-    End Function
-
-    Public Shared Function yk(ByVal level As Integer) As Integer
-        Return GetLevelMarks(level)
-    End Function
-
-    Public Shared Function yl(ByVal level As Integer) As Integer
-        Return GetLevelMarks(level)
-    End Function
-
     ''' <summary>
     ''' A technology level as the text after its caption.
     ''' </summary>
@@ -655,12 +535,6 @@ Public NotInheritable Class GameState
         Set(ByVal value As Boolean)
             IsFullScreen = value
         End Set
-    End Property
-
-    Public Shared ReadOnly Property FullScreen As Boolean
-        Get
-            Return IsFullScreen
-        End Get
     End Property
 
     ''' <summary>
@@ -710,18 +584,6 @@ Public NotInheritable Class GameState
     ''' </summary>
     Public Shared Function GetAgentImage(ByVal id As Integer) As Image
         Return Nothing
-    End Function
-
-    Public Shared Function GetUnitImage(ByVal id As Integer) As Image
-        Return GetAgentImage(id)
-    End Function
-
-    Public Shared Function yq(ByVal id As Integer) As Image
-        Return GetAgentImage(id)
-    End Function
-
-    Public Shared Function ys(ByVal id As Integer) As Image
-        Return GetAgentImage(id)
     End Function
 
     ' The game screen's art. Nothing in the code names the files these come from, so they start as
@@ -793,12 +655,6 @@ Public NotInheritable Class GameState
     Public Shared oh As Integer
     Public Shared CurrentMusicTrack As Integer
     Public Shared MenuSoundIndex As Integer
-
-    Public Shared ReadOnly Property MusicTheme As Integer
-        Get
-            Return SoundTheme
-        End Get
-    End Property
 
 #End Region
 
@@ -983,13 +839,6 @@ Public NotInheritable Class GameSession
         Return GetSideKey() - 1
     End Function
 
-    ''' <summary>
-    ''' The side's number: the research screen reads the budget row GetCurrentTurn() - 1.
-    ''' </summary>
-    Public Function GetCurrentTurn() As Integer
-        Return GetSideKey()
-    End Function
-
     Public Function GetSide() As GameState.PlayerSide
         Return GetPlayerSide()
     End Function
@@ -998,15 +847,7 @@ Public NotInheritable Class GameSession
         Return GetPlayerSide()
     End Function
 
-    Public Function GetCurrentSide() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
     Public Function GetCurrentPlayer() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function GetActiveSide() As GameState.PlayerSide
         Return GetPlayerSide()
     End Function
 
@@ -1026,39 +867,11 @@ Public NotInheritable Class GameSession
         Return GetPlayerSide()
     End Function
 
-    Public Function GetMode() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function GetDifficulty() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function GetTurnPhase() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function GetDictatorshipType() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function GetGovernment() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
     Public Function ahc() As GameState.PlayerSide
         Return GetPlayerSide()
     End Function
 
-    Public Function ahe() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
     Public Function ahf() As Integer
-        Return GetSideKey()
-    End Function
-
-    Public Function GetGameId() As Integer
         Return GetSideKey()
     End Function
 

@@ -14,8 +14,8 @@ Public Class frmBlocksInfo
                 Me.Close()
             Case Keys.F2
                 ' The choice between restoring the display mode and test mode rests on
-                ' GameState.FullScreen alone; nothing here changes that value.
-                If GameState.FullScreen Then
+                ' GameState.IsFullScreen alone; nothing here changes that value.
+                If GameState.IsFullScreen Then
                     DisplaySettings.RestoreDisplayMode()
                 Else
                     DisplaySettings.ApplyTestMode()
@@ -90,7 +90,7 @@ Public Class frmBlocksInfo
 
         ' If the logo cannot be read, a dialog is shown and imgLogo stays Nothing.
         Try
-            imgLogo = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.Source, "USTHEM.GIF"}))
+            imgLogo = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "USTHEM.GIF"}))
         Catch ex As System.Exception
             AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.IMAGE_ERROR).Replace("[ClassName]", "USTHEM.GIF "), "UATHEM.GIF ", False, Nothing)
         End Try

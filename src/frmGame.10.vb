@@ -358,7 +358,7 @@ ImageErrorHandler:
             rsAttack = Database.FillProcedureDataSet(StringTable.GetString(-820932904), New String() {})
             If rsAttack.RowCount(0) > 0 Then
                 _currentPhase = GameState.GamePhase.Invasion
-                Dim intRuleValue As Integer = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(CInt(GameState.Rules.GetDifficulty())), Nothing)
+                Dim intRuleValue As Integer = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(CInt(GameState.Rules.GetPlayerSide())), Nothing)
                 Dim dblChance As Double
                 Dim intAttackerID, intTargetID As Integer
                 Dim strTargetName As String

@@ -72,8 +72,8 @@ Partial Public Class frmGame
                     Database.ExecuteInTransaction(StringTable.GetText(-820935819) & GameState.GameVariables.GetString(StringTable.GetText(-820917622), 0, 0, String.Empty) & StringTable.GetText(-820935793) & CStr(actorId), Nothing)
                     ' Support rises by 5 and is held at 100, while opposition falls by 5 and
                     ' is held at 0.
-                    Database.IncrementCounterCapped(GameState.GetSupportColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820917558), 0, 0, String.Empty), 5, 100)
-                    Database.DecrementCounterFloored(GameState.GetOppositionColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820917558), 0, 0, String.Empty), 5, 0)
+                    Database.IncrementCounterCapped(GameState.GetControlColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820917558), 0, 0, String.Empty), 5, 100)
+                    Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820917558), 0, 0, String.Empty), 5, 0)
                     If Not specialTurn Then
                         Database.AdjustCounter(StringTable.GetText(-820932805), StringTable.GetText(-820932821), StringTable.GetText(-820932003) & GameState.GameVariables.GetString(StringTable.GetText(-820932475), 0, 0, String.Empty), 1)
                     End If
@@ -140,8 +140,8 @@ Partial Public Class frmGame
                     If influenceData.RowCount(0) > 0 Then
                         For i As Integer = 0 To influenceData.RowCount(0) - 1
                             ' Each row carries its own amount, still held within 0..100.
-                            Database.IncrementCounterCapped(GameState.GetSupportColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & influenceData.GetString(StringTable.GetText(-820937382), i, 0, String.Empty), influenceData.GetInt(StringTable.GetText(-820937399), i, 0, 0), 100)
-                            Database.DecrementCounterFloored(GameState.GetOppositionColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & influenceData.GetString(StringTable.GetText(-820937382), i, 0, String.Empty), influenceData.GetInt(StringTable.GetText(-820937399), i, 0, 0), 0)
+                            Database.IncrementCounterCapped(GameState.GetControlColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & influenceData.GetString(StringTable.GetText(-820937382), i, 0, String.Empty), influenceData.GetInt(StringTable.GetText(-820937399), i, 0, 0), 100)
+                            Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(actorId), StringTable.GetText(-820936140), StringTable.GetText(-820932003) & influenceData.GetString(StringTable.GetText(-820937382), i, 0, String.Empty), influenceData.GetInt(StringTable.GetText(-820937399), i, 0, 0), 0)
                         Next
                     End If
 
@@ -182,7 +182,7 @@ Partial Public Class frmGame
                     Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820937311), GameState.GetCountryBlock(actorId), actorId), Nothing)
                     ' The board is reset before the game state is refreshed from the database.
                     ResetBoardView()
-                    GameState.RefreshGameState()
+                    GameState.RefreshGlobals()
 
                 Else
 
@@ -248,11 +248,11 @@ Partial Public Class frmGame
                     ' 100 minus support, so the two always sum to 100. For example, 45 becomes
                     ' 65, then 70, with opposition 30. A value of 85 becomes 105, then 99,
                     ' with opposition 1.
-                    Dim support As Integer = Database.ExecuteInt(StringTable.GetText(-820937181) & GameState.GetSupportColumn(CInt(Prestige)) & StringTable.GetText(-820937135) & Prestige, Nothing)
+                    Dim support As Integer = Database.ExecuteInt(StringTable.GetText(-820937181) & GameState.GetControlColumn(CInt(Prestige)) & StringTable.GetText(-820937135) & Prestige, Nothing)
                     support = support + 20
                     If support < 70 Then support = 70
                     If support > 99 Then support = 99
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820934972), GameState.GetSupportColumn(CInt(Prestige)), support, GameState.GetOppositionColumn(CInt(Prestige)), 100 - support, Prestige), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820934972), GameState.GetControlColumn(CInt(Prestige)), support, GameState.GetOpposingControlColumn(CInt(Prestige)), 100 - support, Prestige), Nothing)
 
                     Dim targetCountries As New RecordSet(String.Format(StringTable.GetText(-820936155), Prestige, GameState.GameVariables.GetInt(StringTable.GetText(-820917622), 0, 0, 0)))
                     If targetCountries.RowCount(0) > 0 Then
@@ -288,7 +288,7 @@ Partial Public Class frmGame
                 ' Runs once per pass on both success and failure. On special turns
                 ' PrimaryLevel is never read, so it stays -1 and that is the amount passed
                 ' here.
-                Database.DecrementCounter(StringTable.GetText(-820934356), StringTable.GetText(-820934366), StringTable.GetText(-820932003) & CStr(CInt(GameState.Session.GetCurrentSide())), PrimaryLevel)
+                Database.DecrementCounter(StringTable.GetText(-820934356), StringTable.GetText(-820934366), StringTable.GetText(-820932003) & CStr(CInt(GameState.Session.GetPlayerSide())), PrimaryLevel)
 
             End If
         Loop While dt.RowCount(0) <> 0

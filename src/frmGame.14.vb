@@ -50,7 +50,7 @@ Partial Public Class frmGame
                 targetBlock = GetOppositeBlock(sourceBlock)
                 ' This picks the defender or attacker wording for every message below. It does not
                 ' change how the battle is resolved.
-                playerIsDefender = GameState.Session.ahe() = targetBlock
+                playerIsDefender = GameState.Session.GetPlayerSide() = targetBlock
 
                 ' Exit Sub leaves the whole routine, not just this battle. The roll already drawn
                 ' is discarded, and this and any later pending battles stay unprocessed until
@@ -183,7 +183,7 @@ Partial Public Class frmGame
 
                     ' These rows are shown as special events before the update on the same format
                     ' arguments below changes them.
-                    leaders = Database.QueryDataSet(String.Format(StringTable.ih(-820937357), GameState.yw(targetCountry), targetCountry), Nothing)
+                    leaders = Database.QueryDataSet(String.Format(StringTable.ih(-820937357), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
 
                     With leaders
                         For i = 0 To .jh(0) - 1
@@ -191,7 +191,7 @@ Partial Public Class frmGame
                         Next
                     End With
 
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820937311), GameState.yw(targetCountry), targetCountry), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820937311), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
 
                     ResetBoardView()
 

@@ -28,11 +28,11 @@ Partial Public Class frmGame
                     Exit Do
                 End If
 
-                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.Rules.GetTurnPhase(), rs1.GetInteger(StringTable.GetString(-820934313), 0, 0, 0))
+                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.Rules.GetPlayerSide(), rs1.GetInteger(StringTable.GetString(-820934313), 0, 0, 0))
                 ChanceOfRev = rs1.GetDouble(StringTable.GetString(-820932855), 0, 0, 0)
                 ' The bonus applies only to blocks on side 2, and it is added before the cap
                 ' below, so the total still cannot exceed 100.
-                If IsHoChiMinhInNorthVietnam() And GameState.GetBlockSide(rowBlockID) = 2 Then ChanceOfRev += GameState.RevolutionBonus
+                If IsHoChiMinhInNorthVietnam() And GameState.GetCountryBlock(rowBlockID) = 2 Then ChanceOfRev += GameState.BlockBonus
 
                 ' The cap keeps (100 - ChanceOfRev) at zero or above in every gain formula below.
                 ' For example, 85 plus a 30 bonus becomes 100, which gives a gain of 0.
@@ -133,17 +133,17 @@ Partial Public Class frmGame
                     ' The events are shown first, and then the statement at 105, which takes the
                     ' same two arguments, runs. Swapping these two steps would change which rows
                     ' the query returns.
-                    Dim rs6 As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetBlockSide(rowBlockID), rowBlockID), Nothing)
+                    Dim rs6 As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetCountryBlock(rowBlockID), rowBlockID), Nothing)
                     With rs6
                         For i As Integer = 0 To .GetCount(0) - 1
                             ShowSpecialEvent(179, .GetInteger(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820937300), .GetString(StringTable.GetString(-820920136), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & rowBlockID, Nothing)})
                         Next
                     End With
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820937311), GameState.GetBlockSide(rowBlockID), rowBlockID), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820937311), GameState.GetCountryBlock(rowBlockID), rowBlockID), Nothing)
                     ' The board and the world state are refreshed only after every database change
                     ' for a success is done.
                     ResetBoardView()
-                    GameState.UpdateWorldState()
+                    GameState.RefreshGlobals()
                 Else
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.SoundPath, StringTable.GetString(-820936277)}))
                     ShowTurnEvent(37, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetString(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
@@ -241,7 +241,7 @@ Partial Public Class frmGame
                 Dim RandomNumber As Integer = AppHelpers.RandomBetween(1, 100)
                 GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & rs1.GetString(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
                 GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & rs1.GetString(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
-                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.Rules.GetTurnPhase(), rs1.GetInteger(StringTable.GetString(-820934313), 0, 0, 0))
+                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.Rules.GetPlayerSide(), rs1.GetInteger(StringTable.GetString(-820934313), 0, 0, 0))
                 ChanceOfRev = rs1.GetDouble(StringTable.GetString(-820932855), 0, 0, 0)
                 ' The cap keeps every (100 - ChanceOfRev) term below at zero or above.
                 If ChanceOfRev > 100 Then

@@ -251,7 +251,7 @@ Partial Public Class frmGame
       Database.ExecuteInTransaction(StringTable.GetString(-820937870), Nothing)
     End If
 
-    GameState.RefreshData()
+    GameState.RefreshGlobals()
     GameState.BaseRate = Database.ExecuteDouble(StringTable.GetString(-820937852), Nothing)
 
     ' The AI level procedures run only for new games. UseDefault runs none.
@@ -408,7 +408,7 @@ Partial Public Class frmGame
               Else
                 ' The message's "7,5" placeholder becomes the unit name and "7, 5" becomes the
                 ' country name.
-                If AppHelpers.ShowYesNoDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.ConfirmMove).Replace("7,5", Unit.GetText(StringTable.GetString(-820920136), 0, 0, String.Empty)).Replace("7, 5", SelectedCountry.Name), GameState.GetUnitImage(Unit.GetInt(StringTable.GetString(-820932475), 0, 0, 0))) = DialogResult.Yes Then
+                If AppHelpers.ShowYesNoDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.ConfirmMove).Replace("7,5", Unit.GetText(StringTable.GetString(-820920136), 0, 0, String.Empty)).Replace("7, 5", SelectedCountry.Name), GameState.GetAgentImage(Unit.GetInt(StringTable.GetString(-820932475), 0, 0, 0))) = DialogResult.Yes Then
                   Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820939449), SelectedCountry.ID, Unit.GetText(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                   SimulateLeftClick(CInt(SelectedCountry.ID))
                 Else

@@ -154,7 +154,7 @@ Partial Public Class frmGame
                         GetInfoLabel16().Text = String.Empty
                         ' A mark count of 0 leaves the label empty, because the loop runs from 0
                         ' to count-1.
-                        For markIndex = 0 To GameState.yh(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0)) - 1
+                        For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0)) - 1
                             GetInfoLabel16().Text &= StringTable.ih(-820907219)
                         Next
                     Case 2
@@ -166,7 +166,7 @@ Partial Public Class frmGame
                 Select Case DataSetValues.GetIntOrDefault(countryData, "HideTechnologyLevel2", 0, 0, 0)
                     Case 1
                         GetInfoLabel15().Text = String.Empty
-                        For markIndex = 0 To GameState.yi(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0)) - 1
+                        For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0)) - 1
                             GetInfoLabel15().Text &= StringTable.ih(-820907219)
                         Next
                     Case 2
@@ -178,7 +178,7 @@ Partial Public Class frmGame
                 Select Case DataSetValues.GetIntOrDefault(countryData, "HideTechnologyLevel3", 0, 0, 0)
                     Case 1
                         GetInfoLabel12().Text = String.Empty
-                        For markIndex = 0 To GameState.yj(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0)) - 1
+                        For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0)) - 1
                             GetInfoLabel12().Text &= StringTable.ih(-820907219)
                         Next
                     Case 2
@@ -190,7 +190,7 @@ Partial Public Class frmGame
                 Select Case DataSetValues.GetIntOrDefault(countryData, "HideTechnologyLevel4", 0, 0, 0)
                     Case 1
                         GetInfoLabel11().Text = String.Empty
-                        For markIndex = 0 To GameState.yk(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0)) - 1
+                        For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0)) - 1
                             GetInfoLabel11().Text &= StringTable.ih(-820907219)
                         Next
                     Case 2
@@ -202,7 +202,7 @@ Partial Public Class frmGame
                 Select Case DataSetValues.GetIntOrDefault(countryData, "HideTechnologyLevel5", 0, 0, 0)
                     Case 1
                         GetInfoLabel09().Text = String.Empty
-                        For markIndex = 0 To GameState.yl(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0)) - 1
+                        For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0)) - 1
                             GetInfoLabel09().Text &= StringTable.ih(-820907219)
                         Next
                     Case 2

@@ -174,7 +174,7 @@ Partial Public Class frmGame
     ''' Setup screen elements to display info for the selected country when we are forcing units to be placed
     ''' </summary>
     Public Sub SetupDisplayWhenPlacingUnitsFromForcePool(ByVal country_id As Integer)
-        If GameState.yu(country_id) = 1 Then
+        If GameState.GetCountryBlock(country_id) = 1 Then
             GameState.pe = Image.FromFile(GameState.nn & "\flag.bmp")
             If GameState.Session.ahc = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
                 GetLabel42().Visible = True

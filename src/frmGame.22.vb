@@ -260,12 +260,12 @@ Partial Public Class frmGame
                         ' The attacker level is raised to 70 and the defender's set to 30 only
                         ' when the attacker is below 70. A higher attacker level is never
                         ' lowered here.
-                        If Database.ExecuteInt(String.Format(StringTable.GetString(-820936220), GameState.GetAttackerKey(CInt(SelectedCountry.ID)), SelectedCountry.ID), Nothing) < 70 Then
-                            Database.UpdateIntField(GameState.GetAttackerKey(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), 70, StringTable.GetString(-820932003) & SelectedCountry.ID)
-                            Database.UpdateIntField(GameState.GetDefenderKey(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & SelectedCountry.ID)
+                        If Database.ExecuteInt(String.Format(StringTable.GetString(-820936220), GameState.GetControlColumn(CInt(SelectedCountry.ID)), SelectedCountry.ID), Nothing) < 70 Then
+                            Database.UpdateIntField(GameState.GetControlColumn(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), 70, StringTable.GetString(-820932003) & SelectedCountry.ID)
+                            Database.UpdateIntField(GameState.GetOpposingControlColumn(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & SelectedCountry.ID)
                         End If
 
-                        Dim alliances As New RecordSet(String.Format(StringTable.GetString(-820936155), SelectedCountry.ID, CInt(GameState.Rules.GetMode())))
+                        Dim alliances As New RecordSet(String.Format(StringTable.GetString(-820936155), SelectedCountry.ID, CInt(GameState.Rules.GetPlayerSide())))
 
                         If alliances.GetCount(0) > 0 Then
 
@@ -301,7 +301,7 @@ Partial Public Class frmGame
 
                         ShowTurnEvent(94, 0, New String() {StringTable.GetString(-820932258), SelectedCountry.Name})
 
-                        Database.ExecuteInTransaction(StringTable.GetString(-820935819) & CStr(CInt(GameState.Rules.GetMode())) & StringTable.GetString(-820935793) & SelectedCountry.ID, Nothing)
+                        Database.ExecuteInTransaction(StringTable.GetString(-820935819) & CStr(CInt(GameState.Rules.GetPlayerSide())) & StringTable.GetString(-820935793) & SelectedCountry.ID, Nothing)
 
                         UpdateCountryStats(GameState.Session.GetCurrentPlayer())
                     End If
@@ -309,11 +309,11 @@ Partial Public Class frmGame
                     ' After either outcome, each returned row moves 3 points from attacker to
                     ' defender. The attacker is floored at 0 and the defender capped at 100,
                     ' e.g. attacker 2 becomes 0 and defender 99 becomes 100.
-                    Dim players As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Session.GetGameId(), SelectedCountry.ID), Nothing)
+                    Dim players As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Session.GetSideKey(), SelectedCountry.ID), Nothing)
 
                     For index As Integer = 0 To players.GetCount(0) - 1
-                        Database.DecrementCounterFloored(GameState.GetAttackerKey(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & players.GetString(StringTable.GetString(-820932475), index, 0, String.Empty), 3, 0)
-                        Database.IncrementCounterCapped(GameState.GetDefenderKey(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & players.GetString(StringTable.GetString(-820932475), index, 0, String.Empty), 3, 100)
+                        Database.DecrementCounterFloored(GameState.GetControlColumn(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & players.GetString(StringTable.GetString(-820932475), index, 0, String.Empty), 3, 0)
+                        Database.IncrementCounterCapped(GameState.GetOpposingControlColumn(CInt(SelectedCountry.ID)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & players.GetString(StringTable.GetString(-820932475), index, 0, String.Empty), 3, 100)
                     Next
                 End If
             End If

@@ -65,8 +65,8 @@ Partial Public Class frmGame
                 Database.ExecuteInTransaction(StringTable.GetString(-820935819) & GameState.GameVariables.GetString(StringTable.GetString(-820917622), 0, 0, String.Empty) & StringTable.GetString(-820935793) & intCountryID, Nothing)
                 ' The same 5 points move from the other side column to this one, held within 0 to
                 ' 100. Both calls key on the same country.
-                Database.IncrementCounterCapped(GameState.GetSideColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & GameState.GameVariables.GetString(StringTable.GetString(-820917558), 0, 0, String.Empty), 5, 100)
-                Database.DecrementCounterFloored(GameState.GetOtherSideColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & GameState.GameVariables.GetString(StringTable.GetString(-820917558), 0, 0, String.Empty), 5, 0)
+                Database.IncrementCounterCapped(GameState.GetControlColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & GameState.GameVariables.GetString(StringTable.GetString(-820917558), 0, 0, String.Empty), 5, 100)
+                Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & GameState.GameVariables.GetString(StringTable.GetString(-820917558), 0, 0, String.Empty), 5, 0)
 
                 tOrder = New RecordSet(String.Format(StringTable.GetString(-820937637), intCountryID, GameState.GameVariables.GetString(StringTable.GetString(-820917622), 0, 0, String.Empty)))
 
@@ -112,8 +112,8 @@ Partial Public Class frmGame
                         ' Each donor's own amount moves from the other side column to this one,
                         ' capped at 100 and floored at 0. A donor worth 30 on a value of 85 leaves
                         ' it at 100.
-                        Database.IncrementCounterCapped(GameState.GetSideColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & tDonors.GetString(StringTable.GetString(-820937382), i, 0, String.Empty), tDonors.GetInt(StringTable.GetString(-820937399), i, 0, 0), 100)
-                        Database.DecrementCounterFloored(GameState.GetOtherSideColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & tDonors.GetString(StringTable.GetString(-820937382), i, 0, String.Empty), tDonors.GetInt(StringTable.GetString(-820937399), i, 0, 0), 0)
+                        Database.IncrementCounterCapped(GameState.GetControlColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & tDonors.GetString(StringTable.GetString(-820937382), i, 0, String.Empty), tDonors.GetInt(StringTable.GetString(-820937399), i, 0, 0), 100)
+                        Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(intCountryID), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & tDonors.GetString(StringTable.GetString(-820937382), i, 0, String.Empty), tDonors.GetInt(StringTable.GetString(-820937399), i, 0, 0), 0)
                     Next
 
                 End If
@@ -192,7 +192,7 @@ Partial Public Class frmGame
 
                 ' Events are raised from these rows before the statement below updates the same
                 ' allied column.
-                tAllies = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetAlliedColumn(intCountryID), intCountryID), Nothing)
+                tAllies = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetCountryBlock(intCountryID), intCountryID), Nothing)
 
                 With tAllies
                     For i = 0 To .RowCount(0) - 1
@@ -200,7 +200,7 @@ Partial Public Class frmGame
                     Next
                 End With
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820937311), GameState.GetAlliedColumn(intCountryID), intCountryID), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820937311), GameState.GetCountryBlock(intCountryID), intCountryID), Nothing)
 
                 ResetBoardView()
 
@@ -294,7 +294,7 @@ Partial Public Class frmGame
 
                 End If
 
-                intSupport = Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.GetSideColumn(CInt(SelectedCountry.ID)) & StringTable.GetString(-820937135) & SelectedCountry.ID, Nothing)
+                intSupport = Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.GetControlColumn(CInt(SelectedCountry.ID)) & StringTable.GetString(-820937135) & SelectedCountry.ID, Nothing)
                 ' The player's side rises by 20 and is held between 70 and 99, and the other side
                 ' gets the remainder, so the two always sum to 100. A value of 30 becomes 70 with
                 ' 30 left over; 85 becomes 99 with 1.
@@ -302,7 +302,7 @@ Partial Public Class frmGame
                 If intSupport < 70 Then intSupport = 70
                 If intSupport > 99 Then intSupport = 99
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), GameState.GetSideColumn(CInt(SelectedCountry.ID)), intSupport, GameState.GetOtherSideColumn(CInt(SelectedCountry.ID)), 100 - intSupport, SelectedCountry.ID), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), GameState.GetControlColumn(CInt(SelectedCountry.ID)), intSupport, GameState.GetOpposingControlColumn(CInt(SelectedCountry.ID)), 100 - intSupport, SelectedCountry.ID), Nothing)
 
                 tNeighbours = New RecordSet(String.Format(StringTable.GetString(-820936155), SelectedCountry.ID, GameState.GameVariables.GetInt(StringTable.GetString(-820917622), 0, 0, 0)))
 

@@ -893,7 +893,7 @@ Partial Public Class frmGame
     ''' </summary>
     Private Sub AddChoiceLabel(ByVal type As GameState.OptionId, ByVal change As Boolean)
         If change Then
-            CreateChoiceLabel(type, GameState.Rules.GetActiveSide(), GameState.Rules.GetActiveSide())
+            CreateChoiceLabel(type, GameState.Rules.GetPlayerSide(), GameState.Rules.GetPlayerSide())
         Else
             CreateChoiceLabel(type, GameState.PlayerSide.Red, GameState.PlayerSide.Blue)
         End If

@@ -189,7 +189,7 @@ Partial Public Class frmGame
                 End If
                 If showPopup Then
                     If pictureId <> 0 Then
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.yq(pictureId))
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.GetAgentImage(pictureId))
                     Else
                         AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, Nothing)
                     End If
@@ -226,7 +226,7 @@ Partial Public Class frmGame
                 End If
                 If showPopup Then
                     If pictureId <> 0 Then
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.ys(pictureId))
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.GetAgentImage(pictureId))
                     Else
                         AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, Nothing)
                     End If

@@ -9,7 +9,7 @@ Partial Public Class frmGame
     Private Sub WriteRecordRows()
         ' The query text ends with the session value, and every later read uses row 0 of this
         ' result.
-        Dim netStatus As RecordSet = Database.QueryDataSet(StringTable.ih(-820930923) & CStr(GameState.Session.ahe()), Nothing)
+        Dim netStatus As RecordSet = Database.QueryDataSet(StringTable.ih(-820930923) & CStr(GameState.Session.GetPlayerSide()), Nothing)
 
         ' One counter serves all seven loops, and each For resets it to 0.
         Dim I As Integer

@@ -15,7 +15,7 @@ Public Class frmMasterPlan
     Private sng_TitleOffset_Start As Single
     Private sng_TitleOffset_Right As Single
     ''' <summary>
-    ''' The screen's background picture, a file in the GameState.imgRES_BKG folder.
+    ''' The screen's background picture, a file in the GameState.DataPath folder.
     ''' </summary>
     Private Const imgBKG_MasterPlan As String = "MasterPlan.png"
 
@@ -65,7 +65,7 @@ Public Class frmMasterPlan
         SetStyle(ControlStyles.UserPaint, True)
         SetStyle(ControlStyles.OptimizedDoubleBuffer, True)
         SetStyle(ControlStyles.AllPaintingInWmPaint, True)
-        BackgroundImage = Bitmap.FromFile(AppHelpers.CombinePaths(New String() {GameState.imgRES_BKG, imgBKG_MasterPlan}))
+        BackgroundImage = Bitmap.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, imgBKG_MasterPlan}))
         lblProceed.Image = GameState.icon_OK
         lblCancel.Image = GameState.icon_OK
 

@@ -186,7 +186,7 @@ Public Class frmMoneyAllocationForArrestDialog
         total += corruption_coefficient
         ' The adherents coefficient is added only when the base value has no dictator_adherents
         ' entry or reading it throws.
-        If CInt(GameState.Session.GetDictatorshipType()) = My.Forms.frmGame.SelectedCountry.Government Then
+        If CInt(GameState.Session.GetPlayerSide()) = My.Forms.frmGame.SelectedCountry.Government Then
             Dim has_adherents As Boolean
             Try
                 If Not GameState.BaseVariables.GetObjectAsDouble("dictator_adherents", 0, 0, 0).HasValue Then

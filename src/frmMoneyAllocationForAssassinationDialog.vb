@@ -212,14 +212,14 @@ Public Class frmMoneyAllocationForAssassinationDialog
             ' Worked example: volunteers 10, equal Totals, 500,000 Rub, ID7 80, own incidents 2,
             ' enemy 1 gives (10*1*0.8 + 10)*1 + (3-2)*5 = 23. The 1s cancel, so only the incident
             ' difference counts, at 5 points each.
-            result = ((.GetValue("Volunteers3", 0, 0, 0) + .GetValue("Volunteers4", 0, 0, 0)) * (.GetValue("Totals", 0, 0, 0) / GameState.EnemyVariables.GetValue("Totals", 0, 0, 0)) * 0.8 + Me.Value / 50000) * (.GetValue("ID7", 0, 0, 0) / 80) + (1 + Database.ExecuteInt("QUERY_ASSASSINATION_INCIDENTS_OWN " & CStr(.GetValue("Country", 0, 0, 0)), Nothing) - (1 + Database.ExecuteInt("QUERY_ASSASSINATION_INCIDENTS_ENEMY " & CStr(GameState.EnemyVariables.GetValue("Country", 0, 0, 0)), Nothing))) * 5
+            result = ((.GetValue("Volunteers3", 0, 0, 0) + .GetValue("Volunteers4", 0, 0, 0)) * (.GetValue("Totals", 0, 0, 0) / GameState.TargetVariables.GetValue("Totals", 0, 0, 0)) * 0.8 + Me.Value / 50000) * (.GetValue("ID7", 0, 0, 0) / 80) + (1 + Database.ExecuteInt("QUERY_ASSASSINATION_INCIDENTS_OWN " & CStr(.GetValue("Country", 0, 0, 0)), Nothing) - (1 + Database.ExecuteInt("QUERY_ASSASSINATION_INCIDENTS_ENEMY " & CStr(GameState.TargetVariables.GetValue("Country", 0, 0, 0)), Nothing))) * 5
 
             ' The defense bonus applies only when the session government matches the selected
             ' country's. It is added when the enemy's Volunteers15 is missing or its lookup
             ' throws.
-            If CInt(GameState.Session.GetGovernment()) = My.Forms.frmGame.SelectedCountry.Government Then
+            If CInt(GameState.Session.GetPlayerSide()) = My.Forms.frmGame.SelectedCountry.Government Then
                 Try
-                    If Not GameState.EnemyVariables.GetNullableValue("Volunteers15", 0, 0, 0).HasValue Then
+                    If Not GameState.TargetVariables.GetNullableValue("Volunteers15", 0, 0, 0).HasValue Then
                         fHasValue = False
                     Else
                         fHasValue = True

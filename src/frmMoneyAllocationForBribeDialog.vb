@@ -94,7 +94,7 @@ Public Class frmMoneyAllocationForBribeDialog
 
     Private Function GetBribeSum() As String
         Dim result As Double
-        With GameState.PlayerVariables
+        With GameState.TargetVariables
             ' Sum = (bonus + units anti-spy improvement) × 600 × thief skill^1.5 ÷ game-wide
             ' improvement × difficulty ÷ 80. Example: 2 × 600 × 8 ÷ 2 × 80 ÷ 80 = 4800.
             result = (.GetValue("BonusAntiSpyChanceImprovement", 0, 0, 0.0) + .GetValue("UnitsAntiSpyChanceImprovement", 0, 0, 0.0)) * 600 * _

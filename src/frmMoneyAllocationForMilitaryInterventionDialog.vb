@@ -104,7 +104,7 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     Dim ret_val As Double
     Dim c As Country = frmGame.SelectedCountry
     ' Worked example: a first query of 400 and a second of 60 give 100 + 20 - (80 - 60) = 100.
-    ret_val = 100 + Database.ExecuteDouble(StringTable.ih(-820947771) & c.ID, Nothing) / 20.0 - (80 - Database.ExecuteDouble(StringTable.ih(-820947689) & GameState.NationsOrder(CInt(c.ID)) & StringTable.ih(-820947707) & c.ID, Nothing))
+    ret_val = 100 + Database.ExecuteDouble(StringTable.ih(-820947771) & c.ID, Nothing) / 20.0 - (80 - Database.ExecuteDouble(StringTable.ih(-820947689) & GameState.GetControlColumn(CInt(c.ID)) & StringTable.ih(-820947707) & c.ID, Nothing))
     ' Clamped to 1..100 so the shown chance is never zero and never above certainty.
     If ret_val > 100 Then ret_val = 100
     If ret_val < 1 Then ret_val = 1

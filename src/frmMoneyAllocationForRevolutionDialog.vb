@@ -185,13 +185,13 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
             militia_count = .GetIntValue(StringTable.GetString(-820917558), 0, 0, 0)
             ' Each 50,000 allocated adds one point before the final multiplier. For example,
             ' 150000 adds 3.
-            rebels_count_influence_needed = ((100 - Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.GetEntityCode(militia_count) & StringTable.GetString(-820937135) & CStr(militia_count), Nothing)) / _
+            rebels_count_influence_needed = ((100 - Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.GetControlColumn(militia_count) & StringTable.GetString(-820937135) & CStr(militia_count), Nothing)) / _
                 Math.Pow(Database.ExecuteInt(StringTable.GetString(-820947610) & CStr(militia_count), Nothing), 0.1) + _
                 (.GetIntValue(StringTable.GetString(-820908054), 0, 0, 0) + .GetIntValue(StringTable.GetString(-820932775), 0, 0, 0) + .GetDoubleValue(StringTable.GetString(-820941610), 0, 0, 0.0)) / 10 + _
                 Me._value / 50000 + .GetIntValue(StringTable.GetString(-820934428), 0, 0, 0) / 2) * _
                 (.GetIntValue(StringTable.GetString(-820940500), 0, 0, 0) / 80)
             ' The bonus is added before the cap below, so the result still never goes above 100.
-            If My.Forms.frmGame.IsHoChiMinhInNorthVietnam() And GameState.GetGovernmentType(militia_count) = 2 Then rebels_count_influence_needed += GameState.DefensiveBonus
+            If My.Forms.frmGame.IsHoChiMinhInNorthVietnam() And GameState.GetCountryBlock(militia_count) = 2 Then rebels_count_influence_needed += GameState.BlockBonus
         End With
         If rebels_count_influence_needed > 100 Then rebels_count_influence_needed = 100
         ' Above 99 the right arrow is hidden, so the player cannot add money that would gain

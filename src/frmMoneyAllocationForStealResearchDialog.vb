@@ -240,7 +240,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
                 + GameState.GameVariables.map_get_double("number_of_researchers_double", 0, 0, 0.0) / 2.0) _
                 * (GameState.GameVariables.map_get_double("sci_mult", 0, 0, 0.0) / 80.0) _
                 + (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.GameVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing) _
-                - (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.EnemyVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing))) * 5.0
+                - (1.0 + Database.ExecuteDouble("empire_avg_sci_boost_map" & GameState.TargetVariables.get_int("empire_real_norm_govt_type", 0, 0, 0), Nothing))) * 5.0
         End With
 
         ' The value is capped at 100 so the label never shows more than certainty.

@@ -180,7 +180,7 @@ Partial Public Class frmResearch
 
         ' The closing sound file depends on the current music theme. The theme number is joined
         ' directly to the name suffix before the path is combined with the application path.
-        SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.AppPath, CStr(GameState.MusicTheme) & StringTable.GetString(-820907441)}), True)
+        SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.AppPath, CStr(GameState.SoundTheme) & StringTable.GetString(-820907441)}), True)
 
         GameState.SendWindowMessage(Me.Handle.ToInt32, 1000, 589824)
 
