@@ -21,9 +21,9 @@ Module DisplaySettings
         mode.PelsWidth = width
         mode.PelsHeight = height
         mode.DisplayFrequency = frequency
-        ' Flag 4 (CDS_TEST) only checks the mode. 0 means it can be applied now, and 1 means a
+        ' Flag 2 (CDS_TEST) only checks the mode. 0 means it can be applied now, and 1 means a
         ' restart is needed.
-        result = ChangeDisplaySettings(mode, 4)
+        result = ChangeDisplaySettings(mode, 2)
         Select Case result
             Case 1
                 Dim answer As MsgBoxResult = MsgBox(StringTable.ih(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.ih(-820904836))
@@ -40,8 +40,12 @@ Module DisplaySettings
                 ' If the requested rate is rejected, the same size is tried at 60 Hz before the
                 ' error is shown.
                 mode.DisplayFrequency = 60
-                Select Case ChangeDisplaySettings(mode, 4)
+                Select Case ChangeDisplaySettings(mode, 2)
                     Case 1
+                        Dim answer As MsgBoxResult = MsgBox(StringTable.ih(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.ih(-820904836))
+                        If answer = MsgBoxResult.Yes Then
+                            ExitWindowsEx(2, 0)
+                        End If
                     Case 0
                         ChangeDisplaySettings(mode, 1)
                         SendMessage(New IntPtr(&HFFFF), &H7E, wParam, lParam)
@@ -62,7 +66,7 @@ Module DisplaySettings
         testMode.PelsWidth = 1024
         testMode.PelsHeight = 768
         testMode.BitsPerPel = 32
-        Dim result As Integer = ChangeDisplaySettings(testMode, 4)
+        Dim result As Integer = ChangeDisplaySettings(testMode, 2)
         If result = 0 Then
             ' Flag 0 changes the mode only for this session, without writing it to the registry.
             result = ChangeDisplaySettings(testMode, 0)
@@ -86,7 +90,7 @@ Module DisplaySettings
     Public Function GetRefreshRate() As Integer
         Dim mode As DevMode = New DevMode()
         For i As Integer = 0 To 9 Step 1
-            EnumDisplaySettings(0, 0, mode)
+            EnumDisplaySettings(0, -1, mode)
         Next
         Return mode.DisplayFrequency
     End Function
