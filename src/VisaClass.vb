@@ -83,8 +83,8 @@ Public NotInheritable Class SoundPlayer
     End Sub
 
     ''' <summary>
-    ''' The mode value is passed to PlayOggFile as the play id. StopAllOggTracks only stops ids 0
-    ''' through 8.
+    ''' The mode value is passed to PlayOggFile as the play id. StopAllOggTracks stops ids 0
+    ''' through 11.
     ''' </summary>
     Public Shared Function PlayOggTrack(ByVal fileName As String, ByVal mode As PlayMode) As Integer
         If OggManager Is Nothing Then
@@ -217,7 +217,7 @@ Public NotInheritable Class SoundPlayer
         PlaySound(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955247)}), IntPtr.Zero, 1)
     End Sub
     ''' <summary>
-    ''' Stops the Windows Media Player stream first, then tries Ogg ids 0 through 8 inclusive. Each
+    ''' Stops the Windows Media Player stream first, then tries Ogg ids 0 through 11 inclusive. Each
     ''' failure is swallowed so that one bad id does not stop the loop early.
     ''' </summary>
     Public Shared Sub StopAllOggTracks()
@@ -230,7 +230,7 @@ Public NotInheritable Class SoundPlayer
 
             End Try
             playId += 1
-        Loop While playId <= 8
+        Loop While playId <= 11
     End Sub
     Public Shared Function PlayIntroSound() As Integer
         Return PlaySound(StringTable.ih(-820955261), IntPtr.Zero, 1)
@@ -326,9 +326,9 @@ Public Module DataSetValues
         Return CDec(defaultValue)
     End Function
     Public Function GetDateOrDefault(ByVal ds As DataSet, ByVal columnName As String, ByVal rowIndex As Integer, ByVal tableIndex As Integer, Optional ByVal defaultValue As DateTime = Nothing) As DateTime
-        ' The argument is replaced here. An empty cell, or any conversion error caught below,
-        ' always yields DateTimePicker.MinimumDateTime.
-        defaultValue = DateTimePicker.MinimumDateTime
+        ' When no default is passed, it is replaced here, so an empty cell, or any conversion
+        ' error caught below, yields DateTimePicker.MinimumDateTime.
+        If defaultValue = Nothing Then defaultValue = DateTimePicker.MinimumDateTime
         Try
             If Not ds.Tables(tableIndex).Rows(rowIndex).Item(columnName).ToString = String.Empty Then
                 Return CDate(ds.Tables(tableIndex).Rows(rowIndex).Item(columnName))
@@ -420,7 +420,7 @@ Public NotInheritable Class LabelItem
     Public Sub DrawText(ByVal e As System.Windows.Forms.PaintEventArgs, ByVal isSelected As Boolean, ByVal offSetX As Integer, ByVal offSetY As Integer)
         ' The black offset copy is drawn first so that the main text paints over it as a shadow.
         If isSelected Then
-            e.Graphics.DrawString(Me._text.Substring(0, 15), Me._font, Brushes.Black, Me._location.X + offSetX, Me._location.Y + offSetY)
+            e.Graphics.DrawString(Me._text, Me._font, Brushes.Black, Me._location.X + offSetX, Me._location.Y + offSetY)
         End If
         ' The main text ignores the offsets and always draws at _location.
         e.Graphics.DrawString(Me._text, Me._font, Me._brush, Me._location.X, Me._location.Y)
