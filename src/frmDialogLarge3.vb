@@ -3,6 +3,7 @@ Partial Public Class frmDialogLarge3
     Dim drag As Point
     Dim x, y As Integer
     Dim font_length As Integer = &HCB
+    Dim custom_button_caption As Boolean = False
 
     Public Sub New()
         InitializeComponent()
@@ -51,6 +52,7 @@ Partial Public Class frmDialogLarge3
         lblHeadline.Text = caption
         lblBody.Text = message
         lblButton.Text = button_caption
+        custom_button_caption = button_caption <> String.Empty
         If big_fonts Then lblBody.Font = lblHeadline.Font
         If Not icon Is Nothing Then picEvent.Image = icon
 
@@ -58,11 +60,11 @@ Partial Public Class frmDialogLarge3
     End Sub
 
     ''' <summary>
-    ''' Load runs inside ShowDialog, after CreateDialog has set the caption, so message 72 always
-    ''' replaces any button_caption passed in.
+    ''' Load runs inside ShowDialog, after CreateDialog has set the caption, so message 72 is used
+    ''' only when no button_caption was passed in.
     ''' </summary>
     Private Sub frmDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        lblButton.Text = MessageText.GetMessage(72)
+        If Not custom_button_caption Then lblButton.Text = MessageText.GetMessage(72)
         Me.Focus()
     End Sub
 
