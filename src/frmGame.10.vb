@@ -115,7 +115,9 @@ Partial Public Class frmGame
             Application.DoEvents()
             With frmNucAndDeviceDialog
                 Try
+                    Dim imgOldBackground As Image = .BackgroundImage
                     .BackgroundImage = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.BasePath, StringTable.GetString(-820931714)}))
+                    If imgOldBackground IsNot Nothing Then imgOldBackground.Dispose()
                 Catch errExc As Exception
                     AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.ImageLoadError).Replace(StringTable.GetString(-820905079), StringTable.GetString(-820931714)), StringTable.GetString(-820904643), False, Nothing)
                 End Try
@@ -175,6 +177,12 @@ Partial Public Class frmGame
             End If
         End If
 
+        With frmNucAndDeviceDialog
+            If .picCF.Image IsNot Nothing Then .picCF.Image.Dispose()
+            If .picCF.BackgroundImage IsNot Nothing Then .picCF.BackgroundImage.Dispose()
+            If .BackgroundImage IsNot Nothing Then .BackgroundImage.Dispose()
+            .Dispose()
+        End With
         Return lngRetVal
     End Function
 #End Region
