@@ -412,7 +412,7 @@ Partial Public Class frmGame
                 End If
 
                 If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820934084)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820934384)))
                     ShowTurnEvent(13, GameState.nx.jc(StringTable.ih(-820932475), 0, 0, 0), StringTable.ih(-820932312), GameState.nx.je(StringTable.ih(-820919693), 0, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & GameState.nx.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing))
                     Database.ExecuteInTransaction(String.Format(StringTable.ih(-820932182), GameState.nx.je(StringTable.ih(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
