@@ -172,7 +172,7 @@ Partial Public Class frmGame
 
                 GameState.TargetCountry = country
 
-                Dim dlg As New frmMoneyAllocationForAssassinationDialog
+                Using dlg As New frmMoneyAllocationForAssassinationDialog
                 ' The player's available money is the upper limit for the amount slider.
                 dlg.MaxValue = availableMoney
                 dlg.GetPromptLabel().Text = MessageText.GetMessage(MessageText.MessageCode.AmountPrompt)
@@ -277,6 +277,7 @@ Partial Public Class frmGame
                     ResetBoardView()
                     Exit Sub
                 End If
+                End Using
             Else
                 _assassinationMode = False
             End If
@@ -288,6 +289,7 @@ Partial Public Class frmGame
         For Each lbl As Label In _countryLabels
             GetPage17().Controls.Remove(lbl)
             GetGamePage02().Controls.Remove(lbl)
+            lbl.Dispose()
         Next
         _countryLabels.Clear()
         ' 245 is the baseline height from which choice labels are stacked for this click.
@@ -329,10 +331,14 @@ Partial Public Class frmGame
         With GetNetworkTextLabel()
             ' Label 17 sits right after the measured text of the network caption. It is sized to
             ' 1.5 times its own text width for slack.
-            GetStatusLabel17().Left = CInt(CSng(.Left + .CreateGraphics().MeasureString(.Text, .Font).Width))
+            Using g As System.Drawing.Graphics = .CreateGraphics()
+                GetStatusLabel17().Left = CInt(CSng(.Left + g.MeasureString(.Text, .Font).Width))
+            End Using
         End With
         With GetStatusLabel17()
-            .Width = CInt(.CreateGraphics().MeasureString(.Text, .Font).Width * 1.5)
+            Using g As System.Drawing.Graphics = .CreateGraphics()
+                .Width = CInt(g.MeasureString(.Text, .Font).Width * 1.5)
+            End Using
         End With
         ' Exactly one of the three blocks below runs. This one covers the own side with both the
         ' bribable and support fields above zero. The next covers the own side with either field
