@@ -135,6 +135,7 @@ Partial Public Class frmGame
         If Not IsNothing(SelectedCountry) Then
             Try
                 'Set our flags
+                Dim previousFlag As Image = GameState.pe
                 If SelectedCountry.Government = 1 Then
                     GameState.pe = Image.FromFile(GameState.nn & "\flag.bmp")
                     ' And does not short-circuit, so the IsActive query runs even when the player
@@ -152,6 +153,9 @@ Partial Public Class frmGame
                     Else
                         GetLabel42().Visible = False
                     End If
+                End If
+                If previousFlag IsNot Nothing AndAlso previousFlag IsNot GameState.pe Then
+                    previousFlag.Dispose()
                 End If
                 ' Centres the piece image on the midpoint of the country and subregion
                 ' coordinates. The \ binds before the minus, so half the image width is
@@ -319,7 +323,7 @@ Partial Public Class frmGame
                     rounds_remaining = 0
                 End If
 
-                Database.ExecuteInTransaction(String.Format("Accuracy=[Accuracy] + {0}, Stealth=[Stealth] + {1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
+                Database.ExecuteInTransaction(String.Format("Accuracy={0}, Stealth={1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
                 Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing)
 
                 ' ModelId 1 is recorded with type 1; every other model is recorded with type 2.
@@ -394,7 +398,7 @@ Partial Public Class frmGame
                         rounds_remaining = 0
                     End If
 
-                    Database.ExecuteInTransaction(String.Format("Accuracy=[Accuracy] + {0}, Stealth=[Stealth] + {1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
+                    Database.ExecuteInTransaction(String.Format("Accuracy={0}, Stealth={1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
 
                 End If
             End If
