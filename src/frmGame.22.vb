@@ -222,6 +222,7 @@ Partial Public Class frmGame
 
             SimulateLeftClick(GameState.GameVariables.GetInt(StringTable.GetString(-820917558), 0, 0, 0))
         End If
+        frmMoneyAllocation.Dispose()
     End Sub
 
     ''' <summary>
@@ -318,6 +319,7 @@ Partial Public Class frmGame
                 End If
             End If
         End With
+        frmMoneyAllocation.Dispose()
         ' This runs on every exit path, including cancel and a refusal for lack of money.
         SimulateLeftClick(CInt(SelectedCountry.ID))
     End Sub
