@@ -179,6 +179,8 @@ Partial Public Class frmGame
             'Activate the Continue button
             .CreateOKDialog()
         End With
+        TZG.picEvent.Image.Dispose()
+        TZG.Dispose()
     End Sub
 
     Private Function GetPendingEventName() As String
