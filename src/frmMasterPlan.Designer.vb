@@ -52,7 +52,7 @@ Partial Class frmMasterPlan
         Me.lblProceed.Name = "lblProceed"
         Me.lblProceed.Size = New System.Drawing.Size(139, 33)
         Me.lblProceed.TabIndex = 18
-        Me.lblProceed.Text = "CANCEL"
+        Me.lblProceed.Text = "PROCEED"
         Me.lblProceed.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         Me.lblProceed.Visible = False
         '
