@@ -91,7 +91,9 @@ Public Class frmMasterPlan
         sbMPMilitary.Value = Database.ExecuteInt("SELECT Funding FROM MasterPlan WHERE Name = 'MasterPlanMilitaryFunding'", Nothing)
         sbMPTechnology.Value = Database.ExecuteInt("SELECT Funding FROM MasterPlan WHERE Name = 'MasterPlanTechnologyFunding'", Nothing)
         'Measure Strings to get proper centering
-        sng_TitleWidth = Drawing.Graphics.FromHwnd(Handle).MeasureString(sMPTitle, ft, Me.Width).Width
+        Using g As Drawing.Graphics = Drawing.Graphics.FromHwnd(Handle)
+            sng_TitleWidth = g.MeasureString(sMPTitle, ft, Me.Width).Width
+        End Using
         ' Center the title in the form width. The separator starts 40 px further left. Example:
         ' width 680 and title width 300 give a title at x = 190 and a separator at x = 150.
         sng_TitleOffset_Start = ((Me.Width - sng_TitleWidth) / 2) - 40
