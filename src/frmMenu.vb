@@ -74,6 +74,7 @@ Public Class frmMenu
         'check populating en database and script.
         If GameState.IsDatabasePresent() = False Then
             Me.Close()
+            Exit Sub
         End If
         GameState.BuildMenu()
         JoinMenuItems()
@@ -441,6 +442,7 @@ Public Class frmMenu
             End If
             If GameState.vsQuitmenu = StringTable.GetString(-820945145) Then  'levels
                 Dim fdnumFont As Font
+                Dim ownsFont As Boolean = False
                 Try
                     ' The header font comes from the first level label. With no levels, or on any
                     ' exception, a 14 px bold fallback is used instead.
@@ -448,14 +450,17 @@ Public Class frmMenu
                         fdnumFont = GameState.vlLevels(0).GetFont()
                     Else
                         fdnumFont = New Font(StringTable.GetString(-820905819), 14, FontStyle.Bold, GraphicsUnit.Pixel, 0)
+                        ownsFont = True
                     End If
                 Catch ex As Exception
                     fdnumFont = New Font(StringTable.GetString(-820905819), 14, FontStyle.Bold, GraphicsUnit.Pixel, 0)
+                    ownsFont = True
                 End Try
                 ' The headers sit at X 520 and 630 on Y 320. That is the sub-menu column start,
                 ' one 16 px row above the first level row at 336.
                 e.Graphics.DrawString(MessageText.GetMessage(MessageText.MessageCode.boresolution), fdnumFont, Brushes.Yellow, 520, 320)
                 e.Graphics.DrawString(MessageText.GetMessage(MessageText.MessageCode.bomodality), fdnumFont, Brushes.Yellow, &H276, 320)
+                If ownsFont Then fdnumFont.Dispose()
 
                 For Each ut As LabelItem In GameState.vlLevels
                     ut.DrawText(e, False, 3, 3)
