@@ -184,7 +184,7 @@ Public Class frmMoneyAllocationForAssassinationDialog
             Return tempValue
         End Get
         Set(ByVal Value As Long)
-            lblValue.Text = Value.ToString("N0") & " Rub"
+            lblValue.Text = Value.ToString("N0", System.Globalization.CultureInfo.InvariantCulture) & " Rub"
             ' This must follow the label update, because CalculateProbabilityPercentage reads the
             ' amount back through Value.
             lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbabilityPercentage.ToString)

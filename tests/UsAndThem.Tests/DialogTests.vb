@@ -27,6 +27,17 @@ Public Class DialogTests
         Assert.Equal(100000, dialog.Value)
         For i As Integer = 1 To 3 : Click(dialog.picLeftArrow) : Next
         Assert.Equal(0, dialog.Value)
+        ' The assassination dialog reads its amount back from its label, also where digits are
+        ' grouped with spaces. The chance its setter then works out needs the database.
+        Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("ru-RU")
+        Try
+            Dim assassination As New frmMoneyAllocationForAssassinationDialog()
+            Assert.ThrowsAny(Of Exception)(Sub() assassination.Value = 100000)
+            Assert.Equal(100000, assassination.Value)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = culture
+        End Try
     End Sub
 
     <Fact>
