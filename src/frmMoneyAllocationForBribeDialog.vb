@@ -50,6 +50,7 @@ Public Class frmMoneyAllocationForBribeDialog
     End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
+        lblProbability.Text = message
         Me.ShowDialog()
     End Sub
 
