@@ -125,7 +125,9 @@ Partial Public Class frmResearch
 
         With GetItemPicture()
             ' Image.FromFile keeps the file open while the image is in use.
+            Dim oldImage As Image = .Image
             .Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.BasePath, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(data, StringTable.GetString(-820932418), 0, 0, String.Empty)}))
+            If oldImage IsNot Nothing Then oldImage.Dispose()
             ' The picture is centred horizontally under the term label and vertically between the
             ' status label's bottom and the term label's top. With the status label at 100, height
             ' 20, the term label at 200 and a picture height of 60, the top is 120 + 40 - 30 =
@@ -644,6 +646,7 @@ Partial Public Class frmResearch
                 x = t - value1
                 If x >= 0 Then
                     GetLabelByName(textbox1).Text = x & "%"
+                    GetLabelByName(dpb).Text = tempVar & "%"
                 Else
                     GetLabelByName(textbox1).Text = "0%"
                     GetLabelByName(dpb).Text = 100 - value1 & "%"
@@ -655,6 +658,7 @@ Partial Public Class frmResearch
                     x = t - value2
                     If x >= 0 Then
                         GetLabelByName(textbox0).Text = x & "%"
+                        GetLabelByName(dpb).Text = tempVar & "%"
                     Else
                         GetLabelByName(textbox0).Text = "0%"
                         GetLabelByName(dpb).Text = 100 - value2 & "%"
