@@ -26,7 +26,7 @@ Module DisplaySettings
         result = ChangeDisplaySettings(mode, 2)
         Select Case result
             Case 1
-                Dim answer As MsgBoxResult = MsgBox(StringTable.ih(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.ih(-820904836))
+                Dim answer As MsgBoxResult = MsgBox(StringTable.GetString(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.GetString(-820904836))
                 If answer = MsgBoxResult.Yes Then
                     ExitWindowsEx(2, 0)
                 End If
@@ -42,7 +42,7 @@ Module DisplaySettings
                 mode.DisplayFrequency = 60
                 Select Case ChangeDisplaySettings(mode, 2)
                     Case 1
-                        Dim answer As MsgBoxResult = MsgBox(StringTable.ih(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.ih(-820904836))
+                        Dim answer As MsgBoxResult = MsgBox(StringTable.GetString(-820904936), MsgBoxStyle.YesNo Or MsgBoxStyle.SystemModal, StringTable.GetString(-820904836))
                         If answer = MsgBoxResult.Yes Then
                             ExitWindowsEx(2, 0)
                         End If
@@ -50,7 +50,7 @@ Module DisplaySettings
                         ChangeDisplaySettings(mode, 1)
                         SendMessage(New IntPtr(&HFFFF), &H7E, wParam, lParam)
                     Case Else
-                        MsgBox(String.Format(StringTable.ih(-820904860), width, height, frequency), MsgBoxStyle.SystemModal, StringTable.ih(-820904716))
+                        MsgBox(String.Format(StringTable.GetString(-820904860), width, height, frequency), MsgBoxStyle.SystemModal, StringTable.GetString(-820904716))
                 End Select
         End Select
     End Sub

@@ -344,7 +344,7 @@ Public NotInheritable Class GameState
     ''' The bloc a country belongs to (1 or 2), read with the code's own per-country query.
     ''' </summary>
     Public Shared Function GetCountryBlock(ByVal countryId As Integer) As Integer
-        Return CInt(Database.ExecuteScalar(StringTable.ih(-820917348) & countryId, Nothing))
+        Return CInt(Database.ExecuteScalar(StringTable.GetString(-820917348) & countryId, Nothing))
     End Function
 
     ''' <summary>
@@ -352,8 +352,8 @@ Public NotInheritable Class GameState
     ''' (the column pair the engine picks the same way from the same query).
     ''' </summary>
     Public Shared Function GetControlColumn(ByVal countryId As Integer) As String
-        If GetCountryBlock(countryId) = 1 Then Return StringTable.ih(-820905441)
-        Return StringTable.ih(-820905469)
+        If GetCountryBlock(countryId) = 1 Then Return StringTable.GetString(-820905441)
+        Return StringTable.GetString(-820905469)
     End Function
 
     Public Shared Function yt(ByVal countryId As Integer) As String
@@ -364,8 +364,8 @@ Public NotInheritable Class GameState
     ''' The support column of the other bloc, the one GetControlColumn does not return.
     ''' </summary>
     Public Shared Function GetOpposingControlColumn(ByVal countryId As Integer) As String
-        If GetCountryBlock(countryId) = 1 Then Return StringTable.ih(-820905469)
-        Return StringTable.ih(-820905441)
+        If GetCountryBlock(countryId) = 1 Then Return StringTable.GetString(-820905469)
+        Return StringTable.GetString(-820905441)
     End Function
 
     Public Shared Function yv(ByVal countryId As Integer) As String
@@ -466,7 +466,7 @@ Public NotInheritable Class GameState
     ''' the engine writes).
     ''' </summary>
     Public Shared Function CalculateSupport() As Double
-        Return Database.ExecuteDouble("SELECT AVG(" & StringTable.ih(-820905441) & ") FROM " & StringTable.ih(-820936140), Nothing)
+        Return Database.ExecuteDouble("SELECT AVG(" & StringTable.GetString(-820905441) & ") FROM " & StringTable.GetString(-820936140), Nothing)
     End Function
 
     ''' <summary>

@@ -25,11 +25,11 @@ Public NotInheritable Class SoundPlayer
         GameState.oe = mode
         ' The extension decides the backend. Only the first branch returns PlaySound's result;
         ' every other path returns the Function default of 0.
-        If fileName.EndsWith(StringTable.ih(-820907441)) Then
+        If fileName.EndsWith(StringTable.GetString(-820907441)) Then
             ' 1 is SND_ASYNC, so this returns at once instead of blocking until the sound ends.
             Return PlaySound(fileName, IntPtr.Zero, 1)
         End If
-        If fileName.EndsWith(StringTable.ih(-820955711)) Then
+        If fileName.EndsWith(StringTable.GetString(-820955711)) Then
             ' The manager is created on first use. If construction fails, the message box is shown
             ' and OggManager stays Nothing. Later calls then throw inside the Try blocks and
             ' report through MsgBox instead of crashing.
@@ -52,7 +52,7 @@ Public NotInheritable Class SoundPlayer
             Catch ex As Exception
                 MsgBox(ex.Message)
             End Try
-        ElseIf fileName.EndsWith(StringTable.ih(-820955660)) Then
+        ElseIf fileName.EndsWith(StringTable.GetString(-820955660)) Then
             With BackgroundMusic
                 ' Close comes before Open so the previous track is released before the next one
                 ' loads.
@@ -63,13 +63,13 @@ Public NotInheritable Class SoundPlayer
                 .Looping = True
                 .Play()
             End With
-        ElseIf fileName.EndsWith(StringTable.ih(-820955665)) Or fileName.EndsWith(StringTable.ih(-820955678)) Or fileName.EndsWith(StringTable.ih(-820955626)) Then
+        ElseIf fileName.EndsWith(StringTable.GetString(-820955665)) Or fileName.EndsWith(StringTable.GetString(-820955678)) Or fileName.EndsWith(StringTable.GetString(-820955626)) Then
             ' The three MCI commands must be sent in this order. Only the last one passes a window
             ' handle, My.Forms.frmGame.Handle, as the callback window.
-            mciSendStringA(StringTable.ih(-820955639), String.Empty, 0, IntPtr.Zero)
-            mciSendStringA(StringTable.ih(-820955591) & fileName & StringTable.ih(-820955603), String.Empty, 0, IntPtr.Zero)
-            mciSendStringA(StringTable.ih(-820955569), String.Empty, 0, My.Forms.frmGame.Handle)
-        ElseIf fileName.EndsWith(StringTable.ih(-820955529)) Then
+            mciSendStringA(StringTable.GetString(-820955639), String.Empty, 0, IntPtr.Zero)
+            mciSendStringA(StringTable.GetString(-820955591) & fileName & StringTable.GetString(-820955603), String.Empty, 0, IntPtr.Zero)
+            mciSendStringA(StringTable.GetString(-820955569), String.Empty, 0, My.Forms.frmGame.Handle)
+        ElseIf fileName.EndsWith(StringTable.GetString(-820955529)) Then
             GameState.ua.URL = fileName
             GameState.ua.controls.play()
         End If
@@ -148,29 +148,29 @@ Public NotInheritable Class SoundPlayer
     Public Shared Sub PlayCategoryEffect(ByVal category As SoundCategory, ByVal looping As Boolean)
         Select Case category
             Case SoundCategory.Walk
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955542)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955542)}), looping)
             Case SoundCategory.BaseAttack
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955493)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955493)}), looping)
             Case SoundCategory.Attacker
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955517)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955517)}), looping)
             Case SoundCategory.AttackerDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955469)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955469)}), looping)
             Case SoundCategory.BaseDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955485)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955485)}), looping)
             Case SoundCategory.SoldierDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955442)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955442)}), looping)
             Case SoundCategory.SoldierDieUp
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955397)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955397)}), looping)
             Case SoundCategory.Hero
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955361)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955361)}), looping)
             Case SoundCategory.HeroDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955389)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955389)}), looping)
             Case SoundCategory.PanelButton
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955354)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955354)}), looping)
             Case SoundCategory.ClickCommand
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955314)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955314)}), looping)
             Case SoundCategory.DefendTower
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955282)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955282)}), looping)
         End Select
     End Sub
     ''' <summary>
@@ -188,33 +188,33 @@ Public NotInheritable Class SoundPlayer
     Public Shared Sub PlayCategoryLoop(ByVal category As SoundCategory, ByVal looping As Boolean)
         Select Case category
             Case SoundCategory.Walk
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955542)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955542)}), looping)
             Case SoundCategory.BaseAttack
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955493)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955493)}), looping)
             Case SoundCategory.Attacker
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955517)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955517)}), looping)
             Case SoundCategory.AttackerDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955469)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955469)}), looping)
             Case SoundCategory.BaseDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955485)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955485)}), looping)
             Case SoundCategory.SoldierDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955442)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955442)}), looping)
             Case SoundCategory.SoldierDieUp
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955397)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955397)}), looping)
             Case SoundCategory.Hero
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955361)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955361)}), looping)
             Case SoundCategory.HeroDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955389)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955389)}), looping)
             Case SoundCategory.PanelButton
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955354)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955354)}), looping)
             Case SoundCategory.ClickCommand
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955314)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955314)}), looping)
             Case SoundCategory.DefendTower
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955282)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955282)}), looping)
         End Select
     End Sub
     Public Shared Sub PlayStartupSound()
-        PlaySound(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820955247)}), IntPtr.Zero, 1)
+        PlaySound(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955247)}), IntPtr.Zero, 1)
     End Sub
     ''' <summary>
     ''' Stops the Windows Media Player stream first, then tries Ogg ids 0 through 11 inclusive. Each
@@ -233,7 +233,7 @@ Public NotInheritable Class SoundPlayer
         Loop While playId <= 11
     End Sub
     Public Shared Function PlayIntroSound() As Integer
-        Return PlaySound(StringTable.ih(-820955261), IntPtr.Zero, 1)
+        Return PlaySound(StringTable.GetString(-820955261), IntPtr.Zero, 1)
     End Function
     Public Shared Sub ResetSound(ByVal soundName As String)
     End Sub

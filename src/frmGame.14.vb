@@ -29,7 +29,7 @@ Partial Public Class frmGame
         ' same battle repeats.
         Do
 
-            pending = Database.FillProcedureDataSet(StringTable.ih(-820937108), New String() {})
+            pending = Database.FillProcedureDataSet(StringTable.GetString(-820937108), New String() {})
 
             If pending.jh(0) > 0 Then
 
@@ -39,14 +39,14 @@ Partial Public Class frmGame
 
                 roll = AppHelpers.RandomBetween(1, 100)
 
-                targetCountry = pending.jc(StringTable.ih(-820933030), 0, 0, 0)
+                targetCountry = pending.jc(StringTable.GetString(-820933030), 0, 0, 0)
 
-                chance = pending.jb(StringTable.ih(-820932855), 0, 0, 0.0)
+                chance = pending.jb(StringTable.GetString(-820932855), 0, 0, 0.0)
                 ' The roll is drawn from 1 to 100, so any chance at or above 100 always wins. The
                 ' cap only bounds the stored value.
                 If chance > 100 Then chance = 100
 
-                sourceBlock = pending.jc(StringTable.ih(-820907308), 0, 0, 0)
+                sourceBlock = pending.jc(StringTable.GetString(-820907308), 0, 0, 0)
                 targetBlock = GetOppositeBlock(sourceBlock)
                 ' This picks the defender or attacker wording for every message below. It does not
                 ' change how the battle is resolved.
@@ -59,78 +59,78 @@ Partial Public Class frmGame
 
                 If roll <= chance Then
 
-                    countryInfo = New RecordSet(StringTable.ih(-820935102) & targetCountry)
-                    Database.ExecuteInTransaction(StringTable.ih(-820935819) & targetBlock & StringTable.ih(-820935793) & targetCountry, Nothing)
+                    countryInfo = New RecordSet(StringTable.GetString(-820935102) & targetCountry)
+                    Database.ExecuteInTransaction(StringTable.GetString(-820935819) & targetBlock & StringTable.GetString(-820935793) & targetCountry, Nothing)
 
                     ' Moves 5 points from one influence counter to the other. The gain stops at
                     ' 100 and the loss stops at 0. For example, 97 and 2 become 100 and 0, so the
                     ' pair does not always keep its total.
-                    Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & targetCountry, 5, 100)
-                    Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & targetCountry, 5, 0)
+                    Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 100)
+                    Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 0)
 
-                    blockUnits = New RecordSet(String.Format(StringTable.ih(-820937637), targetCountry, targetBlock))
+                    blockUnits = New RecordSet(String.Format(StringTable.GetString(-820937637), targetCountry, targetBlock))
 
                     ' This block only runs if the block has a unit row whose linked value is
                     ' nonzero.
-                    If blockUnits.jh(0) > 0 AndAlso blockUnits.jc(StringTable.ih(-820917392), 0, 0, 0) <> 0 Then
+                    If blockUnits.jh(0) > 0 AndAlso blockUnits.jc(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
 
-                        related = New RecordSet(StringTable.ih(-820937591) & blockUnits.je(StringTable.ih(-820917392), 0, 0, String.Empty))
+                        related = New RecordSet(StringTable.GetString(-820937591) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty))
 
                         ' With two or fewer related rows, every related row is handled and the
                         ' record is removed. With more, the counter drops by 1 and each related
                         ' row is updated instead.
                         If related.jh(0) <= 2 Then
 
-                            Database.ExecuteInTransaction(StringTable.ih(-820933945) & blockUnits.je(StringTable.ih(-820917392), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820933945) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
 
                             For i = 0 To related.jh(0) - 1
-                                Database.ExecuteInTransaction(StringTable.ih(-820937516) & related.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & related.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
                             Next
 
                         Else
 
-                            Database.DecrementCounter(StringTable.ih(-820933999), StringTable.ih(-820934009), StringTable.ih(-820932003) & blockUnits.je(StringTable.ih(-820917392), 0, 0, String.Empty), 1)
+                            Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
 
                             For i = 0 To related.jh(0) - 1
-                                Database.ExecuteInTransaction(String.Format(StringTable.ih(-820933824), Database.ExecuteString(StringTable.ih(-820933961) & related.je(StringTable.ih(-820917392), i, 0, String.Empty), Nothing), related.je(StringTable.ih(-820932475), i, 0, String.Empty)), Nothing)
+                                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), Database.ExecuteString(StringTable.GetString(-820933961) & related.je(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), related.je(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
                             Next
 
-                            Database.ExecuteInTransaction(StringTable.ih(-820937516) & blockUnits.je(StringTable.ih(-820932475), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & blockUnits.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                         End If
 
                     End If
 
-                    Database.ExecuteProcedure(StringTable.ih(-820935892), New String() {})
+                    Database.ExecuteProcedure(StringTable.GetString(-820935892), New String() {})
 
                     ' Each aid row shifts its own amount between the same two counters, with the
                     ' same 100 cap and 0 floor as the fixed 5-point shift above.
-                    aid = New RecordSet(StringTable.ih(-820937462) & targetCountry)
+                    aid = New RecordSet(StringTable.GetString(-820937462) & targetCountry)
 
                     If aid.jh(0) > 0 Then
                         For i = 0 To aid.jh(0) - 1
-                            Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & aid.je(StringTable.ih(-820937382), i, 0, String.Empty), aid.jc(StringTable.ih(-820937399), i, 0, 0), 100)
-                            Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.ih(-820936140), StringTable.ih(-820932003) & aid.je(StringTable.ih(-820937382), i, 0, String.Empty), aid.jc(StringTable.ih(-820937399), i, 0, 0), 0)
+                            Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.je(StringTable.GetString(-820937382), i, 0, String.Empty), aid.jc(StringTable.GetString(-820937399), i, 0, 0), 100)
+                            Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.je(StringTable.GetString(-820937382), i, 0, String.Empty), aid.jc(StringTable.GetString(-820937399), i, 0, 0), 0)
                         Next
                     End If
 
                     UpdateCountryStats(AppHelpers.GetEditionType())
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820935864)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820935864)}))
 
                     If playerIsDefender Then
 
-                        ShowTurnEvent(47, 0, New String() {StringTable.ih(-820932258), countryInfo.je(StringTable.ih(-820920136), 0, 0, String.Empty)})
+                        ShowTurnEvent(47, 0, New String() {StringTable.GetString(-820932258), countryInfo.je(StringTable.GetString(-820920136), 0, 0, String.Empty)})
 
                     Else
 
-                        ShowTurnEvent(9, 0, New String() {StringTable.ih(-820932258), countryInfo.je(StringTable.ih(-820920136), 0, 0, String.Empty)})
+                        ShowTurnEvent(9, 0, New String() {StringTable.GetString(-820932258), countryInfo.je(StringTable.GetString(-820920136), 0, 0, String.Empty)})
 
                     End If
 
                     ' A won battle resolves the units of the source block. A lost battle, further
                     ' down, resolves the units of the target block.
-                    units = New RecordSet(String.Format(StringTable.ih(-820936155), targetCountry, sourceBlock))
+                    units = New RecordSet(String.Format(StringTable.GetString(-820936155), targetCountry, sourceBlock))
 
                     If units.jh(0) > 0 Then
 
@@ -143,37 +143,37 @@ Partial Public Class frmGame
 
                             ' Here the country events are checked before the unit row is updated.
                             ' In the lost-battle loop they are checked after the update.
-                            If CInt(Database.ExecuteScalar(StringTable.ih(-820936090) & units.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
-                                ShowCountryEvents(units.jc(StringTable.ih(-820932475), i, 0, 0))
+                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
+                                ShowCountryEvents(units.jc(StringTable.GetString(-820932475), i, 0, 0))
                             End If
 
-                            If survivalRoll < units.jc(StringTable.ih(-820908054), i, 0, 0) Then
+                            If survivalRoll < units.jc(StringTable.GetString(-820908054), i, 0, 0) Then
 
-                                If units.jc(StringTable.ih(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
+                                If units.jc(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820932348)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
 
                                 Else
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820934384)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934384)}))
 
                                 End If
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(17, units.jc(StringTable.ih(-820932475), i, 0, 0), New String() {StringTable.ih(-820932312), units.je(StringTable.ih(-820919693), i, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(17, units.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 Else
 
-                                    ShowTurnEvent(43, units.jc(StringTable.ih(-820932475), i, 0, 0), New String() {StringTable.ih(-820932312), units.je(StringTable.ih(-820919693), i, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(43, units.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.ih(-820936014) & units.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             Else
 
-                                Database.ExecuteInTransaction(StringTable.ih(-820935992) & units.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             End If
 
@@ -183,29 +183,29 @@ Partial Public Class frmGame
 
                     ' These rows are shown as special events before the update on the same format
                     ' arguments below changes them.
-                    leaders = Database.QueryDataSet(String.Format(StringTable.ih(-820937357), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
+                    leaders = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
 
                     With leaders
                         For i = 0 To .jh(0) - 1
-                            ShowSpecialEvent(179, .jc(StringTable.ih(-820932475), i, 0, 0), New String() {StringTable.ih(-820937300), .je(StringTable.ih(-820920136), i, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                            ShowSpecialEvent(179, .jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820937300), .je(StringTable.GetString(-820920136), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
                         Next
                     End With
 
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820937311), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820937311), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
 
                     ResetBoardView()
 
                 Else
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820936277)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936277)}))
 
                     If playerIsDefender Then
 
-                        ShowTurnEvent(48, 0, New String() {StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                        ShowTurnEvent(48, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                     Else
 
-                        ShowTurnEvent(97, 0, New String() {StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                        ShowTurnEvent(97, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                     End If
 
@@ -213,15 +213,15 @@ Partial Public Class frmGame
                     ' other side gets the remainder, so the two shares always add up to 100. For
                     ' example, 45 becomes 65, which is clamped to 70, giving 70 and 30. A value of
                     ' 90 gives 100 and 0.
-                    armySplit = Database.ExecuteInt(StringTable.ih(-820937181) & GameState.yt(targetCountry) & StringTable.ih(-820937135) & targetCountry, Nothing)
+                    armySplit = Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.yt(targetCountry) & StringTable.GetString(-820937135) & targetCountry, Nothing)
                     armySplit = armySplit + 20
 
                     If armySplit < 70 Then armySplit = 70
                     If armySplit > 100 Then armySplit = 100
 
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820934972), GameState.yt(targetCountry), armySplit, GameState.yv(targetCountry), 100 - armySplit, targetCountry), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), GameState.yt(targetCountry), armySplit, GameState.yv(targetCountry), 100 - armySplit, targetCountry), Nothing)
 
-                    survivors = New RecordSet(String.Format(StringTable.ih(-820936155), targetCountry, targetBlock))
+                    survivors = New RecordSet(String.Format(StringTable.GetString(-820936155), targetCountry, targetBlock))
 
                     If survivors.jh(0) > 0 Then
                         For i = 0 To survivors.jh(0) - 1
@@ -231,41 +231,41 @@ Partial Public Class frmGame
                             ' The roll compares the same way as in the won-battle loop, but only
                             ' the defender sees a message here. Both outcomes still update the
                             ' unit row.
-                            If survivalRoll < survivors.jc(StringTable.ih(-820908054), i, 0, 0) Then
+                            If survivalRoll < survivors.jc(StringTable.GetString(-820908054), i, 0, 0) Then
 
-                                If survivors.jc(StringTable.ih(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
+                                If survivors.jc(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820932348)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
 
                                 Else
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820934384)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934384)}))
 
                                 End If
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(40, survivors.jc(StringTable.ih(-820932475), i, 0, 0), New String() {StringTable.ih(-820932312), survivors.je(StringTable.ih(-820919693), i, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(40, survivors.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.ih(-820936014) & survivors.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             Else
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(44, survivors.jc(StringTable.ih(-820932475), i, 0, 0), New String() {StringTable.ih(-820932312), survivors.je(StringTable.ih(-820919693), i, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(44, survivors.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.ih(-820935992) & survivors.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             End If
 
-                            If CInt(Database.ExecuteScalar(StringTable.ih(-820936090) & survivors.je(StringTable.ih(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
+                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
 
-                                ShowCountryEvents(survivors.jc(StringTable.ih(-820932475), i, 0, 0))
+                                ShowCountryEvents(survivors.jc(StringTable.GetString(-820932475), i, 0, 0))
 
                             End If
 
@@ -283,14 +283,14 @@ Partial Public Class frmGame
     Private Sub HandleIncomingAttack()
 
         ' Only the first row of the result is used.
-        Dim attack As RecordSet = Database.FillProcedureDataSet(StringTable.ih(-820937072), New String() {})
+        Dim attack As RecordSet = Database.FillProcedureDataSet(StringTable.GetString(-820937072), New String() {})
 
         Dim strength As Integer
-        Dim attackType As String = attack.je(StringTable.ih(-820936467), 0, 0, String.Empty)
-        Dim attackerID As String = attack.je(StringTable.ih(-820937026), 0, 0, String.Empty)
-        Dim targetID As String = attack.je(StringTable.ih(-820937038), 0, 0, String.Empty)
+        Dim attackType As String = attack.je(StringTable.GetString(-820936467), 0, 0, String.Empty)
+        Dim attackerID As String = attack.je(StringTable.GetString(-820937026), 0, 0, String.Empty)
+        Dim targetID As String = attack.je(StringTable.GetString(-820937038), 0, 0, String.Empty)
 
-        strength = attack.jc(StringTable.ih(-820934313), 0, 0, 0)
+        strength = attack.jc(StringTable.GetString(-820934313), 0, 0, 0)
 
         ' If any of the three fields comes back empty, the routine stops before any database
         ' change, sound or message.
@@ -298,32 +298,32 @@ Partial Public Class frmGame
 
         ' These shared values are replaced with the attacker and target rows. Any later code that
         ' reads them will see these rows.
-        GameState.GameVariables = Database.QueryDataSet(StringTable.ih(-820932879) & attackerID, Nothing)
-        GameState.ny = Database.QueryDataSet(StringTable.ih(-820932879) & targetID, Nothing)
+        GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820932879) & attackerID, Nothing)
+        GameState.ny = Database.QueryDataSet(StringTable.GetString(-820932879) & targetID, Nothing)
 
         ' The strength is subtracted but the value is held at 0. Both counters below rise by 2 and
         ' stop at 99.
-        Database.DecrementCounterFloored(StringTable.ih(-820934356), StringTable.ih(-820934366), StringTable.ih(-820932003) & CInt(GameState.Rules.ahc()), strength, 0)
-        Database.IncrementCounterCapped(StringTable.ih(-820908054), StringTable.ih(-820932821), StringTable.ih(-820932003) & attackerID, 2, 99)
-        Database.IncrementCounterCapped(StringTable.ih(-820937055), StringTable.ih(-820932821), StringTable.ih(-820932003) & targetID, 2, 99)
+        Database.DecrementCounterFloored(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Rules.ahc()), strength, 0)
+        Database.IncrementCounterCapped(StringTable.GetString(-820908054), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & attackerID, 2, 99)
+        Database.IncrementCounterCapped(StringTable.GetString(-820937055), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & targetID, 2, 99)
 
-        Database.ExecuteInTransaction(StringTable.ih(-820937001) & GameState.GameVariables.je(StringTable.ih(-820917622), 0, 0, String.Empty) & StringTable.ih(-820936975) & targetID, Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820937001) & GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty) & StringTable.GetString(-820936975) & targetID, Nothing)
 
-        If Database.QueryDataSet(String.Format(StringTable.ih(-820936932), GameState.ny.je(StringTable.ih(-820934509), 0, 0, String.Empty), GameState.ny.je(StringTable.ih(-820917622), 0, 0, String.Empty), GameState.ny.je(StringTable.ih(-820917558), 0, 0, String.Empty)), Nothing).jh(0) > 0 Then
-            Database.ExecuteInTransaction(StringTable.ih(-820936884) & targetID, Nothing)
+        If Database.QueryDataSet(String.Format(StringTable.GetString(-820936932), GameState.ny.je(StringTable.GetString(-820934509), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing).jh(0) > 0 Then
+            Database.ExecuteInTransaction(StringTable.GetString(-820936884) & targetID, Nothing)
         End If
 
-        SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.ih(-820936819)}))
+        SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936819)}))
 
         ' A zero in this attacker field selects the message that leaves out the attacker's name.
-        If GameState.GameVariables.jc(StringTable.ih(-820934473), 0, 0, 0) = 0 Then
+        If GameState.GameVariables.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
 
             ' The target ID is converted with CInt, so it must hold integer text at this point.
-            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.ih(-820932312), GameState.ny.je(StringTable.ih(-820919693), 0, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         Else
 
-            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.ih(-820932312), GameState.ny.je(StringTable.ih(-820919693), 0, 0, String.Empty), StringTable.ih(-820934491), GameState.GameVariables.je(StringTable.ih(-820919693), 0, 0, String.Empty), StringTable.ih(-820932258), Database.ExecuteString(StringTable.ih(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         End If
 

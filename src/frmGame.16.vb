@@ -85,10 +85,10 @@ Partial Public Class frmGame
                         Case "Rocket Artillery"
                             Database.ExecuteInTransaction("UPDATE hrt SET ART = " & CInt(hrtSet.GetDouble("ART", 0, 0, 0) + hrtSet.GetDouble("ART_STOCK", 0, 0, 0) / 100 * killCount) & "  WHERE COUNTRY = " & GameState.GameVariables.GetString("COUNTRY", 0, 0, String.Empty), Nothing)
                     End Select
-                    Database.ExecuteProcedure(StringTable.ih(-820936703), New String() {})
-                    Database.ExecuteProcedure(StringTable.ih(-820936669), New String() {})
-                    Database.ExecuteProcedure(StringTable.ih(-820936577), New String() {})
-                    Database.ExecuteProcedure(StringTable.ih(-820936549), New String() {})
+                    Database.ExecuteProcedure(StringTable.GetString(-820936703), New String() {})
+                    Database.ExecuteProcedure(StringTable.GetString(-820936669), New String() {})
+                    Database.ExecuteProcedure(StringTable.GetString(-820936577), New String() {})
+                    Database.ExecuteProcedure(StringTable.GetString(-820936549), New String() {})
                     ' The board and country stats are refreshed only after the database writes
                     ' above, so they show the new values.
                     ResetBoardView()

@@ -45,7 +45,7 @@ Partial Public Class frmGame
         If IsMainPageSelected() AndAlso _actionText <> String.Empty Then
             ' This query runs on every repaint while the main page is selected and an action is
             ' set.
-            battleLines = New RecordSet(Database.FillProcedureDataSet(StringTable.ih(-820939097), New String() {StringTable.ih(-820939053), _actionText}))
+            battleLines = New RecordSet(Database.FillProcedureDataSet(StringTable.GetString(-820939097), New String() {StringTable.GetString(-820939053), _actionText}))
             ' Each point gets a marker, and each point except the last is joined to the next by a
             ' yellow line. n rows give n-1 segments, a single row draws only its marker, and zero
             ' rows draw nothing.
@@ -133,9 +133,9 @@ Partial Public Class frmGame
             GetInfoLabel04().Image = GameState.pf
             GetInfoLabel22().Text = MessageText.GetMessage(MessageText.MessageCode.Action)
             ' A missing value reads as 0 and shows as 0%.
-            GetInfoLabel21().Text = DataSetValues.GetDecimalOrDefault(countryData, "Move", 0, 0, 0).ToString(StringTable.ih(-820905000)) & "%"
+            GetInfoLabel21().Text = DataSetValues.GetDecimalOrDefault(countryData, "Move", 0, 0, 0).ToString(StringTable.GetString(-820905000)) & "%"
             GetInfoLabel20().Text = MessageText.GetMessage(MessageText.MessageCode.Budget)
-            GetInfoLabel19().Text = DataSetValues.GetDecimalOrDefault(countryData, "Budget", 0, 0, 0).ToString(StringTable.ih(-820905000)) & "%"
+            GetInfoLabel19().Text = DataSetValues.GetDecimalOrDefault(countryData, "Budget", 0, 0, 0).ToString(StringTable.GetString(-820905000)) & "%"
             GetInfoLabel05().Text = MessageText.GetMessage(MessageText.MessageCode.Popularity)
             ' "#0" rounds to a whole number, so 57.6 shows as 58.
             GetInfoLabel08().Text = DataSetValues.GetDecimalOrDefault(countryData, "Popularity", 0, 0, 0).ToString("#0")
@@ -155,10 +155,10 @@ Partial Public Class frmGame
                         ' A mark count of 0 leaves the label empty, because the loop runs from 0
                         ' to count-1.
                         For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0)) - 1
-                            GetInfoLabel16().Text &= StringTable.ih(-820907219)
+                            GetInfoLabel16().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel16().Text = StringTable.ih(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0))
+                        GetInfoLabel16().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0))
                     Case 3
                         GetInfoLabel16().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel1", 0, 0, 0).ToString("#0")
                 End Select
@@ -167,10 +167,10 @@ Partial Public Class frmGame
                     Case 1
                         GetInfoLabel15().Text = String.Empty
                         For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0)) - 1
-                            GetInfoLabel15().Text &= StringTable.ih(-820907219)
+                            GetInfoLabel15().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel15().Text = StringTable.ih(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0))
+                        GetInfoLabel15().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0))
                     Case 3
                         GetInfoLabel15().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel2", 0, 0, 0).ToString("#0")
                 End Select
@@ -179,10 +179,10 @@ Partial Public Class frmGame
                     Case 1
                         GetInfoLabel12().Text = String.Empty
                         For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0)) - 1
-                            GetInfoLabel12().Text &= StringTable.ih(-820907219)
+                            GetInfoLabel12().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel12().Text = StringTable.ih(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0))
+                        GetInfoLabel12().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0))
                     Case 3
                         GetInfoLabel12().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel3", 0, 0, 0).ToString("#0")
                 End Select
@@ -191,10 +191,10 @@ Partial Public Class frmGame
                     Case 1
                         GetInfoLabel11().Text = String.Empty
                         For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0)) - 1
-                            GetInfoLabel11().Text &= StringTable.ih(-820907219)
+                            GetInfoLabel11().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel11().Text = StringTable.ih(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0))
+                        GetInfoLabel11().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0))
                     Case 3
                         GetInfoLabel11().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel4", 0, 0, 0).ToString("#0")
                 End Select
@@ -203,10 +203,10 @@ Partial Public Class frmGame
                     Case 1
                         GetInfoLabel09().Text = String.Empty
                         For markIndex = 0 To GameState.GetLevelMarks(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0)) - 1
-                            GetInfoLabel09().Text &= StringTable.ih(-820907219)
+                            GetInfoLabel09().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel09().Text = StringTable.ih(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0))
+                        GetInfoLabel09().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0))
                     Case 3
                         GetInfoLabel09().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel5", 0, 0, 0).ToString("#0")
                 End Select
@@ -244,14 +244,14 @@ Partial Public Class frmGame
                 If SelectedCountry.Government = 2 Then
                     'autokratisch
                     If democraticTotal > autocraticTotal Then
-                        Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentAutocratic).Replace("@@", (democraticTotal - autocraticTotal).ToString(StringTable.ih(-820932960)))
+                        Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentAutocratic).Replace("@@", (democraticTotal - autocraticTotal).ToString(StringTable.GetString(-820932960)))
                     Else
                         Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentBalanced)
                     End If
                 End If
                 If SelectedCountry.Government = 1 Then
                     If autocraticTotal > democraticTotal Then
-                        Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentDemocratic).Replace("@@", (autocraticTotal - democraticTotal).ToString(StringTable.ih(-820932960)))
+                        Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentDemocratic).Replace("@@", (autocraticTotal - democraticTotal).ToString(StringTable.GetString(-820932960)))
                     Else
                         Me.GetLabel402().Text = MessageText.GetMessage(MessageText.MessageCode.AlignmentBalanced)
                     End If
@@ -273,8 +273,8 @@ Partial Public Class frmGame
     Private Sub ShowCountryForces()
         ' The ID is appended as text to each query below.
         Dim countryId As String = SelectedCountry.ID
-        Dim units As RecordSet = Database.QueryDataSet(StringTable.ih(-820938865) & countryId, Nothing)
-        Dim ministers As RecordSet = Database.QueryDataSet(StringTable.ih(-820938787) & countryId, Nothing)
+        Dim units As RecordSet = Database.QueryDataSet(StringTable.GetString(-820938865) & countryId, Nothing)
+        Dim ministers As RecordSet = Database.QueryDataSet(StringTable.GetString(-820938787) & countryId, Nothing)
         ' This runs before the loops, which only fill panels for categories this country has.
         ClearPortraits()
 
@@ -354,7 +354,7 @@ Partial Public Class frmGame
                     ' The role picks the file prefix and the pair of panels. Role values outside 1
                     ' to 7 leave imageName without a prefix and portrait as the previous row set
                     ' it.
-                    Select Case DataSetValues.GetIntOrDefault(ministers, StringTable.ih(-820934509), ministerIndex, 0, 0)
+                    Select Case DataSetValues.GetIntOrDefault(ministers, StringTable.GetString(-820934509), ministerIndex, 0, 0)
                         Case 1
                             imageName = "Envoy" & imageName & ".gif"
 
@@ -409,7 +409,7 @@ Partial Public Class frmGame
                             End If
                     End Select
                     Try
-                        portrait.Tag = Database.QueryDataSet(StringTable.ih(-820934172) & DataSetValues.GetIntOrDefault(ministers, "Category", ministerIndex, 0, 0), Nothing)
+                        portrait.Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & DataSetValues.GetIntOrDefault(ministers, "Category", ministerIndex, 0, 0), Nothing)
 
                         ' Ministers of the player's own side are always shown. Others are shown
                         ' only when the queried record's ID is 1, so a hidden minister keeps

@@ -35,8 +35,8 @@ Partial Public Class frmGame
     Private _animationStep As Integer = 0
     Private _animationLimit As Integer = 0
 
-    Private _regularFont As New Font(StringTable.ih(-820905819), 24.0F, FontStyle.Bold, GraphicsUnit.Pixel, CByte(0))
-    Private _boldFont As New Font(StringTable.ih(-820905819), 12.0F, FontStyle.Regular, GraphicsUnit.Pixel, CByte(0))
+    Private _regularFont As New Font(StringTable.GetString(-820905819), 24.0F, FontStyle.Bold, GraphicsUnit.Pixel, CByte(0))
+    Private _boldFont As New Font(StringTable.GetString(-820905819), 12.0F, FontStyle.Regular, GraphicsUnit.Pixel, CByte(0))
 
     Private _fontHeight As Integer = 1
     Friend _isLoaded As Boolean = False
@@ -72,12 +72,12 @@ Partial Public Class frmGame
     Private _rightMargin As Integer = Me._fifthOffset + 25
     Private _bottomMargin As Integer = 22
 
-    Private _cachedTitle As String = StringTable.ih(-820908041)
-    Private _cachedDescription As String = StringTable.ih(-820908054)
+    Private _cachedTitle As String = StringTable.GetString(-820908041)
+    Private _cachedDescription As String = StringTable.GetString(-820908054)
     ''' <summary>
     ''' Starts from the same string-table entry as the description.
     ''' </summary>
-    Private _cachedStatus As String = StringTable.ih(-820908054)
+    Private _cachedStatus As String = StringTable.GetString(-820908054)
 
 #End Region
 

@@ -4,7 +4,7 @@ Partial Public Class frmGame
     Private Function CanIncreaseSupply(ByVal currentCountry As DataSet) As Boolean
         ' Both checks must hold. AndAlso skips the second query when the first comparison already
         ' fails. The second result must be at least 50: 49 fails and 50 passes.
-        If CInt(Database.ExecuteScalar(StringTable.ih(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.ih(-820917558), 0, 0, String.Empty), Nothing)) <> DataSetValues.GetIntOrDefault(currentCountry, StringTable.ih(-820917622), 0, 0, 0) AndAlso Database.ExecuteInt(String.Format(StringTable.ih(-820917270), GameState.yv(DataSetValues.GetIntOrDefault(currentCountry, StringTable.ih(-820917558), 0, 0, 0)), DataSetValues.GetIntOrDefault(currentCountry, StringTable.ih(-820917558), 0, 0, 0)), Nothing) > 49 Then
+        If CInt(Database.ExecuteScalar(StringTable.GetString(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)) <> DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917622), 0, 0, 0) AndAlso Database.ExecuteInt(String.Format(StringTable.GetString(-820917270), GameState.yv(DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), Nothing) > 49 Then
             Return True
         End If
         Return False
@@ -12,7 +12,7 @@ Partial Public Class frmGame
 
     Private Function IsStateActive(ByVal currentCountry As DataSet) As Boolean
         ' Only a result of exactly 1 counts as active.
-        If CInt(Database.ExecuteScalar(StringTable.ih(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.ih(-820917558), 0, 0, String.Empty), Nothing)) = 1 Then
+        If CInt(Database.ExecuteScalar(StringTable.GetString(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)) = 1 Then
             Return True
         End If
         Return False
@@ -21,7 +21,7 @@ Partial Public Class frmGame
 
     Private Function IsRandomRollPassed(ByVal currentCountry As DataSet) As Boolean
         ' Passes on 50 or more. A result of 49 fails.
-        If Database.ExecuteInt(StringTable.ih(-820919238) & Database.ExecuteString(StringTable.ih(-820919227), Nothing), Nothing) > 49 Then
+        If Database.ExecuteInt(StringTable.GetString(-820919238) & Database.ExecuteString(StringTable.GetString(-820919227), Nothing), Nothing) > 49 Then
             Return True
         End If
         Return False
@@ -34,23 +34,23 @@ Partial Public Class frmGame
         GameState.nu = True
         ' The click position comes from the database by country id: the first query gives X and
         ' the second gives Y.
-        OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, Database.ExecuteInt(StringTable.ih(-820919147) & country_id, Nothing), Database.ExecuteInt(StringTable.ih(-820919128) & country_id, Nothing), 0))
+        OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, Database.ExecuteInt(StringTable.GetString(-820919147) & country_id, Nothing), Database.ExecuteInt(StringTable.GetString(-820919128) & country_id, Nothing), 0))
     End Sub
 
 
     Private Sub RefreshStatusText()
-        Dim SelectedCountryID As Integer = CInt(Database.ExecuteScalar(StringTable.ih(-820919101), Nothing))
-        Dim str_SelectedCountryName As String = CStr(Database.ExecuteScalar(StringTable.ih(-820919012) & SelectedCountryID, Nothing))
-        Dim str_SelectedCountrySurName As String = CStr(Database.ExecuteScalar(StringTable.ih(-820918992), Nothing))
+        Dim SelectedCountryID As Integer = CInt(Database.ExecuteScalar(StringTable.GetString(-820919101), Nothing))
+        Dim str_SelectedCountryName As String = CStr(Database.ExecuteScalar(StringTable.GetString(-820919012) & SelectedCountryID, Nothing))
+        Dim str_SelectedCountrySurName As String = CStr(Database.ExecuteScalar(StringTable.GetString(-820918992), Nothing))
 
         ' Name and surname come from separate queries; only the name depends on the selected id.
-        GetInfoLabel01().Text = str_SelectedCountryName & StringTable.ih(-820903988) & str_SelectedCountrySurName
+        GetInfoLabel01().Text = str_SelectedCountryName & StringTable.GetString(-820903988) & str_SelectedCountrySurName
 
     End Sub
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Function IsMainPageSelected() As Boolean
-        Return GetGameNavigator().SelectedPage.Name = StringTable.ih(-820913490)
+        Return GetGameNavigator().SelectedPage.Name = StringTable.GetString(-820913490)
     End Function
 
     <System.Diagnostics.DebuggerStepThrough()>
@@ -63,24 +63,24 @@ Partial Public Class frmGame
         Return Me._animationLimit > 0
     End Function
     Private Sub ResetBoardView()
-        Database.ExecuteProcedure(StringTable.ih(-820918960), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918919), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918884), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918905), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918876), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918831), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918792), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918809), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918776), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918738), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918708), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918670), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918640), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918602), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918572), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918543), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918511), New String() {})
-        Database.ExecuteProcedure(StringTable.ih(-820918486), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918960), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918919), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918884), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918905), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918876), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918831), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918792), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918809), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918776), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918738), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918708), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918670), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918640), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918602), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918572), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918543), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918511), New String() {})
+        Database.ExecuteProcedure(StringTable.GetString(-820918486), New String() {})
         UpdateCountryStats(GameState.Session.ahc())
         ' Repaints only a strip 44 pixels high that runs from _boardBottom to x = 1024; with
         ' _boardBottom at 600 the strip is 424 wide. The stored procedures and UpdateCountryStats
@@ -89,7 +89,7 @@ Partial Public Class frmGame
     End Sub
 
     Private Function IsBlockUnclaimed() As Boolean
-        Dim table As DataSet = Database.QueryDataSet(String.Format(StringTable.ih(-820918461), Database.ExecuteScalar(StringTable.ih(-820918356) & _baseX, Nothing), SelectedCountry.ID, CInt(GameState.Session.ahc())), Nothing)
+        Dim table As DataSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820918461), Database.ExecuteScalar(StringTable.GetString(-820918356) & _baseX, Nothing), SelectedCountry.ID, CInt(GameState.Session.ahc())), Nothing)
 
         ' Any returned row means the block is taken; only an empty result counts as unclaimed.
         If table.Tables(0).Rows.Count > 0 Then
@@ -140,44 +140,44 @@ Partial Public Class frmGame
         ElseIf block = 2 Then
             Return 1
         End If
-        AppHelpers.ShowSmallDialog(StringTable.ih(-820918329), StringTable.ih(-820918295) & block & StringTable.ih(-820920294), StringTable.ih(-820904643), False, Nothing)
+        AppHelpers.ShowSmallDialog(StringTable.GetString(-820918329), StringTable.GetString(-820918295) & block & StringTable.GetString(-820920294), StringTable.GetString(-820904643), False, Nothing)
         ' Nothing in an Integer function returns 0, so any block other than 1 or 2 shows the
         ' dialog and then yields 0 rather than a block number.
         Return Nothing
     End Function
 
     Public Function GetRandomName(ByVal block As Integer) As String
-        Dim data1 As RecordSet = Database.QueryDataSet(StringTable.ih(-820920227) & block, Nothing)
-        Dim data2 As RecordSet = Database.QueryDataSet(StringTable.ih(-820920209) & block, Nothing)
+        Dim data1 As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920227) & block, Nothing)
+        Dim data2 As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920209) & block, Nothing)
         ' The two halves are drawn independently from separate queries for the same block. The
         ' same pair can come up again on later calls.
-        Return DataSetValues.GetStringOrDefault(data1, StringTable.ih(-820920136), AppHelpers.RandomBetween(0, data1.Tables(0).Rows.Count - 1), 0, String.Empty) & StringTable.ih(-820903988) & DataSetValues.GetStringOrDefault(data2, StringTable.ih(-820920136), AppHelpers.RandomBetween(0, data2.Tables(0).Rows.Count - 1), 0, String.Empty)
+        Return DataSetValues.GetStringOrDefault(data1, StringTable.GetString(-820920136), AppHelpers.RandomBetween(0, data1.Tables(0).Rows.Count - 1), 0, String.Empty) & StringTable.GetString(-820903988) & DataSetValues.GetStringOrDefault(data2, StringTable.GetString(-820920136), AppHelpers.RandomBetween(0, data2.Tables(0).Rows.Count - 1), 0, String.Empty)
     End Function
 
     Public Function GetRandomCodeName() As String
-        Dim data As RecordSet = Database.QueryDataSet(StringTable.ih(-820920141), Nothing)
+        Dim data As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920141), Nothing)
 
         ' Upper bound is Count - 1, the last row index.
-        Dim arg As String = DataSetValues.GetStringOrDefault(data, StringTable.ih(-820920136), AppHelpers.RandomBetween(0, data.Tables(0).Rows.Count - 1), 0, String.Empty)
+        Dim arg As String = DataSetValues.GetStringOrDefault(data, StringTable.GetString(-820920136), AppHelpers.RandomBetween(0, data.Tables(0).Rows.Count - 1), 0, String.Empty)
         ' Every call also runs a write carrying the chosen name, with its quotes escaped, so even
         ' an unused name leaves a trace in the database.
-        Database.ExecuteInTransaction(StringTable.ih(-820920068) & Database.EscapeQuote(arg) & StringTable.ih(-820920056), Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820920068) & Database.EscapeQuote(arg) & StringTable.GetString(-820920056), Nothing)
 
         Return arg
     End Function
 
     Private Sub ShowTurnEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
-        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.ih(-820920064) & eventId, Nothing)
-        Dim categoryId As Integer = eventData.jc(StringTable.ih(-820919983), 0, 0, 0)
-        Dim showPopup As Boolean = Database.ExecuteInt(StringTable.ih(-820919999) & categoryId, Nothing) = 1
+        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
+        Dim categoryId As Integer = eventData.jc(StringTable.GetString(-820919983), 0, 0, 0)
+        Dim showPopup As Boolean = Database.ExecuteInt(StringTable.GetString(-820919999) & categoryId, Nothing) = 1
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
             ' When .jh(0) is not positive, nothing is shown and nothing is logged.
             If .jh(0) > 0 Then
                 index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.ih(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.ih(-820908777), index, 0, String.Empty)
+                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
                 ' Replacements are (token, value) pairs applied in order, so a later pair also
                 ' sees text put in by an earlier one. An empty or odd-length array skips all
                 ' substitution. The array itself must not be Nothing.
@@ -189,35 +189,35 @@ Partial Public Class frmGame
                 End If
                 If showPopup Then
                     If pictureId <> 0 Then
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.GetAgentImage(pictureId))
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.GetString(-820904643), False, GameState.GetAgentImage(pictureId))
                     Else
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, Nothing)
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.GetString(-820904643), False, Nothing)
                     End If
                 End If
                 ' GameVariables wins over SelectedCountry when choosing what goes into the log
                 ' row. With neither set, those fields are logged as empty strings.
                 If GameState.GameVariables IsNot Nothing Then
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.ih(-820919715) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.ih(-820919693), 0, 0, String.Empty), 0, Database.ExecuteInt(StringTable.ih(-820904558), Nothing), CInt(_currentPhase)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
                 ElseIf SelectedCountry IsNot Nothing Then
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), SelectedCountry.Name, String.Empty, 0, Database.ExecuteInt(StringTable.ih(-820904558), Nothing), CInt(_currentPhase)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), SelectedCountry.Name, String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
                 Else
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), String.Empty, String.Empty, 0, Database.ExecuteInt(StringTable.ih(-820904558), Nothing), CInt(_currentPhase)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), String.Empty, String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
                 End If
             End If
         End With
     End Sub
 
     Private Sub ShowSpecialEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
-        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.ih(-820920064) & eventId, Nothing)
-        Dim categoryId As Integer = eventData.jc(StringTable.ih(-820919983), 0, 0, 0)
-        Dim showPopup As Boolean = Database.ExecuteInt(StringTable.ih(-820919999) & categoryId, Nothing) = 1
+        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
+        Dim categoryId As Integer = eventData.jc(StringTable.GetString(-820919983), 0, 0, 0)
+        Dim showPopup As Boolean = Database.ExecuteInt(StringTable.GetString(-820919999) & categoryId, Nothing) = 1
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
             If .jh(0) > 0 Then
                 index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.ih(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.ih(-820908777), index, 0, String.Empty)
+                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
                 If replacements.Length > 0 And replacements.Length Mod 2 = 0 Then
                     For i = 0 To replacements.Length - 1 Step 2
                         title = title.Replace(replacements(i), replacements(i + 1))
@@ -226,15 +226,15 @@ Partial Public Class frmGame
                 End If
                 If showPopup Then
                     If pictureId <> 0 Then
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, GameState.GetAgentImage(pictureId))
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.GetString(-820904643), False, GameState.GetAgentImage(pictureId))
                     Else
-                        AppHelpers.ShowSmallDialog(title, body, StringTable.ih(-820904643), False, Nothing)
+                        AppHelpers.ShowSmallDialog(title, body, StringTable.GetString(-820904643), False, Nothing)
                     End If
                 End If
                 ' This call uses GameState.GameVariables without a null check, so it must be set
                 ' before calling. The log row always gets 5 in the last slot instead of the
                 ' current phase.
-                Database.ExecuteInTransaction(String.Format(StringTable.ih(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.ih(-820919715) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.ih(-820920136), 0, 0, String.Empty), String.Empty, 0, Database.ExecuteInt(StringTable.ih(-820904558), Nothing), 5), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820920136), 0, 0, String.Empty), String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
             End If
         End With
     End Sub
@@ -245,14 +245,14 @@ Partial Public Class frmGame
     ''' both GameState.GameVariables and GameState.ny to be set.
     ''' </summary>
     Private Sub ShowCountryEvent(ByVal eventId As Integer, ByVal replacements As String())
-        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.ih(-820920064) & eventId, Nothing)
+        Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
             If .jh(0) > 0 Then
                 index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.ih(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.ih(-820908777), index, 0, String.Empty)
+                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
                 If replacements.Length > 0 And replacements.Length Mod 2 = 0 Then
                     For i = 0 To replacements.Length - 1 Step 2
                         title = title.Replace(replacements(i), replacements(i + 1))
@@ -260,27 +260,27 @@ Partial Public Class frmGame
                     Next
                 End If
                 ' Passes 1 where the other event writers pass 0, and 5 as the last value.
-                Database.ExecuteInTransaction(String.Format(StringTable.ih(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.ih(-820919715) & GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.ih(-820919693), 0, 0, String.Empty), GameState.ny.je(StringTable.ih(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.ih(-820904558), Nothing), 5), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
             End If
         End With
     End Sub
 
     Public Function IsFrancoInSpain() As Boolean
-        If Database.ExecuteInt(StringTable.ih(-820919507), Nothing) = 101 Then
+        If Database.ExecuteInt(StringTable.GetString(-820919507), Nothing) = 101 Then
             Return True
         End If
         Return False
     End Function
 
     Public Function IsHoChiMinhInNorthVietnam() As Boolean
-        If Database.ExecuteInt(StringTable.ih(-820919426), Nothing) = 81 Then
+        If Database.ExecuteInt(StringTable.GetString(-820919426), Nothing) = 81 Then
             Return True
         End If
         Return False
     End Function
 
     Public Function IsDeGaulleInFrance() As Boolean
-        If Database.ExecuteInt(StringTable.ih(-820919410), Nothing) = 39 Then
+        If Database.ExecuteInt(StringTable.GetString(-820919410), Nothing) = 39 Then
             Return True
         End If
         Return False

@@ -9,17 +9,17 @@ Partial Public Class frmGame
         Dim strPlayerCountryID As String
         Dim strTargetFacilityID As String
 
-        lngMaxResearchValue = Database.ExecuteInt(StringTable.ih(-820919328) & CStr(GameState.Session.ahc()), Nothing)
+        lngMaxResearchValue = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Session.ahc()), Nothing)
 
         Dim objDialogBox As New frmMoneyAllocationForStealResearchDialog
         objDialogBox.MaxValue = lngMaxResearchValue
         objDialogBox.__n504bd8b5b521266b543fdad0().Text = MessageText.GetMessage(MessageText.MessageCode.ResearchFundsCaption)
-        objDialogBox.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.ResearchFundsTitle), MessageText.GetMessage(MessageText.MessageCode.ResearchFundsIntroduction), StringTable.ih(-820940428), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
+        objDialogBox.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.ResearchFundsTitle), MessageText.GetMessage(MessageText.MessageCode.ResearchFundsIntroduction), StringTable.GetString(-820940428), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
 
         h = objDialogBox.CurrentProbability
-        strPlayerName = GameState.GameVariables.je(StringTable.ih(-820919693), 0, 0, String.Empty)
-        strTargetFacilityID = GameState.GameVariables.je(StringTable.ih(-820932475), 0, 0, String.Empty)
-        intResult = GameState.GameVariables.jc(StringTable.ih(-820932475), 0, 0, 0)
+        strPlayerName = GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty)
+        strTargetFacilityID = GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)
+        intResult = GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0)
         ' SelectedCountry is read here, before the OK check, so it must be set even when the
         ' dialog is cancelled.
         strPlayerCountryID = SelectedCountry.Name
@@ -31,17 +31,17 @@ Partial Public Class frmGame
             ' i runs from 1 to 100, so h works as a success percentage: h = 70 succeeds on rolls 1
             ' to 70. h of 0 or less never succeeds, and h of 100 or more always does.
             If i <= h Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820941185)))
-                Database.AdjustCounter(StringTable.ih(-820932805), StringTable.ih(-820932821), StringTable.ih(-820932003) & strTargetFacilityID, 1)
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820941185)))
+                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
 
                 'Define variables:
                 Dim playerAttitude As Double
                 Dim targetAttitude As Double
                 Dim T10 As Integer
                 'Get some values
-                playerAttitude = GameState.GameVariables.jb(StringTable.ih(-820932775), 0, 0, 0.0#)
-                targetAttitude = GameState.GameVariables.jb(StringTable.ih(-820908054), 0, 0, 0.0#)
-                T10 = GameState.GameVariables.jc(StringTable.ih(-820918069), 0, 0, 0)
+                playerAttitude = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0#)
+                targetAttitude = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0#)
+                T10 = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
                 'Modify the values
                 playerAttitude += (100 - h) / 10
                 If playerAttitude > 99 Then playerAttitude = 99
@@ -51,77 +51,77 @@ Partial Public Class frmGame
                 T10 -= 1
                 If T10 < 0 Then T10 = 0
                 'Set the values
-                Database.ExecuteInTransaction(String.Format(StringTable.ih(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
 
                 Dim CPK As String
                 CPK = GetPendingEventName()
                 ' When no pending event is found, the plain success event 39 is shown instead.
                 If CPK <> String.Empty Then
 
-                    Call ShowTurnEvent(33, intResult, StringTable.ih(-820932312), strPlayerName, StringTable.ih(-820932258), strPlayerCountryID)
+                    Call ShowTurnEvent(33, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
 
                     Call ShowEventDialog(CPK)
 
                     ' These writes run only after the event dialog has been closed.
-                    Database.ExecuteInTransaction(StringTable.ih(-820934250) & GameState.Session.ahf() & StringTable.ih(-820934223) & CPK, Nothing)
-                    Database.ExecuteProcedure(StringTable.ih(-820934177), New String() {})
+                    Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.ahf() & StringTable.GetString(-820934223) & CPK, Nothing)
+                    Database.ExecuteProcedure(StringTable.GetString(-820934177), New String() {})
 
                     ' A follow-up form is shown only when the query counts at least one matching
                     ' row.
-                    If Database.ExecuteInt(String.Format(StringTable.ih(-820941209), GameState.Session.ahf(), CPK), Nothing) > 0 Then
+                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820941209), GameState.Session.ahf(), CPK), Nothing) > 0 Then
                         My.Forms.frmResearch.ShowDialog()
                     End If
                 Else
 
-                    Call ShowTurnEvent(39, intResult, StringTable.ih(-820932312), strPlayerName, StringTable.ih(-820932258), strPlayerCountryID)
+                    Call ShowTurnEvent(39, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
                 End If
             Else
                 Dim k As Double
                 Dim j As Integer
                 ' k grows with the failure chance plus a bonus read from game variables. With h =
                 ' 70 and a bonus of 10, k = 40.
-                k = (100 - h) + GameState.GameVariables.jc(StringTable.ih(-820934428), 0, 0, 0)
+                k = (100 - h) + GameState.GameVariables.jc(StringTable.GetString(-820934428), 0, 0, 0)
                 ' This is a fresh roll that does not depend on i. With k = 40, rolls 1 to 19 land
                 ' in the first band, 20 to 40 in the second and 41 to 100 in the third. The three
                 ' checks below never overlap and always cover every roll.
                 j = AppHelpers.RandomBetween(1, 100)
                 If j < k / 2 Then
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820934522)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
 
-                    Call ShowTurnEvent(41, intResult, StringTable.ih(-820932312), strPlayerName, StringTable.ih(-820932258), strPlayerCountryID)
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820934568), GameState.GameVariables.je(StringTable.ih(-820917622), 0, 0, String.Empty), GameState.GameVariables.je(StringTable.ih(-820917558), 0, 0, String.Empty)), Nothing)
+                    Call ShowTurnEvent(41, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                     Call ShowCountryEvents(intResult)
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820932182), strTargetFacilityID), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), strTargetFacilityID), Nothing)
                 End If
 
                 If j <= k AndAlso j >= k / 2 Then
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820932348)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820932348)))
 
-                    Call ShowTurnEvent(40, intResult, StringTable.ih(-820932312), strPlayerName, StringTable.ih(-820932258), strPlayerCountryID)
+                    Call ShowTurnEvent(40, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
                     Call ShowCountryEvents(intResult)
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820932182), strTargetFacilityID), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), strTargetFacilityID), Nothing)
                 End If
 
                 ' This is the outcome for rolls above k. Here the player's attitude rises by only
                 ' (100 - h) / 20, half the target's rise, so h = 70 gives +1.5 and +3.
                 If j > k Then
 
-                    Database.AdjustCounter(StringTable.ih(-820934339), StringTable.ih(-820932821), StringTable.ih(-820932003) & strTargetFacilityID, 1)
+                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820936542)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820936542)))
 
-                    Call ShowTurnEvent(38, intResult, StringTable.ih(-820932312), strPlayerName, StringTable.ih(-820932258), strPlayerCountryID)
+                    Call ShowTurnEvent(38, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
 
                     'Define:
                     Dim playerAttitude As Double
                     Dim targetAttitude As Double
                     Dim T10 As Integer
                     'Get some values:
-                    playerAttitude = GameState.GameVariables.jb(StringTable.ih(-820932775), 0, 0, 0.0#)
-                    targetAttitude = GameState.GameVariables.jb(StringTable.ih(-820908054), 0, 0, 0.0#)
-                    T10 = GameState.GameVariables.jc(StringTable.ih(-820918069), 0, 0, 0)
+                    playerAttitude = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0#)
+                    targetAttitude = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0#)
+                    T10 = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
                     'Modify values:
                     playerAttitude += (100 - h) / 20
                     If playerAttitude > 99 Then playerAttitude = 99
@@ -130,14 +130,14 @@ Partial Public Class frmGame
                     T10 -= 1
                     If T10 < 0 Then T10 = 0
                     'Set the values
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
 
                 End If
             End If
 
             ' The allocated amount is deducted after every outcome, success or failure, but only
             ' when OK was pressed.
-            Database.DecrementCounter(StringTable.ih(-820934356), StringTable.ih(-820934366), StringTable.ih(-820932003) & CStr(GameState.Session.ahc()), CInt(objDialogBox.Value))
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Session.ahc()), CInt(objDialogBox.Value))
 
             UpdateCountryStats(AppHelpers.GetEditionType())
             ApplyFatigue(GameState.GameVariables, h)
@@ -145,7 +145,7 @@ Partial Public Class frmGame
             GameState.nu = True
             ' A click is simulated at the selected country's stored map position so that the map
             ' reflects the new values.
-            OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(MouseButtons.Left, 1, Database.ExecuteInt(StringTable.ih(-820919147) & SelectedCountry.ID, Nothing), Database.ExecuteInt(StringTable.ih(-820919128) & SelectedCountry.ID, Nothing), 0))
+            OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(MouseButtons.Left, 1, Database.ExecuteInt(StringTable.GetString(-820919147) & SelectedCountry.ID, Nothing), Database.ExecuteInt(StringTable.GetString(-820919128) & SelectedCountry.ID, Nothing), 0))
             Exit Sub
         End If
 
@@ -159,17 +159,17 @@ Partial Public Class frmGame
         Dim TZG As frmDialogLarge2
         Dim UKT As RecordSet
         TZG = New frmDialogLarge2
-        UKT = Database.QueryDataSet(StringTable.ih(-820941139) & lngAdvance, Nothing)
+        UKT = Database.QueryDataSet(StringTable.GetString(-820941139) & lngAdvance, Nothing)
         With TZG
             'Begin updating the form
             .SuspendLayout()
             'Set graphic
-            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.nn, StringTable.ih(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.ih(-820932418), 0, 0, String.Empty)))
+            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820932418), 0, 0, String.Empty)))
             .__n53ddac1bbe7d734ea71d1890().Text = MessageText.GetMessage(MessageText.MessageCode.EventDialogTitle)
             'Set text
-            .GetNameLabel().Text = DataSetValues.GetStringOrDefault(UKT, StringTable.ih(-820920136), 0, 0, String.Empty)
+            .GetNameLabel().Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820920136), 0, 0, String.Empty)
             Dim i As Label = .GetInfoTextLabel()
-            i.Text = DataSetValues.GetStringOrDefault(UKT, StringTable.ih(-820933216), 0, 0, String.Empty)
+            i.Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820933216), 0, 0, String.Empty)
             'Set position
             i.Left = TZG.picEvent.Left + TZG.picEvent.Width + 8
             i.Width = 792 - 16 - i.Left
@@ -192,18 +192,18 @@ Partial Public Class frmGame
 
         ' The same two strings are passed in opposite order depending on the player's side.
         If GameState.Session.ahc() = GameState.PlayerSide.Western Then
-            strCountryNames = StringTable.ih(-820933349)
-            strCountryCodes = StringTable.ih(-820933392)
+            strCountryNames = StringTable.GetString(-820933349)
+            strCountryCodes = StringTable.GetString(-820933392)
         Else
-            strCountryNames = StringTable.ih(-820933392)
-            strCountryCodes = StringTable.ih(-820933349)
+            strCountryNames = StringTable.GetString(-820933392)
+            strCountryCodes = StringTable.GetString(-820933349)
         End If
 
-        k = Database.QueryDataSet(String.Format(StringTable.ih(-820941113), strCountryCodes, strCountryNames), Nothing)
+        k = Database.QueryDataSet(String.Format(StringTable.GetString(-820941113), strCountryCodes, strCountryNames), Nothing)
         ' Returns String.Empty when no rows match, and callers treat that as "no event". Otherwise
         ' one row is chosen at random.
         If k.jh(0) > 0 Then
-            strResult = k.je(StringTable.ih(-820932475), AppHelpers.RandomBetween(0, k.jh(0) - 1), 0, String.Empty)
+            strResult = k.je(StringTable.GetString(-820932475), AppHelpers.RandomBetween(0, k.jh(0) - 1), 0, String.Empty)
         End If
         Return strResult
     End Function
@@ -226,14 +226,14 @@ Partial Public Class frmGame
         Dim k As RecordSet
         Dim i As Integer
 
-        k = Database.QueryDataSet(StringTable.ih(-820941048), Nothing)
+        k = Database.QueryDataSet(StringTable.GetString(-820941048), Nothing)
         ' One row is picked at random, and its value selects the default name offered in the
         ' dialog.
         i = AppHelpers.RandomBetween(0, k.Tables(0).Rows.Count - 1)
 
-        j0 = Database.QueryDataSet(StringTable.ih(-820940966) & CStr(k.jc(StringTable.ih(-820932475), i, 0, 0)), Nothing)
+        j0 = Database.QueryDataSet(StringTable.GetString(-820940966) & CStr(k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
 
-        o0.CreateDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.NamePrompt), j0.je(StringTable.ih(-820920136), 0, 0, String.Empty), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
+        o0.CreateDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.NamePrompt), j0.je(StringTable.GetString(-820920136), 0, 0, String.Empty), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
         ' The flag is set and the text is read after the dialog returns, whichever way the dialog
         ' was closed.
         _inputEntered = True
@@ -251,40 +251,40 @@ Partial Public Class frmGame
         Dim i As Integer
         Dim count As Integer
 
-        l = j0.jc(StringTable.ih(-820917392), 0, 0, 0)
+        l = j0.jc(StringTable.GetString(-820917392), 0, 0, 0)
 
         ' Only units whose field equals 1 are processed; any other value leaves everything
         ' unchanged.
-        If j0.jc(StringTable.ih(-820934509), 0, 0, 0) <> 1 Then
+        If j0.jc(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
             Exit Sub
         End If
-        Database.ExecuteInTransaction(StringTable.ih(-820940951) & CStr(j0.jc(StringTable.ih(-820932475), 0, 0, 0)), Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.jc(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
 
-        k = Database.QueryDataSet(String.Format(StringTable.ih(-820940850), l), Nothing)
+        k = Database.QueryDataSet(String.Format(StringTable.GetString(-820940850), l), Nothing)
 
         For j = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(StringTable.ih(-820937516) & CStr(k.jc(StringTable.ih(-820932475), j, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.jc(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
         Next j
-        k = Database.QueryDataSet(String.Format(StringTable.ih(-820942806), l), Nothing)
+        k = Database.QueryDataSet(String.Format(StringTable.GetString(-820942806), l), Nothing)
         For i = 0 To k.Tables(0).Rows.Count - 1
             ' Each row in the group has this field lowered by one.
-            Database.ExecuteInTransaction(String.Format(StringTable.ih(-820942714), k.jc(StringTable.ih(-820941610), i, 0, 0) - 1, k.jc(StringTable.ih(-820932475), i, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.jc(StringTable.GetString(-820941610), i, 0, 0) - 1, k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
         Next i
 
-        count = CInt(Database.ExecuteScalar(StringTable.ih(-820933961) & CStr(l), Nothing))
+        count = CInt(Database.ExecuteScalar(StringTable.GetString(-820933961) & CStr(l), Nothing))
         ' Groups with more than two members are shrunk by one. Otherwise the group is handled by
         ' the alternative statement, the same threshold of two that ShowCountryEvents uses.
         If count > 2 Then
-            Database.ExecuteInTransaction(String.Format(StringTable.ih(-820942650), count - 1, l), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942650), count - 1, l), Nothing)
         Else
-            Database.ExecuteInTransaction(StringTable.ih(-820933945) & CStr(l), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820933945) & CStr(l), Nothing)
         End If
 
         'Switch to next unit
         ResetBoardView()
         ' The unit is reloaded from the database so that the tag reflects the writes above before
         ' the view is refreshed.
-        GetSelectedUnit().Tag = Database.QueryDataSet(StringTable.ih(-820934172) & j0.je(StringTable.ih(-820932475), 0, 0, String.Empty), Nothing)
+        GetSelectedUnit().Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & j0.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
         GameState.nu = True
         HandlePictureClick(GetSelectedUnit(), Nothing)
     End Sub
@@ -295,60 +295,60 @@ Partial Public Class frmGame
     ''' </summary>
     Private Sub LogTurnRecords(ByVal lngUnitID As Integer)
 
-        Dim j0 As New RecordSet(StringTable.ih(-820934172) & CStr(lngUnitID))
+        Dim j0 As New RecordSet(StringTable.GetString(-820934172) & CStr(lngUnitID))
         Dim k As RecordSet
         Dim l As Integer
         Dim j As Integer
         Dim i As Integer
         Dim count As Integer
 
-        l = j0.jc(StringTable.ih(-820917392), 0, 0, 0)
+        l = j0.jc(StringTable.GetString(-820917392), 0, 0, 0)
 
-        If j0.jc(StringTable.ih(-820934509), 0, 0, 0) <> 1 Then
+        If j0.jc(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
             Exit Sub
         End If
-        Database.ExecuteInTransaction(StringTable.ih(-820940951) & CStr(j0.jc(StringTable.ih(-820932475), 0, 0, 0)), Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.jc(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
 
-        k = Database.QueryDataSet(String.Format(StringTable.ih(-820940850), l), Nothing)
+        k = Database.QueryDataSet(String.Format(StringTable.GetString(-820940850), l), Nothing)
 
         For j = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(StringTable.ih(-820937516) & CStr(k.jc(StringTable.ih(-820932475), j, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.jc(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
         Next j
-        k = Database.QueryDataSet(String.Format(StringTable.ih(-820942806), l), Nothing)
+        k = Database.QueryDataSet(String.Format(StringTable.GetString(-820942806), l), Nothing)
         For i = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(String.Format(StringTable.ih(-820942714), k.jc(StringTable.ih(-820941610), i, 0, 0) - 1, k.jc(StringTable.ih(-820932475), i, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.jc(StringTable.GetString(-820941610), i, 0, 0) - 1, k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
         Next i
 
-        count = CInt(Database.ExecuteScalar(StringTable.ih(-820933961) & CStr(l), Nothing))
+        count = CInt(Database.ExecuteScalar(StringTable.GetString(-820933961) & CStr(l), Nothing))
         If count > 2 Then
-            Database.ExecuteInTransaction(String.Format(StringTable.ih(-820942650), count - 1, l), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942650), count - 1, l), Nothing)
         Else
-            Database.ExecuteInTransaction(StringTable.ih(-820933945) & CStr(l), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820933945) & CStr(l), Nothing)
         End If
     End Sub
 
     Private Sub ShowCountryEvents(ByVal lngCountryID As Integer)
 
-        Dim xZY As New RecordSet(String.Format(StringTable.ih(-820942578), lngCountryID))
+        Dim xZY As New RecordSet(String.Format(StringTable.GetString(-820942578), lngCountryID))
 
         ' Runs only when a row exists and its group value is non-zero.
-        If xZY.jh(0) > 0 AndAlso xZY.jc(StringTable.ih(-820917392), 0, 0, 0) <> 0 Then
-            Dim k As New RecordSet(StringTable.ih(-820937591) & xZY.je(StringTable.ih(-820917392), 0, 0, String.Empty))
+        If xZY.jh(0) > 0 AndAlso xZY.jc(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
+            Dim k As New RecordSet(StringTable.GetString(-820937591) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty))
             Dim j As Integer
             Dim i As Integer
             ' Small groups of up to two rows are handled as a whole. Larger groups lose one from
             ' their counter, each row is updated, and only this country's row is removed.
             If k.jh(0) <= 2 Then
-                Database.ExecuteInTransaction(StringTable.ih(-820933945) & xZY.je(StringTable.ih(-820917392), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820933945) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
                 For j = 0 To k.jh(0) - 1
-                    Database.ExecuteInTransaction(StringTable.ih(-820937516) & k.je(StringTable.ih(-820932475), j, 0, String.Empty), Nothing)
+                    Database.ExecuteInTransaction(StringTable.GetString(-820937516) & k.je(StringTable.GetString(-820932475), j, 0, String.Empty), Nothing)
                 Next j
             Else
-                Database.DecrementCounter(StringTable.ih(-820933999), StringTable.ih(-820934009), StringTable.ih(-820932003) & xZY.je(StringTable.ih(-820917392), 0, 0, String.Empty), 1)
+                Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
                 For i = 0 To k.jh(0) - 1
-                    Database.ExecuteInTransaction(String.Format(StringTable.ih(-820942714), Database.ExecuteString(StringTable.ih(-820933961) & k.je(StringTable.ih(-820917392), i, 0, String.Empty), Nothing), k.je(StringTable.ih(-820932475), i, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), Database.ExecuteString(StringTable.GetString(-820933961) & k.je(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), k.je(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
                 Next i
-                Database.ExecuteInTransaction(StringTable.ih(-820937516) & xZY.je(StringTable.ih(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & xZY.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
             End If
         End If
         ' Runs even when nothing matched, so the board is always redrawn.

@@ -40,68 +40,68 @@ Partial Class frmMoneyAllocationForMilitaryInterventionDialog
     'lblProbability
     '
     Me.lblProbability.BackColor = System.Drawing.Color.Transparent
-    Me.lblProbability.Font = New System.Drawing.Font(StringTable.ih(-820908844), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblProbability.Font = New System.Drawing.Font(StringTable.GetString(-820908844), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
     Me.lblProbability.Location = New System.Drawing.Point(24, 36)
-    Me.lblProbability.Name = StringTable.ih(-820945032)
+    Me.lblProbability.Name = StringTable.GetString(-820945032)
     Me.lblProbability.Size = New System.Drawing.Size(344, 32)
     Me.lblProbability.TabIndex = 3
-    Me.lblProbability.Text = StringTable.ih(-820945964)
+    Me.lblProbability.Text = StringTable.GetString(-820945964)
     Me.lblProbability.TextAlign = System.Drawing.ContentAlignment.TopCenter
     '
     'lblProceed
     '
     Me.lblProceed.BackColor = System.Drawing.Color.Transparent
-    Me.lblProceed.Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblProceed.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
     Me.lblProceed.ForeColor = System.Drawing.Color.White
-    Me.lblProceed.Image = CType(resources.GetObject(StringTable.ih(-820944989)), System.Drawing.Image)
+    Me.lblProceed.Image = CType(resources.GetObject(StringTable.GetString(-820944989)), System.Drawing.Image)
     Me.lblProceed.Location = New System.Drawing.Point(24, 104)
-    Me.lblProceed.Name = StringTable.ih(-820943988)
+    Me.lblProceed.Name = StringTable.GetString(-820943988)
     Me.lblProceed.Size = New System.Drawing.Size(119, 44)
     Me.lblProceed.TabIndex = 11
-    Me.lblProceed.Text = StringTable.ih(-820907097)
+    Me.lblProceed.Text = StringTable.GetString(-820907097)
     Me.lblProceed.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
     '
     'lblTitle
     '
     Me.lblTitle.BackColor = System.Drawing.Color.Transparent
-    Me.lblTitle.Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblTitle.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
     Me.lblTitle.Location = New System.Drawing.Point(0, 4)
-    Me.lblTitle.Name = StringTable.ih(-820908684)
+    Me.lblTitle.Name = StringTable.GetString(-820908684)
     Me.lblTitle.Size = New System.Drawing.Size(392, 28)
     Me.lblTitle.TabIndex = 15
-    Me.lblTitle.Text = StringTable.ih(-820945928)
+    Me.lblTitle.Text = StringTable.GetString(-820945928)
     Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
     '
     'lblCancel
     '
     Me.lblCancel.BackColor = System.Drawing.Color.Transparent
-    Me.lblCancel.Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblCancel.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
     Me.lblCancel.ForeColor = System.Drawing.Color.White
-    Me.lblCancel.Image = CType(resources.GetObject(StringTable.ih(-820944898)), System.Drawing.Image)
+    Me.lblCancel.Image = CType(resources.GetObject(StringTable.GetString(-820944898)), System.Drawing.Image)
     Me.lblCancel.Location = New System.Drawing.Point(247, 104)
-    Me.lblCancel.Name = StringTable.ih(-820943972)
+    Me.lblCancel.Name = StringTable.GetString(-820943972)
     Me.lblCancel.Size = New System.Drawing.Size(119, 44)
     Me.lblCancel.TabIndex = 17
-    Me.lblCancel.Text = StringTable.ih(-820947940)
+    Me.lblCancel.Text = StringTable.GetString(-820947940)
     Me.lblCancel.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
     '
     'lblMessage
     '
     Me.lblMessage.BackColor = System.Drawing.Color.Transparent
     Me.lblMessage.Location = New System.Drawing.Point(24, 73)
-    Me.lblMessage.Name = StringTable.ih(-820908706)
+    Me.lblMessage.Name = StringTable.GetString(-820908706)
     Me.lblMessage.Size = New System.Drawing.Size(344, 16)
     Me.lblMessage.TabIndex = 18
-    Me.lblMessage.Text = StringTable.ih(-820947951)
+    Me.lblMessage.Text = StringTable.GetString(-820947951)
     Me.lblMessage.TextAlign = System.Drawing.ContentAlignment.TopCenter
     '
     'lblButtonActive
     '
     Me.lblButtonActive.BackColor = System.Drawing.Color.Transparent
-    Me.lblButtonActive.Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-    Me.lblButtonActive.Image = CType(resources.GetObject(StringTable.ih(-820907051)), System.Drawing.Image)
+    Me.lblButtonActive.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblButtonActive.Image = CType(resources.GetObject(StringTable.GetString(-820907051)), System.Drawing.Image)
     Me.lblButtonActive.Location = New System.Drawing.Point(320, 72)
-    Me.lblButtonActive.Name = StringTable.ih(-820907015)
+    Me.lblButtonActive.Name = StringTable.GetString(-820907015)
     Me.lblButtonActive.Size = New System.Drawing.Size(119, 40)
     Me.lblButtonActive.TabIndex = 12
     Me.lblButtonActive.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -110,10 +110,10 @@ Partial Class frmMoneyAllocationForMilitaryInterventionDialog
     'lblButtonNormal
     '
     Me.lblButtonNormal.BackColor = System.Drawing.Color.Transparent
-    Me.lblButtonNormal.Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-    Me.lblButtonNormal.Image = CType(resources.GetObject(StringTable.ih(-820907033)), System.Drawing.Image)
+    Me.lblButtonNormal.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblButtonNormal.Image = CType(resources.GetObject(StringTable.GetString(-820907033)), System.Drawing.Image)
     Me.lblButtonNormal.Location = New System.Drawing.Point(320, 24)
-    Me.lblButtonNormal.Name = StringTable.ih(-820909045)
+    Me.lblButtonNormal.Name = StringTable.GetString(-820909045)
     Me.lblButtonNormal.Size = New System.Drawing.Size(119, 40)
     Me.lblButtonNormal.TabIndex = 13
     Me.lblButtonNormal.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -122,10 +122,10 @@ Partial Class frmMoneyAllocationForMilitaryInterventionDialog
     'lblButtonPressed
     '
     Me.lblButtonPressed.BackColor = System.Drawing.Color.Transparent
-    Me.lblButtonPressed.Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
-    Me.lblButtonPressed.Image = CType(resources.GetObject(StringTable.ih(-820909007)), System.Drawing.Image)
+    Me.lblButtonPressed.Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.lblButtonPressed.Image = CType(resources.GetObject(StringTable.GetString(-820909007)), System.Drawing.Image)
     Me.lblButtonPressed.Location = New System.Drawing.Point(320, 120)
-    Me.lblButtonPressed.Name = StringTable.ih(-820908970)
+    Me.lblButtonPressed.Name = StringTable.GetString(-820908970)
     Me.lblButtonPressed.Size = New System.Drawing.Size(119, 40)
     Me.lblButtonPressed.TabIndex = 14
     Me.lblButtonPressed.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
@@ -135,7 +135,7 @@ Partial Class frmMoneyAllocationForMilitaryInterventionDialog
     '
     Me.AutoScaleDimensions = New System.Drawing.SizeF(7.0!, 13.0!)
     Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-    Me.BackgroundImage = CType(resources.GetObject(StringTable.ih(-820908880)), System.Drawing.Image)
+    Me.BackgroundImage = CType(resources.GetObject(StringTable.GetString(-820908880)), System.Drawing.Image)
     Me.ClientSize = New System.Drawing.Size(392, 176)
     Me.ControlBox = False
     Me.Controls.Add(Me.lblProbability)
@@ -146,12 +146,12 @@ Partial Class frmMoneyAllocationForMilitaryInterventionDialog
     Me.Controls.Add(Me.lblButtonNormal)
     Me.Controls.Add(Me.lblButtonActive)
     Me.Controls.Add(Me.lblProceed)
-    Me.Font = New System.Drawing.Font(StringTable.ih(-820908844), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+    Me.Font = New System.Drawing.Font(StringTable.GetString(-820908844), 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
     Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
     Me.KeyPreview = True
     Me.MaximizeBox = False
     Me.MinimizeBox = False
-    Me.Name = StringTable.ih(-820947909)
+    Me.Name = StringTable.GetString(-820947909)
     Me.ShowIcon = False
     Me.ShowInTaskbar = False
     Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen

@@ -54,8 +54,8 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     lblTitle.Text = MessageText.GetMessage(CType(130, MessageCode))
     ' Both helpers also set CurrentProbability and CurrentMoneyNeeded, so the caller can read them
     ' once ShowDialog returns.
-    lblProbability.Text = MessageText.GetMessage(CType(90, MessageCode)).Replace(StringTable.ih(-820946388), GetPressureProbabilityCorrection.ToString)
-    lblMessage.Text = MessageText.GetMessage(CType(131, MessageCode)).Replace(StringTable.ih(-820947903), GetNeededMoney)
+    lblProbability.Text = MessageText.GetMessage(CType(90, MessageCode)).Replace(StringTable.GetString(-820946388), GetPressureProbabilityCorrection.ToString)
+    lblMessage.Text = MessageText.GetMessage(CType(131, MessageCode)).Replace(StringTable.GetString(-820947903), GetNeededMoney)
     lblProceed.Text = button_caption
     If big_fonts Then
       lblProbability.Font = lblTitle.Font
@@ -90,21 +90,21 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     Dim ret_val As Double
     Dim c As Country = frmGame.SelectedCountry
     ' The queried value is scaled by 250000, so 3 gives 750000.
-    ret_val = Database.ExecuteDouble(StringTable.ih(-820947863) & c.ID, Nothing) * 250000.0
+    ret_val = Database.ExecuteDouble(StringTable.GetString(-820947863) & c.ID, Nothing) * 250000.0
     ' The cost is halved only when Government is 1 and the second query returns this country's ID.
     If c.Government = 1 Then
-      If Database.ExecuteInt(StringTable.ih(-820947787), Nothing) = CInt(c.ID) Then
+      If Database.ExecuteInt(StringTable.GetString(-820947787), Nothing) = CInt(c.ID) Then
         ret_val /= 2.0
       End If
     End If
     CurrentMoneyNeeded = ret_val
-    Return ret_val.ToString(StringTable.ih(-820906988))
+    Return ret_val.ToString(StringTable.GetString(-820906988))
   End Function
   Private Function GetPressureProbabilityCorrection() As String
     Dim ret_val As Double
     Dim c As Country = frmGame.SelectedCountry
     ' Worked example: a first query of 400 and a second of 60 give 100 + 20 - (80 - 60) = 100.
-    ret_val = 100 + Database.ExecuteDouble(StringTable.ih(-820947771) & c.ID, Nothing) / 20.0 - (80 - Database.ExecuteDouble(StringTable.ih(-820947689) & GameState.GetControlColumn(CInt(c.ID)) & StringTable.ih(-820947707) & c.ID, Nothing))
+    ret_val = 100 + Database.ExecuteDouble(StringTable.GetString(-820947771) & c.ID, Nothing) / 20.0 - (80 - Database.ExecuteDouble(StringTable.GetString(-820947689) & GameState.GetControlColumn(CInt(c.ID)) & StringTable.GetString(-820947707) & c.ID, Nothing))
     ' Clamped to 1..100 so the shown chance is never zero and never above certainty.
     If ret_val > 100 Then ret_val = 100
     If ret_val < 1 Then ret_val = 1

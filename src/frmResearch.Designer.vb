@@ -123,56 +123,56 @@ Partial Class frmResearch
         '
         GetEconomyTab().BackColor = System.Drawing.Color.Transparent
         GetEconomyTab().Cursor = System.Windows.Forms.Cursors.Hand
-        GetEconomyTab().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetEconomyTab().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetEconomyTab().ForeColor = System.Drawing.Color.Red
         GetEconomyTab().Location = New System.Drawing.Point(40, 1)
-        GetEconomyTab().Name = StringTable.ih(-820948477)
+        GetEconomyTab().Name = StringTable.GetString(-820948477)
         GetEconomyTab().Size = New System.Drawing.Size(93, 20)
         GetEconomyTab().TabIndex = 27
         GetEconomyTab().Tag = ""
-        GetEconomyTab().Text = StringTable.ih(-820948438)
+        GetEconomyTab().Text = StringTable.GetString(-820948438)
         GetEconomyTab().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'UnitTab
         '
         GetUnitTab().BackColor = System.Drawing.Color.Transparent
         GetUnitTab().Cursor = System.Windows.Forms.Cursors.Hand
-        GetUnitTab().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetUnitTab().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetUnitTab().ForeColor = System.Drawing.Color.Black
         GetUnitTab().Location = New System.Drawing.Point(151, 1)
-        GetUnitTab().Name = StringTable.ih(-820948389)
+        GetUnitTab().Name = StringTable.GetString(-820948389)
         GetUnitTab().Size = New System.Drawing.Size(88, 20)
         GetUnitTab().TabIndex = 28
         GetUnitTab().Tag = ""
-        GetUnitTab().Text = StringTable.ih(-820948411)
+        GetUnitTab().Text = StringTable.GetString(-820948411)
         GetUnitTab().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'TechnologyTab
         '
         GetTechnologyTab().BackColor = System.Drawing.Color.Transparent
         GetTechnologyTab().Cursor = System.Windows.Forms.Cursors.Hand
-        GetTechnologyTab().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetTechnologyTab().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetTechnologyTab().ForeColor = System.Drawing.Color.Black
         GetTechnologyTab().Location = New System.Drawing.Point(256, 1)
-        GetTechnologyTab().Name = StringTable.ih(-820948364)
+        GetTechnologyTab().Name = StringTable.GetString(-820948364)
         GetTechnologyTab().Size = New System.Drawing.Size(120, 20)
         GetTechnologyTab().TabIndex = 29
         GetTechnologyTab().Tag = ""
-        GetTechnologyTab().Text = StringTable.ih(-820946248)
+        GetTechnologyTab().Text = StringTable.GetString(-820946248)
         GetTechnologyTab().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'BuildingTab
         '
         GetBuildingTab().BackColor = System.Drawing.Color.Transparent
         GetBuildingTab().Cursor = System.Windows.Forms.Cursors.Hand
-        GetBuildingTab().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetBuildingTab().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetBuildingTab().ForeColor = System.Drawing.Color.Black
         GetBuildingTab().Location = New System.Drawing.Point(387, 1)
-        GetBuildingTab().Name = StringTable.ih(-820948324)
+        GetBuildingTab().Name = StringTable.GetString(-820948324)
         GetBuildingTab().Size = New System.Drawing.Size(109, 20)
         GetBuildingTab().TabIndex = 30
         GetBuildingTab().Tag = ""
-        GetBuildingTab().Text = StringTable.ih(-820948348)
+        GetBuildingTab().Text = StringTable.GetString(-820948348)
         GetBuildingTab().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'DetailPanel
@@ -190,16 +190,16 @@ Partial Class frmResearch
         GetDetailPanel().Controls.Add(GetTechnologyTab())
         GetDetailPanel().Controls.Add(GetBuildingTab())
         GetDetailPanel().Location = New System.Drawing.Point(0, 66)
-        GetDetailPanel().Name = StringTable.ih(-820948304)
+        GetDetailPanel().Name = StringTable.GetString(-820948304)
         GetDetailPanel().Size = New System.Drawing.Size(1024, 702)
         GetDetailPanel().TabIndex = 58
         GetDetailPanel().Visible = False
         '
         'PictureBox2
         '
-        GetPictureBox2().Image = CType(resources.GetObject(StringTable.ih(-820948319)), System.Drawing.Image)
+        GetPictureBox2().Image = CType(resources.GetObject(StringTable.GetString(-820948319)), System.Drawing.Image)
         GetPictureBox2().Location = New System.Drawing.Point(312, 256)
-        GetPictureBox2().Name = StringTable.ih(-820948273)
+        GetPictureBox2().Name = StringTable.GetString(-820948273)
         GetPictureBox2().Size = New System.Drawing.Size(18, 17)
         GetPictureBox2().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetPictureBox2().TabIndex = 64
@@ -208,9 +208,9 @@ Partial Class frmResearch
         '
         'PictureBox1
         '
-        GetPictureBox1().Image = CType(resources.GetObject(StringTable.ih(-820948225)), System.Drawing.Image)
+        GetPictureBox1().Image = CType(resources.GetObject(StringTable.GetString(-820948225)), System.Drawing.Image)
         GetPictureBox1().Location = New System.Drawing.Point(392, 216)
-        GetPictureBox1().Name = StringTable.ih(-820948245)
+        GetPictureBox1().Name = StringTable.GetString(-820948245)
         GetPictureBox1().Size = New System.Drawing.Size(18, 17)
         GetPictureBox1().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetPictureBox1().TabIndex = 64
@@ -220,33 +220,33 @@ Partial Class frmResearch
         'DetailLabel1
         '
         GetDetailLabel1().BackColor = System.Drawing.Color.Transparent
-        GetDetailLabel1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetDetailLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetDetailLabel1().ForeColor = System.Drawing.Color.Black
         GetDetailLabel1().Location = New System.Drawing.Point(584, 392)
-        GetDetailLabel1().Name = StringTable.ih(-820948199)
+        GetDetailLabel1().Name = StringTable.GetString(-820948199)
         GetDetailLabel1().Size = New System.Drawing.Size(336, 20)
         GetDetailLabel1().TabIndex = 63
         GetDetailLabel1().Tag = ""
-        GetDetailLabel1().Text = StringTable.ih(-820948411)
+        GetDetailLabel1().Text = StringTable.GetString(-820948411)
         GetDetailLabel1().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'DetailLabel2
         '
         GetDetailLabel2().BackColor = System.Drawing.Color.Transparent
-        GetDetailLabel2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetDetailLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetDetailLabel2().ForeColor = System.Drawing.Color.Black
         GetDetailLabel2().Location = New System.Drawing.Point(584, 361)
-        GetDetailLabel2().Name = StringTable.ih(-820948222)
+        GetDetailLabel2().Name = StringTable.GetString(-820948222)
         GetDetailLabel2().Size = New System.Drawing.Size(336, 20)
         GetDetailLabel2().TabIndex = 62
         GetDetailLabel2().Tag = ""
-        GetDetailLabel2().Text = StringTable.ih(-820948411)
+        GetDetailLabel2().Text = StringTable.GetString(-820948411)
         GetDetailLabel2().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'DetailPictureBox
         '
         GetDetailPictureBox().Location = New System.Drawing.Point(584, 136)
-        GetDetailPictureBox().Name = StringTable.ih(-820948179)
+        GetDetailPictureBox().Name = StringTable.GetString(-820948179)
         GetDetailPictureBox().Size = New System.Drawing.Size(336, 215)
         GetDetailPictureBox().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetDetailPictureBox().TabIndex = 61
@@ -256,40 +256,40 @@ Partial Class frmResearch
         'DetailTitleLabel
         '
         GetDetailTitleLabel().BackColor = System.Drawing.Color.Transparent
-        GetDetailTitleLabel().Font = New System.Drawing.Font(StringTable.ih(-820905819), 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetDetailTitleLabel().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 15.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetDetailTitleLabel().ForeColor = System.Drawing.Color.Yellow
         GetDetailTitleLabel().Location = New System.Drawing.Point(584, 102)
-        GetDetailTitleLabel().Name = StringTable.ih(-820948189)
+        GetDetailTitleLabel().Name = StringTable.GetString(-820948189)
         GetDetailTitleLabel().Size = New System.Drawing.Size(336, 26)
         GetDetailTitleLabel().TabIndex = 60
         GetDetailTitleLabel().Tag = ""
-        GetDetailTitleLabel().Text = StringTable.ih(-820948411)
+        GetDetailTitleLabel().Text = StringTable.GetString(-820948411)
         GetDetailTitleLabel().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'DetailSubtitleLabel
         '
         GetDetailSubtitleLabel().BackColor = System.Drawing.Color.Transparent
-        GetDetailSubtitleLabel().Font = New System.Drawing.Font(StringTable.ih(-820905819), 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetDetailSubtitleLabel().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 14.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetDetailSubtitleLabel().ForeColor = System.Drawing.Color.White
         GetDetailSubtitleLabel().Location = New System.Drawing.Point(584, 64)
-        GetDetailSubtitleLabel().Name = StringTable.ih(-820948152)
+        GetDetailSubtitleLabel().Name = StringTable.GetString(-820948152)
         GetDetailSubtitleLabel().Size = New System.Drawing.Size(344, 22)
         GetDetailSubtitleLabel().TabIndex = 59
         GetDetailSubtitleLabel().Tag = ""
-        GetDetailSubtitleLabel().Text = StringTable.ih(-820948411)
+        GetDetailSubtitleLabel().Text = StringTable.GetString(-820948411)
         GetDetailSubtitleLabel().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'DetailTextLabel
         '
         GetDetailTextLabel().BackColor = System.Drawing.Color.Transparent
-        GetDetailTextLabel().Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetDetailTextLabel().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetDetailTextLabel().ForeColor = System.Drawing.Color.Black
         GetDetailTextLabel().Location = New System.Drawing.Point(592, 426)
-        GetDetailTextLabel().Name = StringTable.ih(-820948110)
+        GetDetailTextLabel().Name = StringTable.GetString(-820948110)
         GetDetailTextLabel().Size = New System.Drawing.Size(320, 205)
         GetDetailTextLabel().TabIndex = 58
         GetDetailTextLabel().Tag = ""
-        GetDetailTextLabel().Text = StringTable.ih(-820948438)
+        GetDetailTextLabel().Text = StringTable.GetString(-820948438)
         GetDetailTextLabel().TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'TopPanel
@@ -317,15 +317,15 @@ Partial Class frmResearch
         GetTopPanel().Controls.Add(GetHeaderTab3())
         GetTopPanel().Dock = System.Windows.Forms.DockStyle.Top
         GetTopPanel().Location = New System.Drawing.Point(0, 0)
-        GetTopPanel().Name = StringTable.ih(-820948065)
+        GetTopPanel().Name = StringTable.GetString(-820948065)
         GetTopPanel().Size = New System.Drawing.Size(1024, 66)
         GetTopPanel().TabIndex = 59
         '
         'PictureBox3
         '
-        GetPictureBox3().Image = CType(resources.GetObject(StringTable.ih(-820948081)), System.Drawing.Image)
+        GetPictureBox3().Image = CType(resources.GetObject(StringTable.GetString(-820948081)), System.Drawing.Image)
         GetPictureBox3().Location = New System.Drawing.Point(869, 47)
-        GetPictureBox3().Name = StringTable.ih(-820948046)
+        GetPictureBox3().Name = StringTable.GetString(-820948046)
         GetPictureBox3().Size = New System.Drawing.Size(18, 17)
         GetPictureBox3().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetPictureBox3().TabIndex = 65
@@ -333,9 +333,9 @@ Partial Class frmResearch
         '
         'PictureBox4
         '
-        GetPictureBox4().Image = CType(resources.GetObject(StringTable.ih(-820948001)), System.Drawing.Image)
+        GetPictureBox4().Image = CType(resources.GetObject(StringTable.GetString(-820948001)), System.Drawing.Image)
         GetPictureBox4().Location = New System.Drawing.Point(589, 47)
-        GetPictureBox4().Name = StringTable.ih(-820948030)
+        GetPictureBox4().Name = StringTable.GetString(-820948030)
         GetPictureBox4().Size = New System.Drawing.Size(18, 17)
         GetPictureBox4().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetPictureBox4().TabIndex = 65
@@ -343,9 +343,9 @@ Partial Class frmResearch
         '
         'PictureBox5
         '
-        GetPictureBox5().Image = CType(resources.GetObject(StringTable.ih(-820947985)), System.Drawing.Image)
+        GetPictureBox5().Image = CType(resources.GetObject(StringTable.GetString(-820947985)), System.Drawing.Image)
         GetPictureBox5().Location = New System.Drawing.Point(309, 47)
-        GetPictureBox5().Name = StringTable.ih(-820950004)
+        GetPictureBox5().Name = StringTable.GetString(-820950004)
         GetPictureBox5().Size = New System.Drawing.Size(18, 17)
         GetPictureBox5().SizeMode = System.Windows.Forms.PictureBoxSizeMode.AutoSize
         GetPictureBox5().TabIndex = 65
@@ -354,38 +354,38 @@ Partial Class frmResearch
         'Slider1
         '
         GetSlider1().BackColor = System.Drawing.Color.Transparent
-        GetSlider1().Image = CType(resources.GetObject(StringTable.ih(-820949957)), System.Drawing.Image)
+        GetSlider1().Image = CType(resources.GetObject(StringTable.GetString(-820949957)), System.Drawing.Image)
         GetSlider1().ago(False)
         GetSlider1().Location = New System.Drawing.Point(728, 48)
-        GetSlider1().Name = StringTable.ih(-820949934)
+        GetSlider1().Name = StringTable.GetString(-820949934)
         GetSlider1().Size = New System.Drawing.Size(7, 13)
         GetSlider1().TabIndex = 46
         '
         'IconLabel1
         '
         GetIconLabel1().BackColor = System.Drawing.Color.Transparent
-        GetIconLabel1().Image = CType(resources.GetObject(StringTable.ih(-820949901)), System.Drawing.Image)
+        GetIconLabel1().Image = CType(resources.GetObject(StringTable.GetString(-820949901)), System.Drawing.Image)
         GetIconLabel1().Location = New System.Drawing.Point(696, 27)
-        GetIconLabel1().Name = StringTable.ih(-820949875)
+        GetIconLabel1().Name = StringTable.GetString(-820949875)
         GetIconLabel1().Size = New System.Drawing.Size(7, 13)
         GetIconLabel1().TabIndex = 45
         '
         'Slider2
         '
         GetSlider2().BackColor = System.Drawing.Color.Transparent
-        GetSlider2().Image = CType(resources.GetObject(StringTable.ih(-820949839)), System.Drawing.Image)
+        GetSlider2().Image = CType(resources.GetObject(StringTable.GetString(-820949839)), System.Drawing.Image)
         GetSlider2().ago(False)
         GetSlider2().Location = New System.Drawing.Point(520, 48)
-        GetSlider2().Name = StringTable.ih(-820949817)
+        GetSlider2().Name = StringTable.GetString(-820949817)
         GetSlider2().Size = New System.Drawing.Size(7, 13)
         GetSlider2().TabIndex = 44
         '
         'IconLabel2
         '
         GetIconLabel2().BackColor = System.Drawing.Color.Transparent
-        GetIconLabel2().Image = CType(resources.GetObject(StringTable.ih(-820949729)), System.Drawing.Image)
+        GetIconLabel2().Image = CType(resources.GetObject(StringTable.GetString(-820949729)), System.Drawing.Image)
         GetIconLabel2().Location = New System.Drawing.Point(488, 27)
-        GetIconLabel2().Name = StringTable.ih(-820949712)
+        GetIconLabel2().Name = StringTable.GetString(-820949712)
         GetIconLabel2().Size = New System.Drawing.Size(7, 13)
         GetIconLabel2().TabIndex = 43
         '
@@ -393,123 +393,123 @@ Partial Class frmResearch
         '
         GetValueLabel1().AutoSize = True
         GetValueLabel1().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel1().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel1().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel1().Location = New System.Drawing.Point(606, 48)
-        GetValueLabel1().Name = StringTable.ih(-820949642)
+        GetValueLabel1().Name = StringTable.GetString(-820949642)
         GetValueLabel1().Size = New System.Drawing.Size(30, 13)
         GetValueLabel1().TabIndex = 42
-        GetValueLabel1().Text = StringTable.ih(-820949610)
+        GetValueLabel1().Text = StringTable.GetString(-820949610)
         '
         'ValueLabel2
         '
         GetValueLabel2().AutoSize = True
         GetValueLabel2().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel2().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel2().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel2().Location = New System.Drawing.Point(606, 26)
-        GetValueLabel2().Name = StringTable.ih(-820949624)
+        GetValueLabel2().Name = StringTable.GetString(-820949624)
         GetValueLabel2().Size = New System.Drawing.Size(30, 13)
         GetValueLabel2().TabIndex = 41
-        GetValueLabel2().Text = StringTable.ih(-820949610)
+        GetValueLabel2().Text = StringTable.GetString(-820949610)
         '
         'ValueLabel3
         '
         GetValueLabel3().AutoSize = True
         GetValueLabel3().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel3().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel3().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel3().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel3().Location = New System.Drawing.Point(328, 48)
-        GetValueLabel3().Name = StringTable.ih(-820949581)
+        GetValueLabel3().Name = StringTable.GetString(-820949581)
         GetValueLabel3().Size = New System.Drawing.Size(30, 13)
         GetValueLabel3().TabIndex = 40
-        GetValueLabel3().Text = StringTable.ih(-820949610)
+        GetValueLabel3().Text = StringTable.GetString(-820949610)
         '
         'ValueLabel4
         '
         GetValueLabel4().AutoSize = True
         GetValueLabel4().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel4().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel4().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel4().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel4().Location = New System.Drawing.Point(328, 26)
-        GetValueLabel4().Name = StringTable.ih(-820949558)
+        GetValueLabel4().Name = StringTable.GetString(-820949558)
         GetValueLabel4().Size = New System.Drawing.Size(30, 13)
         GetValueLabel4().TabIndex = 39
-        GetValueLabel4().Text = StringTable.ih(-820949610)
+        GetValueLabel4().Text = StringTable.GetString(-820949610)
         '
         'TotalLabel1
         '
         GetTotalLabel1().AutoSize = True
         GetTotalLabel1().BackColor = System.Drawing.Color.Transparent
-        GetTotalLabel1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetTotalLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetTotalLabel1().ForeColor = System.Drawing.Color.Yellow
         GetTotalLabel1().Location = New System.Drawing.Point(888, 46)
-        GetTotalLabel1().Name = StringTable.ih(-820949532)
+        GetTotalLabel1().Name = StringTable.GetString(-820949532)
         GetTotalLabel1().Size = New System.Drawing.Size(67, 16)
         GetTotalLabel1().TabIndex = 38
-        GetTotalLabel1().Text = StringTable.ih(-820949495)
+        GetTotalLabel1().Text = StringTable.GetString(-820949495)
         '
         'TotalLabel2
         '
         GetTotalLabel2().AutoSize = True
         GetTotalLabel2().BackColor = System.Drawing.Color.Transparent
-        GetTotalLabel2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetTotalLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetTotalLabel2().ForeColor = System.Drawing.Color.Yellow
         GetTotalLabel2().Location = New System.Drawing.Point(888, 24)
-        GetTotalLabel2().Name = StringTable.ih(-820949446)
+        GetTotalLabel2().Name = StringTable.GetString(-820949446)
         GetTotalLabel2().Size = New System.Drawing.Size(55, 16)
         GetTotalLabel2().TabIndex = 37
-        GetTotalLabel2().Text = StringTable.ih(-820949470)
+        GetTotalLabel2().Text = StringTable.GetString(-820949470)
         '
         'ValueLabel5
         '
         GetValueLabel5().AutoSize = True
         GetValueLabel5().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel5().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel5().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel5().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel5().Location = New System.Drawing.Point(48, 48)
-        GetValueLabel5().Name = StringTable.ih(-820949424)
+        GetValueLabel5().Name = StringTable.GetString(-820949424)
         GetValueLabel5().Size = New System.Drawing.Size(30, 13)
         GetValueLabel5().TabIndex = 36
-        GetValueLabel5().Text = StringTable.ih(-820949610)
+        GetValueLabel5().Text = StringTable.GetString(-820949610)
         '
         'ValueLabel6
         '
         GetValueLabel6().AutoSize = True
         GetValueLabel6().BackColor = System.Drawing.Color.Transparent
-        GetValueLabel6().Font = New System.Drawing.Font(StringTable.ih(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetValueLabel6().Font = New System.Drawing.Font(StringTable.GetString(-820949677), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetValueLabel6().ForeColor = System.Drawing.Color.Yellow
         GetValueLabel6().Location = New System.Drawing.Point(48, 26)
-        GetValueLabel6().Name = StringTable.ih(-820949390)
+        GetValueLabel6().Name = StringTable.GetString(-820949390)
         GetValueLabel6().Size = New System.Drawing.Size(30, 13)
         GetValueLabel6().TabIndex = 0
-        GetValueLabel6().Text = StringTable.ih(-820949610)
+        GetValueLabel6().Text = StringTable.GetString(-820949610)
         '
         'CloseLabel
         '
         GetCloseLabel().BackColor = System.Drawing.Color.Transparent
         GetCloseLabel().Cursor = System.Windows.Forms.Cursors.Hand
         GetCloseLabel().Location = New System.Drawing.Point(960, 0)
-        GetCloseLabel().Name = StringTable.ih(-820905776)
+        GetCloseLabel().Name = StringTable.GetString(-820905776)
         GetCloseLabel().Size = New System.Drawing.Size(25, 23)
         GetCloseLabel().TabIndex = 33
         '
         'Slider3
         '
         GetSlider3().BackColor = System.Drawing.Color.Transparent
-        GetSlider3().Image = CType(resources.GetObject(StringTable.ih(-820949353)), System.Drawing.Image)
+        GetSlider3().Image = CType(resources.GetObject(StringTable.GetString(-820949353)), System.Drawing.Image)
         GetSlider3().ago(False)
         GetSlider3().Location = New System.Drawing.Point(224, 48)
-        GetSlider3().Name = StringTable.ih(-820949336)
+        GetSlider3().Name = StringTable.GetString(-820949336)
         GetSlider3().Size = New System.Drawing.Size(7, 13)
         GetSlider3().TabIndex = 35
         '
         'IconLabel3
         '
         GetIconLabel3().BackColor = System.Drawing.Color.Transparent
-        GetIconLabel3().Image = CType(resources.GetObject(StringTable.ih(-820949301)), System.Drawing.Image)
+        GetIconLabel3().Image = CType(resources.GetObject(StringTable.GetString(-820949301)), System.Drawing.Image)
         GetIconLabel3().Location = New System.Drawing.Point(192, 27)
-        GetIconLabel3().Name = StringTable.ih(-820949273)
+        GetIconLabel3().Name = StringTable.GetString(-820949273)
         GetIconLabel3().Size = New System.Drawing.Size(7, 13)
         GetIconLabel3().TabIndex = 34
         '
@@ -517,42 +517,42 @@ Partial Class frmResearch
         '
         GetHeaderTab1().BackColor = System.Drawing.Color.Transparent
         GetHeaderTab1().Cursor = System.Windows.Forms.Cursors.Hand
-        GetHeaderTab1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderTab1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderTab1().ForeColor = System.Drawing.Color.Red
         GetHeaderTab1().Location = New System.Drawing.Point(80, 0)
-        GetHeaderTab1().Name = StringTable.ih(-820949243)
+        GetHeaderTab1().Name = StringTable.GetString(-820949243)
         GetHeaderTab1().Size = New System.Drawing.Size(224, 20)
         GetHeaderTab1().TabIndex = 30
         GetHeaderTab1().Tag = ""
-        GetHeaderTab1().Text = StringTable.ih(-820948438)
+        GetHeaderTab1().Text = StringTable.GetString(-820948438)
         GetHeaderTab1().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'HeaderTab2
         '
         GetHeaderTab2().BackColor = System.Drawing.Color.Transparent
         GetHeaderTab2().Cursor = System.Windows.Forms.Cursors.Hand
-        GetHeaderTab2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderTab2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderTab2().ForeColor = System.Drawing.Color.Black
         GetHeaderTab2().Location = New System.Drawing.Point(364, 0)
-        GetHeaderTab2().Name = StringTable.ih(-820949200)
+        GetHeaderTab2().Name = StringTable.GetString(-820949200)
         GetHeaderTab2().Size = New System.Drawing.Size(221, 20)
         GetHeaderTab2().TabIndex = 31
         GetHeaderTab2().Tag = ""
-        GetHeaderTab2().Text = StringTable.ih(-820948411)
+        GetHeaderTab2().Text = StringTable.GetString(-820948411)
         GetHeaderTab2().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'HeaderTab3
         '
         GetHeaderTab3().BackColor = System.Drawing.Color.Transparent
         GetHeaderTab3().Cursor = System.Windows.Forms.Cursors.Hand
-        GetHeaderTab3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderTab3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 12.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderTab3().ForeColor = System.Drawing.Color.Black
         GetHeaderTab3().Location = New System.Drawing.Point(640, 0)
-        GetHeaderTab3().Name = StringTable.ih(-820949160)
+        GetHeaderTab3().Name = StringTable.GetString(-820949160)
         GetHeaderTab3().Size = New System.Drawing.Size(224, 20)
         GetHeaderTab3().TabIndex = 32
         GetHeaderTab3().Tag = ""
-        GetHeaderTab3().Text = StringTable.ih(-820946248)
+        GetHeaderTab3().Text = StringTable.GetString(-820946248)
         GetHeaderTab3().TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'CardPanel
@@ -590,16 +590,16 @@ Partial Class frmResearch
         GetCardPanel().Controls.Add(GetCard6Line2())
         GetCardPanel().Controls.Add(GetCard6Line1())
         GetCardPanel().Location = New System.Drawing.Point(0, 66)
-        GetCardPanel().Name = StringTable.ih(-820949175)
+        GetCardPanel().Name = StringTable.GetString(-820949175)
         GetCardPanel().Size = New System.Drawing.Size(1024, 702)
         GetCardPanel().TabIndex = 64
         '
         'MarkerImage1
         '
         GetMarkerImage1().BackColor = System.Drawing.Color.Transparent
-        GetMarkerImage1().Image = CType(resources.GetObject(StringTable.ih(-820949132)), System.Drawing.Image)
+        GetMarkerImage1().Image = CType(resources.GetObject(StringTable.GetString(-820949132)), System.Drawing.Image)
         GetMarkerImage1().Location = New System.Drawing.Point(16, 72)
-        GetMarkerImage1().Name = StringTable.ih(-820949149)
+        GetMarkerImage1().Name = StringTable.GetString(-820949149)
         GetMarkerImage1().Size = New System.Drawing.Size(60, 34)
         GetMarkerImage1().TabIndex = 69
         GetMarkerImage1().Visible = False
@@ -607,9 +607,9 @@ Partial Class frmResearch
         'MarkerImage2
         '
         GetMarkerImage2().BackColor = System.Drawing.Color.Transparent
-        GetMarkerImage2().Image = CType(resources.GetObject(StringTable.ih(-820949108)), System.Drawing.Image)
+        GetMarkerImage2().Image = CType(resources.GetObject(StringTable.GetString(-820949108)), System.Drawing.Image)
         GetMarkerImage2().Location = New System.Drawing.Point(16, 32)
-        GetMarkerImage2().Name = StringTable.ih(-820949068)
+        GetMarkerImage2().Name = StringTable.GetString(-820949068)
         GetMarkerImage2().Size = New System.Drawing.Size(60, 34)
         GetMarkerImage2().TabIndex = 68
         GetMarkerImage2().Visible = False
@@ -617,9 +617,9 @@ Partial Class frmResearch
         'CardImage1
         '
         GetCardImage1().BackColor = System.Drawing.Color.Transparent
-        GetCardImage1().Image = CType(resources.GetObject(StringTable.ih(-820949082)), System.Drawing.Image)
+        GetCardImage1().Image = CType(resources.GetObject(StringTable.GetString(-820949082)), System.Drawing.Image)
         GetCardImage1().Location = New System.Drawing.Point(885, 573)
-        GetCardImage1().Name = StringTable.ih(-820949052)
+        GetCardImage1().Name = StringTable.GetString(-820949052)
         GetCardImage1().Size = New System.Drawing.Size(60, 34)
         GetCardImage1().TabIndex = 67
         '
@@ -627,56 +627,56 @@ Partial Class frmResearch
         '
         GetCard1Line4().AutoSize = True
         GetCard1Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard1Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard1Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard1Line4().ForeColor = System.Drawing.Color.White
         GetCard1Line4().Location = New System.Drawing.Point(799, 595)
-        GetCard1Line4().Name = StringTable.ih(-820949012)
+        GetCard1Line4().Name = StringTable.GetString(-820949012)
         GetCard1Line4().Size = New System.Drawing.Size(28, 15)
         GetCard1Line4().TabIndex = 66
-        GetCard1Line4().Text = StringTable.ih(-820951013)
+        GetCard1Line4().Text = StringTable.GetString(-820951013)
         '
         'Card1Line3
         '
         GetCard1Line3().AutoSize = True
         GetCard1Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard1Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard1Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard1Line3().ForeColor = System.Drawing.Color.White
         GetCard1Line3().Location = New System.Drawing.Point(799, 580)
-        GetCard1Line3().Name = StringTable.ih(-820951026)
+        GetCard1Line3().Name = StringTable.GetString(-820951026)
         GetCard1Line3().Size = New System.Drawing.Size(34, 15)
         GetCard1Line3().TabIndex = 65
-        GetCard1Line3().Text = StringTable.ih(-820950992)
+        GetCard1Line3().Text = StringTable.GetString(-820950992)
         '
         'Card1Line2
         '
         GetCard1Line2().AutoSize = True
         GetCard1Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard1Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard1Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard1Line2().ForeColor = System.Drawing.Color.White
         GetCard1Line2().Location = New System.Drawing.Point(799, 565)
-        GetCard1Line2().Name = StringTable.ih(-820951004)
+        GetCard1Line2().Name = StringTable.GetString(-820951004)
         GetCard1Line2().Size = New System.Drawing.Size(83, 15)
         GetCard1Line2().TabIndex = 64
-        GetCard1Line2().Text = StringTable.ih(-820950967)
+        GetCard1Line2().Text = StringTable.GetString(-820950967)
         '
         'Card1Line1
         '
         GetCard1Line1().AutoSize = True
         GetCard1Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard1Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard1Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard1Line1().ForeColor = System.Drawing.Color.White
         GetCard1Line1().Location = New System.Drawing.Point(799, 550)
-        GetCard1Line1().Name = StringTable.ih(-820950927)
+        GetCard1Line1().Name = StringTable.GetString(-820950927)
         GetCard1Line1().Size = New System.Drawing.Size(116, 15)
         GetCard1Line1().TabIndex = 63
-        GetCard1Line1().Text = StringTable.ih(-820950886)
+        GetCard1Line1().Text = StringTable.GetString(-820950886)
         '
         'CardImage2
         '
         GetCardImage2().BackColor = System.Drawing.Color.Transparent
-        GetCardImage2().Image = CType(resources.GetObject(StringTable.ih(-820950856)), System.Drawing.Image)
+        GetCardImage2().Image = CType(resources.GetObject(StringTable.GetString(-820950856)), System.Drawing.Image)
         GetCardImage2().Location = New System.Drawing.Point(885, 321)
-        GetCardImage2().Name = StringTable.ih(-820950818)
+        GetCardImage2().Name = StringTable.GetString(-820950818)
         GetCardImage2().Size = New System.Drawing.Size(60, 34)
         GetCardImage2().TabIndex = 62
         '
@@ -684,56 +684,56 @@ Partial Class frmResearch
         '
         GetCard2Line4().AutoSize = True
         GetCard2Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard2Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard2Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard2Line4().ForeColor = System.Drawing.Color.White
         GetCard2Line4().Location = New System.Drawing.Point(799, 343)
-        GetCard2Line4().Name = StringTable.ih(-820950842)
+        GetCard2Line4().Name = StringTable.GetString(-820950842)
         GetCard2Line4().Size = New System.Drawing.Size(28, 15)
         GetCard2Line4().TabIndex = 61
-        GetCard2Line4().Text = StringTable.ih(-820951013)
+        GetCard2Line4().Text = StringTable.GetString(-820951013)
         '
         'Card2Line3
         '
         GetCard2Line3().AutoSize = True
         GetCard2Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard2Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard2Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard2Line3().ForeColor = System.Drawing.Color.White
         GetCard2Line3().Location = New System.Drawing.Point(799, 328)
-        GetCard2Line3().Name = StringTable.ih(-820950803)
+        GetCard2Line3().Name = StringTable.GetString(-820950803)
         GetCard2Line3().Size = New System.Drawing.Size(34, 15)
         GetCard2Line3().TabIndex = 60
-        GetCard2Line3().Text = StringTable.ih(-820950992)
+        GetCard2Line3().Text = StringTable.GetString(-820950992)
         '
         'Card2Line2
         '
         GetCard2Line2().AutoSize = True
         GetCard2Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard2Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard2Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard2Line2().ForeColor = System.Drawing.Color.White
         GetCard2Line2().Location = New System.Drawing.Point(799, 313)
-        GetCard2Line2().Name = StringTable.ih(-820950761)
+        GetCard2Line2().Name = StringTable.GetString(-820950761)
         GetCard2Line2().Size = New System.Drawing.Size(83, 15)
         GetCard2Line2().TabIndex = 59
-        GetCard2Line2().Text = StringTable.ih(-820950967)
+        GetCard2Line2().Text = StringTable.GetString(-820950967)
         '
         'Card2Line1
         '
         GetCard2Line1().AutoSize = True
         GetCard2Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard2Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard2Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard2Line1().ForeColor = System.Drawing.Color.White
         GetCard2Line1().Location = New System.Drawing.Point(799, 298)
-        GetCard2Line1().Name = StringTable.ih(-820950732)
+        GetCard2Line1().Name = StringTable.GetString(-820950732)
         GetCard2Line1().Size = New System.Drawing.Size(116, 15)
         GetCard2Line1().TabIndex = 58
-        GetCard2Line1().Text = StringTable.ih(-820950886)
+        GetCard2Line1().Text = StringTable.GetString(-820950886)
         '
         'CardImage3
         '
         GetCardImage3().BackColor = System.Drawing.Color.Transparent
-        GetCardImage3().Image = CType(resources.GetObject(StringTable.ih(-820950691)), System.Drawing.Image)
+        GetCardImage3().Image = CType(resources.GetObject(StringTable.GetString(-820950691)), System.Drawing.Image)
         GetCardImage3().Location = New System.Drawing.Point(885, 69)
-        GetCardImage3().Name = StringTable.ih(-820950717)
+        GetCardImage3().Name = StringTable.GetString(-820950717)
         GetCardImage3().Size = New System.Drawing.Size(60, 34)
         GetCardImage3().TabIndex = 57
         '
@@ -741,56 +741,56 @@ Partial Class frmResearch
         '
         GetCard3Line4().AutoSize = True
         GetCard3Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard3Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard3Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard3Line4().ForeColor = System.Drawing.Color.White
         GetCard3Line4().Location = New System.Drawing.Point(799, 91)
-        GetCard3Line4().Name = StringTable.ih(-820950677)
+        GetCard3Line4().Name = StringTable.GetString(-820950677)
         GetCard3Line4().Size = New System.Drawing.Size(28, 15)
         GetCard3Line4().TabIndex = 56
-        GetCard3Line4().Text = StringTable.ih(-820951013)
+        GetCard3Line4().Text = StringTable.GetString(-820951013)
         '
         'Card3Line3
         '
         GetCard3Line3().AutoSize = True
         GetCard3Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard3Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard3Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard3Line3().ForeColor = System.Drawing.Color.White
         GetCard3Line3().Location = New System.Drawing.Point(799, 76)
-        GetCard3Line3().Name = StringTable.ih(-820950638)
+        GetCard3Line3().Name = StringTable.GetString(-820950638)
         GetCard3Line3().Size = New System.Drawing.Size(34, 15)
         GetCard3Line3().TabIndex = 55
-        GetCard3Line3().Text = StringTable.ih(-820950992)
+        GetCard3Line3().Text = StringTable.GetString(-820950992)
         '
         'Card3Line2
         '
         GetCard3Line2().AutoSize = True
         GetCard3Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard3Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard3Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard3Line2().ForeColor = System.Drawing.Color.White
         GetCard3Line2().Location = New System.Drawing.Point(799, 61)
-        GetCard3Line2().Name = StringTable.ih(-820950604)
+        GetCard3Line2().Name = StringTable.GetString(-820950604)
         GetCard3Line2().Size = New System.Drawing.Size(83, 15)
         GetCard3Line2().TabIndex = 54
-        GetCard3Line2().Text = StringTable.ih(-820950967)
+        GetCard3Line2().Text = StringTable.GetString(-820950967)
         '
         'Card3Line1
         '
         GetCard3Line1().AutoSize = True
         GetCard3Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard3Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard3Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard3Line1().ForeColor = System.Drawing.Color.White
         GetCard3Line1().Location = New System.Drawing.Point(799, 46)
-        GetCard3Line1().Name = StringTable.ih(-820950567)
+        GetCard3Line1().Name = StringTable.GetString(-820950567)
         GetCard3Line1().Size = New System.Drawing.Size(116, 15)
         GetCard3Line1().TabIndex = 53
-        GetCard3Line1().Text = StringTable.ih(-820950886)
+        GetCard3Line1().Text = StringTable.GetString(-820950886)
         '
         'CardImage4
         '
         GetCardImage4().BackColor = System.Drawing.Color.Transparent
-        GetCardImage4().Image = CType(resources.GetObject(StringTable.ih(-820950590)), System.Drawing.Image)
+        GetCardImage4().Image = CType(resources.GetObject(StringTable.GetString(-820950590)), System.Drawing.Image)
         GetCardImage4().Location = New System.Drawing.Point(466, 462)
-        GetCardImage4().Name = StringTable.ih(-820950560)
+        GetCardImage4().Name = StringTable.GetString(-820950560)
         GetCardImage4().Size = New System.Drawing.Size(60, 34)
         GetCardImage4().TabIndex = 52
         '
@@ -798,56 +798,56 @@ Partial Class frmResearch
         '
         GetCard4Line4().AutoSize = True
         GetCard4Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard4Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard4Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard4Line4().ForeColor = System.Drawing.Color.White
         GetCard4Line4().Location = New System.Drawing.Point(380, 484)
-        GetCard4Line4().Name = StringTable.ih(-820950520)
+        GetCard4Line4().Name = StringTable.GetString(-820950520)
         GetCard4Line4().Size = New System.Drawing.Size(28, 15)
         GetCard4Line4().TabIndex = 51
-        GetCard4Line4().Text = StringTable.ih(-820951013)
+        GetCard4Line4().Text = StringTable.GetString(-820951013)
         '
         'Card4Line3
         '
         GetCard4Line3().AutoSize = True
         GetCard4Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard4Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard4Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard4Line3().ForeColor = System.Drawing.Color.White
         GetCard4Line3().Location = New System.Drawing.Point(380, 469)
-        GetCard4Line3().Name = StringTable.ih(-820950473)
+        GetCard4Line3().Name = StringTable.GetString(-820950473)
         GetCard4Line3().Size = New System.Drawing.Size(34, 15)
         GetCard4Line3().TabIndex = 50
-        GetCard4Line3().Text = StringTable.ih(-820950992)
+        GetCard4Line3().Text = StringTable.GetString(-820950992)
         '
         'Card4Line2
         '
         GetCard4Line2().AutoSize = True
         GetCard4Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard4Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard4Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard4Line2().ForeColor = System.Drawing.Color.White
         GetCard4Line2().Location = New System.Drawing.Point(380, 454)
-        GetCard4Line2().Name = StringTable.ih(-820950439)
+        GetCard4Line2().Name = StringTable.GetString(-820950439)
         GetCard4Line2().Size = New System.Drawing.Size(83, 15)
         GetCard4Line2().TabIndex = 49
-        GetCard4Line2().Text = StringTable.ih(-820950967)
+        GetCard4Line2().Text = StringTable.GetString(-820950967)
         '
         'Card4Line1
         '
         GetCard4Line1().AutoSize = True
         GetCard4Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard4Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard4Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard4Line1().ForeColor = System.Drawing.Color.White
         GetCard4Line1().Location = New System.Drawing.Point(380, 439)
-        GetCard4Line1().Name = StringTable.ih(-820950402)
+        GetCard4Line1().Name = StringTable.GetString(-820950402)
         GetCard4Line1().Size = New System.Drawing.Size(116, 15)
         GetCard4Line1().TabIndex = 48
-        GetCard4Line1().Text = StringTable.ih(-820950886)
+        GetCard4Line1().Text = StringTable.GetString(-820950886)
         '
         'CardImage5
         '
         GetCardImage5().BackColor = System.Drawing.Color.Transparent
-        GetCardImage5().Image = CType(resources.GetObject(StringTable.ih(-820950425)), System.Drawing.Image)
+        GetCardImage5().Image = CType(resources.GetObject(StringTable.GetString(-820950425)), System.Drawing.Image)
         GetCardImage5().Location = New System.Drawing.Point(312, 86)
-        GetCardImage5().Name = StringTable.ih(-820950395)
+        GetCardImage5().Name = StringTable.GetString(-820950395)
         GetCardImage5().Size = New System.Drawing.Size(60, 34)
         GetCardImage5().TabIndex = 47
         '
@@ -855,56 +855,56 @@ Partial Class frmResearch
         '
         GetCard5Line4().AutoSize = True
         GetCard5Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard5Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard5Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard5Line4().ForeColor = System.Drawing.Color.White
         GetCard5Line4().Location = New System.Drawing.Point(226, 108)
-        GetCard5Line4().Name = StringTable.ih(-820950355)
+        GetCard5Line4().Name = StringTable.GetString(-820950355)
         GetCard5Line4().Size = New System.Drawing.Size(28, 15)
         GetCard5Line4().TabIndex = 46
-        GetCard5Line4().Text = StringTable.ih(-820951013)
+        GetCard5Line4().Text = StringTable.GetString(-820951013)
         '
         'Card5Line3
         '
         GetCard5Line3().AutoSize = True
         GetCard5Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard5Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard5Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard5Line3().ForeColor = System.Drawing.Color.White
         GetCard5Line3().Location = New System.Drawing.Point(226, 93)
-        GetCard5Line3().Name = StringTable.ih(-820950316)
+        GetCard5Line3().Name = StringTable.GetString(-820950316)
         GetCard5Line3().Size = New System.Drawing.Size(34, 15)
         GetCard5Line3().TabIndex = 45
-        GetCard5Line3().Text = StringTable.ih(-820950992)
+        GetCard5Line3().Text = StringTable.GetString(-820950992)
         '
         'Card5Line2
         '
         GetCard5Line2().AutoSize = True
         GetCard5Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard5Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard5Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard5Line2().ForeColor = System.Drawing.Color.White
         GetCard5Line2().Location = New System.Drawing.Point(226, 78)
-        GetCard5Line2().Name = StringTable.ih(-820950274)
+        GetCard5Line2().Name = StringTable.GetString(-820950274)
         GetCard5Line2().Size = New System.Drawing.Size(83, 15)
         GetCard5Line2().TabIndex = 44
-        GetCard5Line2().Text = StringTable.ih(-820950967)
+        GetCard5Line2().Text = StringTable.GetString(-820950967)
         '
         'Card5Line1
         '
         GetCard5Line1().AutoSize = True
         GetCard5Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard5Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard5Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard5Line1().ForeColor = System.Drawing.Color.White
         GetCard5Line1().Location = New System.Drawing.Point(226, 63)
-        GetCard5Line1().Name = StringTable.ih(-820950301)
+        GetCard5Line1().Name = StringTable.GetString(-820950301)
         GetCard5Line1().Size = New System.Drawing.Size(116, 15)
         GetCard5Line1().TabIndex = 43
-        GetCard5Line1().Text = StringTable.ih(-820950886)
+        GetCard5Line1().Text = StringTable.GetString(-820950886)
         '
         'CardImage6
         '
         GetCardImage6().BackColor = System.Drawing.Color.Transparent
-        GetCardImage6().Image = CType(resources.GetObject(StringTable.ih(-820950268)), System.Drawing.Image)
+        GetCardImage6().Image = CType(resources.GetObject(StringTable.GetString(-820950268)), System.Drawing.Image)
         GetCardImage6().Location = New System.Drawing.Point(229, 284)
-        GetCardImage6().Name = StringTable.ih(-820950230)
+        GetCardImage6().Name = StringTable.GetString(-820950230)
         GetCardImage6().Size = New System.Drawing.Size(60, 34)
         GetCardImage6().TabIndex = 42
         '
@@ -912,128 +912,128 @@ Partial Class frmResearch
         '
         GetCard6Line4().AutoSize = True
         GetCard6Line4().BackColor = System.Drawing.Color.Transparent
-        GetCard6Line4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard6Line4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard6Line4().ForeColor = System.Drawing.Color.White
         GetCard6Line4().Location = New System.Drawing.Point(143, 306)
-        GetCard6Line4().Name = StringTable.ih(-820950190)
+        GetCard6Line4().Name = StringTable.GetString(-820950190)
         GetCard6Line4().Size = New System.Drawing.Size(28, 15)
         GetCard6Line4().TabIndex = 41
-        GetCard6Line4().Text = StringTable.ih(-820951013)
+        GetCard6Line4().Text = StringTable.GetString(-820951013)
         '
         'Card6Line3
         '
         GetCard6Line3().AutoSize = True
         GetCard6Line3().BackColor = System.Drawing.Color.Transparent
-        GetCard6Line3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard6Line3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard6Line3().ForeColor = System.Drawing.Color.White
         GetCard6Line3().Location = New System.Drawing.Point(143, 291)
-        GetCard6Line3().Name = StringTable.ih(-820950151)
+        GetCard6Line3().Name = StringTable.GetString(-820950151)
         GetCard6Line3().Size = New System.Drawing.Size(34, 15)
         GetCard6Line3().TabIndex = 40
-        GetCard6Line3().Text = StringTable.ih(-820950992)
+        GetCard6Line3().Text = StringTable.GetString(-820950992)
         '
         'Card6Line2
         '
         GetCard6Line2().AutoSize = True
         GetCard6Line2().BackColor = System.Drawing.Color.Transparent
-        GetCard6Line2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard6Line2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard6Line2().ForeColor = System.Drawing.Color.White
         GetCard6Line2().Location = New System.Drawing.Point(143, 276)
-        GetCard6Line2().Name = StringTable.ih(-820950173)
+        GetCard6Line2().Name = StringTable.GetString(-820950173)
         GetCard6Line2().Size = New System.Drawing.Size(83, 15)
         GetCard6Line2().TabIndex = 39
-        GetCard6Line2().Text = StringTable.ih(-820950967)
+        GetCard6Line2().Text = StringTable.GetString(-820950967)
         '
         'Card6Line1
         '
         GetCard6Line1().AutoSize = True
         GetCard6Line1().BackColor = System.Drawing.Color.Transparent
-        GetCard6Line1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetCard6Line1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetCard6Line1().ForeColor = System.Drawing.Color.White
         GetCard6Line1().Location = New System.Drawing.Point(143, 261)
-        GetCard6Line1().Name = StringTable.ih(-820950144)
+        GetCard6Line1().Name = StringTable.GetString(-820950144)
         GetCard6Line1().Size = New System.Drawing.Size(116, 15)
         GetCard6Line1().TabIndex = 38
-        GetCard6Line1().Text = StringTable.ih(-820950886)
+        GetCard6Line1().Text = StringTable.GetString(-820950886)
         '
         'InfoLabel1
         '
         GetInfoLabel1().AutoSize = True
         GetInfoLabel1().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel1().ForeColor = System.Drawing.Color.White
         GetInfoLabel1().Location = New System.Drawing.Point(264, 582)
-        GetInfoLabel1().Name = StringTable.ih(-820950103)
+        GetInfoLabel1().Name = StringTable.GetString(-820950103)
         GetInfoLabel1().Size = New System.Drawing.Size(116, 15)
         GetInfoLabel1().TabIndex = 70
-        GetInfoLabel1().Text = StringTable.ih(-820950886)
+        GetInfoLabel1().Text = StringTable.GetString(-820950886)
         '
         'InfoLabel2
         '
         GetInfoLabel2().AutoSize = True
         GetInfoLabel2().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel2().ForeColor = System.Drawing.Color.White
         GetInfoLabel2().Location = New System.Drawing.Point(264, 597)
-        GetInfoLabel2().Name = StringTable.ih(-820950064)
+        GetInfoLabel2().Name = StringTable.GetString(-820950064)
         GetInfoLabel2().Size = New System.Drawing.Size(83, 15)
         GetInfoLabel2().TabIndex = 71
-        GetInfoLabel2().Text = StringTable.ih(-820950967)
+        GetInfoLabel2().Text = StringTable.GetString(-820950967)
         '
         'InfoLabel3
         '
         GetInfoLabel3().AutoSize = True
         GetInfoLabel3().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel3().ForeColor = System.Drawing.Color.White
         GetInfoLabel3().Location = New System.Drawing.Point(264, 612)
-        GetInfoLabel3().Name = StringTable.ih(-820950021)
+        GetInfoLabel3().Name = StringTable.GetString(-820950021)
         GetInfoLabel3().Size = New System.Drawing.Size(34, 15)
         GetInfoLabel3().TabIndex = 72
-        GetInfoLabel3().Text = StringTable.ih(-820950992)
+        GetInfoLabel3().Text = StringTable.GetString(-820950992)
         '
         'InfoLabel4
         '
         GetInfoLabel4().AutoSize = True
         GetInfoLabel4().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel4().ForeColor = System.Drawing.Color.White
         GetInfoLabel4().Location = New System.Drawing.Point(80, 46)
-        GetInfoLabel4().Name = StringTable.ih(-820950045)
+        GetInfoLabel4().Name = StringTable.GetString(-820950045)
         GetInfoLabel4().Size = New System.Drawing.Size(116, 15)
         GetInfoLabel4().TabIndex = 75
-        GetInfoLabel4().Text = StringTable.ih(-820950886)
+        GetInfoLabel4().Text = StringTable.GetString(-820950886)
         '
         'InfoLabel5
         '
         GetInfoLabel5().AutoSize = True
         GetInfoLabel5().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel5().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel5().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel5().ForeColor = System.Drawing.Color.White
         GetInfoLabel5().Location = New System.Drawing.Point(80, 61)
-        GetInfoLabel5().Name = StringTable.ih(-820952054)
+        GetInfoLabel5().Name = StringTable.GetString(-820952054)
         GetInfoLabel5().Size = New System.Drawing.Size(83, 15)
         GetInfoLabel5().TabIndex = 76
-        GetInfoLabel5().Text = StringTable.ih(-820950967)
+        GetInfoLabel5().Text = StringTable.GetString(-820950967)
         '
         'InfoLabel6
         '
         GetInfoLabel6().AutoSize = True
         GetInfoLabel6().BackColor = System.Drawing.Color.Transparent
-        GetInfoLabel6().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetInfoLabel6().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetInfoLabel6().ForeColor = System.Drawing.Color.White
         GetInfoLabel6().Location = New System.Drawing.Point(80, 76)
-        GetInfoLabel6().Name = StringTable.ih(-820952019)
+        GetInfoLabel6().Name = StringTable.GetString(-820952019)
         GetInfoLabel6().Size = New System.Drawing.Size(34, 15)
         GetInfoLabel6().TabIndex = 77
-        GetInfoLabel6().Text = StringTable.ih(-820950992)
+        GetInfoLabel6().Text = StringTable.GetString(-820950992)
         '
         'InfoImageLabel
         '
         GetInfoImageLabel().BackColor = System.Drawing.Color.Transparent
-        GetInfoImageLabel().Image = CType(resources.GetObject(StringTable.ih(-820951979)), System.Drawing.Image)
+        GetInfoImageLabel().Image = CType(resources.GetObject(StringTable.GetString(-820951979)), System.Drawing.Image)
         GetInfoImageLabel().Location = New System.Drawing.Point(152, 92)
-        GetInfoImageLabel().Name = StringTable.ih(-820951948)
+        GetInfoImageLabel().Name = StringTable.GetString(-820951948)
         GetInfoImageLabel().Size = New System.Drawing.Size(30, 17)
         GetInfoImageLabel().TabIndex = 79
         '
@@ -1041,152 +1041,152 @@ Partial Class frmResearch
         '
         GetHeaderLabel1().AutoSize = True
         GetHeaderLabel1().BackColor = System.Drawing.Color.Transparent
-        GetHeaderLabel1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderLabel1().ForeColor = System.Drawing.Color.White
         GetHeaderLabel1().Location = New System.Drawing.Point(66, 369)
-        GetHeaderLabel1().Name = StringTable.ih(-820951907)
+        GetHeaderLabel1().Name = StringTable.GetString(-820951907)
         GetHeaderLabel1().Size = New System.Drawing.Size(116, 15)
         GetHeaderLabel1().TabIndex = 80
-        GetHeaderLabel1().Text = StringTable.ih(-820950886)
+        GetHeaderLabel1().Text = StringTable.GetString(-820950886)
         '
         'HeaderLabel2
         '
         GetHeaderLabel2().AutoSize = True
         GetHeaderLabel2().BackColor = System.Drawing.Color.Transparent
-        GetHeaderLabel2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderLabel2().ForeColor = System.Drawing.Color.White
         GetHeaderLabel2().Location = New System.Drawing.Point(66, 384)
-        GetHeaderLabel2().Name = StringTable.ih(-820951932)
+        GetHeaderLabel2().Name = StringTable.GetString(-820951932)
         GetHeaderLabel2().Size = New System.Drawing.Size(83, 15)
         GetHeaderLabel2().TabIndex = 81
-        GetHeaderLabel2().Text = StringTable.ih(-820950967)
+        GetHeaderLabel2().Text = StringTable.GetString(-820950967)
         '
         'HeaderLabel3
         '
         GetHeaderLabel3().AutoSize = True
         GetHeaderLabel3().BackColor = System.Drawing.Color.Transparent
-        GetHeaderLabel3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetHeaderLabel3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetHeaderLabel3().ForeColor = System.Drawing.Color.White
         GetHeaderLabel3().Location = New System.Drawing.Point(66, 399)
-        GetHeaderLabel3().Name = StringTable.ih(-820951889)
+        GetHeaderLabel3().Name = StringTable.GetString(-820951889)
         GetHeaderLabel3().Size = New System.Drawing.Size(96, 15)
         GetHeaderLabel3().TabIndex = 82
-        GetHeaderLabel3().Text = StringTable.ih(-820951849)
+        GetHeaderLabel3().Text = StringTable.GetString(-820951849)
         '
         'RowLabel1
         '
         GetRowLabel1().AutoSize = True
         GetRowLabel1().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel1().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel1().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel1().ForeColor = System.Drawing.Color.White
         GetRowLabel1().Location = New System.Drawing.Point(434, 217)
-        GetRowLabel1().Name = StringTable.ih(-820951815)
+        GetRowLabel1().Name = StringTable.GetString(-820951815)
         GetRowLabel1().Size = New System.Drawing.Size(116, 15)
         GetRowLabel1().TabIndex = 85
-        GetRowLabel1().Text = StringTable.ih(-820950886)
+        GetRowLabel1().Text = StringTable.GetString(-820950886)
         '
         'RowLabel2
         '
         GetRowLabel2().AutoSize = True
         GetRowLabel2().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel2().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel2().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel2().ForeColor = System.Drawing.Color.White
         GetRowLabel2().Location = New System.Drawing.Point(434, 232)
-        GetRowLabel2().Name = StringTable.ih(-820951840)
+        GetRowLabel2().Name = StringTable.GetString(-820951840)
         GetRowLabel2().Size = New System.Drawing.Size(83, 15)
         GetRowLabel2().TabIndex = 86
-        GetRowLabel2().Text = StringTable.ih(-820950967)
+        GetRowLabel2().Text = StringTable.GetString(-820950967)
         '
         'RowLabel3
         '
         GetRowLabel3().AutoSize = True
         GetRowLabel3().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel3().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel3().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel3().ForeColor = System.Drawing.Color.White
         GetRowLabel3().Location = New System.Drawing.Point(434, 247)
-        GetRowLabel3().Name = StringTable.ih(-820951797)
+        GetRowLabel3().Name = StringTable.GetString(-820951797)
         GetRowLabel3().Size = New System.Drawing.Size(34, 15)
         GetRowLabel3().TabIndex = 87
-        GetRowLabel3().Text = StringTable.ih(-820950992)
+        GetRowLabel3().Text = StringTable.GetString(-820950992)
         '
         'RowLabel4
         '
         GetRowLabel4().AutoSize = True
         GetRowLabel4().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel4().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel4().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel4().ForeColor = System.Drawing.Color.White
         GetRowLabel4().Location = New System.Drawing.Point(824, 75)
-        GetRowLabel4().Name = StringTable.ih(-820951757)
+        GetRowLabel4().Name = StringTable.GetString(-820951757)
         GetRowLabel4().Size = New System.Drawing.Size(116, 15)
         GetRowLabel4().TabIndex = 90
-        GetRowLabel4().Text = StringTable.ih(-820950886)
+        GetRowLabel4().Text = StringTable.GetString(-820950886)
         '
         'RowLabel5
         '
         GetRowLabel5().AutoSize = True
         GetRowLabel5().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel5().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel5().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel5().ForeColor = System.Drawing.Color.White
         GetRowLabel5().Location = New System.Drawing.Point(824, 90)
-        GetRowLabel5().Name = StringTable.ih(-820951718)
+        GetRowLabel5().Name = StringTable.GetString(-820951718)
         GetRowLabel5().Size = New System.Drawing.Size(83, 15)
         GetRowLabel5().TabIndex = 91
-        GetRowLabel5().Text = StringTable.ih(-820950967)
+        GetRowLabel5().Text = StringTable.GetString(-820950967)
         '
         'RowLabel6
         '
         GetRowLabel6().AutoSize = True
         GetRowLabel6().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel6().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel6().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel6().ForeColor = System.Drawing.Color.White
         GetRowLabel6().Location = New System.Drawing.Point(824, 105)
-        GetRowLabel6().Name = StringTable.ih(-820951683)
+        GetRowLabel6().Name = StringTable.GetString(-820951683)
         GetRowLabel6().Size = New System.Drawing.Size(34, 15)
         GetRowLabel6().TabIndex = 92
-        GetRowLabel6().Text = StringTable.ih(-820950992)
+        GetRowLabel6().Text = StringTable.GetString(-820950992)
         '
         'RowLabel7
         '
         GetRowLabel7().AutoSize = True
         GetRowLabel7().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel7().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel7().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel7().ForeColor = System.Drawing.Color.White
         GetRowLabel7().Location = New System.Drawing.Point(544, 560)
-        GetRowLabel7().Name = StringTable.ih(-820951707)
+        GetRowLabel7().Name = StringTable.GetString(-820951707)
         GetRowLabel7().Size = New System.Drawing.Size(116, 15)
         GetRowLabel7().TabIndex = 95
-        GetRowLabel7().Text = StringTable.ih(-820950886)
+        GetRowLabel7().Text = StringTable.GetString(-820950886)
         '
         'RowLabel8
         '
         GetRowLabel8().AutoSize = True
         GetRowLabel8().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel8().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel8().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel8().ForeColor = System.Drawing.Color.White
         GetRowLabel8().Location = New System.Drawing.Point(544, 575)
-        GetRowLabel8().Name = StringTable.ih(-820951668)
+        GetRowLabel8().Name = StringTable.GetString(-820951668)
         GetRowLabel8().Size = New System.Drawing.Size(83, 15)
         GetRowLabel8().TabIndex = 96
-        GetRowLabel8().Text = StringTable.ih(-820950967)
+        GetRowLabel8().Text = StringTable.GetString(-820950967)
         '
         'RowLabel9
         '
         GetRowLabel9().AutoSize = True
         GetRowLabel9().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel9().Font = New System.Drawing.Font(StringTable.ih(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
+        GetRowLabel9().Font = New System.Drawing.Font(StringTable.GetString(-820905819), 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(161, Byte))
         GetRowLabel9().ForeColor = System.Drawing.Color.White
         GetRowLabel9().Location = New System.Drawing.Point(544, 590)
-        GetRowLabel9().Name = StringTable.ih(-820951625)
+        GetRowLabel9().Name = StringTable.GetString(-820951625)
         GetRowLabel9().Size = New System.Drawing.Size(34, 15)
         GetRowLabel9().TabIndex = 97
-        GetRowLabel9().Text = StringTable.ih(-820950992)
+        GetRowLabel9().Text = StringTable.GetString(-820950992)
         '
         'IconImageBox1
         '
         GetIconImageBox1().BackColor = System.Drawing.Color.Transparent
-        GetIconImageBox1().Image = CType(resources.GetObject(StringTable.ih(-820951585)), System.Drawing.Image)
+        GetIconImageBox1().Image = CType(resources.GetObject(StringTable.GetString(-820951585)), System.Drawing.Image)
         GetIconImageBox1().Location = New System.Drawing.Point(56, 176)
-        GetIconImageBox1().Name = StringTable.ih(-820951613)
+        GetIconImageBox1().Name = StringTable.GetString(-820951613)
         GetIconImageBox1().Size = New System.Drawing.Size(30, 17)
         GetIconImageBox1().TabIndex = 100
         GetIconImageBox1().Visible = False
@@ -1194,9 +1194,9 @@ Partial Class frmResearch
         'IconImageBox2
         '
         GetIconImageBox2().BackColor = System.Drawing.Color.Transparent
-        GetIconImageBox2().Image = CType(resources.GetObject(StringTable.ih(-820951575)), System.Drawing.Image)
+        GetIconImageBox2().Image = CType(resources.GetObject(StringTable.GetString(-820951575)), System.Drawing.Image)
         GetIconImageBox2().Location = New System.Drawing.Point(56, 216)
-        GetIconImageBox2().Name = StringTable.ih(-820951538)
+        GetIconImageBox2().Name = StringTable.GetString(-820951538)
         GetIconImageBox2().Size = New System.Drawing.Size(30, 17)
         GetIconImageBox2().TabIndex = 101
         GetIconImageBox2().Visible = False
@@ -1236,7 +1236,7 @@ Partial Class frmResearch
         GetContentPanel().Controls.Add(GetInfoLabel2())
         GetContentPanel().Controls.Add(GetInfoLabel1())
         GetContentPanel().Location = New System.Drawing.Point(0, 66)
-        GetContentPanel().Name = StringTable.ih(-820951499)
+        GetContentPanel().Name = StringTable.GetString(-820951499)
         GetContentPanel().Size = New System.Drawing.Size(1024, 702)
         GetContentPanel().TabIndex = 64
         GetContentPanel().Visible = False
@@ -1244,99 +1244,99 @@ Partial Class frmResearch
         'RowLabel12
         '
         GetRowLabel12().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel12().Image = CType(resources.GetObject(StringTable.ih(-820951459)), System.Drawing.Image)
+        GetRowLabel12().Image = CType(resources.GetObject(StringTable.GetString(-820951459)), System.Drawing.Image)
         GetRowLabel12().Location = New System.Drawing.Point(936, 118)
-        GetRowLabel12().Name = StringTable.ih(-820951427)
+        GetRowLabel12().Name = StringTable.GetString(-820951427)
         GetRowLabel12().Size = New System.Drawing.Size(30, 17)
         GetRowLabel12().TabIndex = 112
         '
         'RowLabel13
         '
         GetRowLabel13().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel13().Image = CType(resources.GetObject(StringTable.ih(-820951449)), System.Drawing.Image)
+        GetRowLabel13().Image = CType(resources.GetObject(StringTable.GetString(-820951449)), System.Drawing.Image)
         GetRowLabel13().Location = New System.Drawing.Point(896, 118)
-        GetRowLabel13().Name = StringTable.ih(-820951418)
+        GetRowLabel13().Name = StringTable.GetString(-820951418)
         GetRowLabel13().Size = New System.Drawing.Size(30, 17)
         GetRowLabel13().TabIndex = 111
         '
         'RowLabel14
         '
         GetRowLabel14().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel14().Image = CType(resources.GetObject(StringTable.ih(-820951377)), System.Drawing.Image)
+        GetRowLabel14().Image = CType(resources.GetObject(StringTable.GetString(-820951377)), System.Drawing.Image)
         GetRowLabel14().Location = New System.Drawing.Point(656, 606)
-        GetRowLabel14().Name = StringTable.ih(-820951345)
+        GetRowLabel14().Name = StringTable.GetString(-820951345)
         GetRowLabel14().Size = New System.Drawing.Size(30, 17)
         GetRowLabel14().TabIndex = 110
         '
         'RowLabel15
         '
         GetRowLabel15().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel15().Image = CType(resources.GetObject(StringTable.ih(-820951311)), System.Drawing.Image)
+        GetRowLabel15().Image = CType(resources.GetObject(StringTable.GetString(-820951311)), System.Drawing.Image)
         GetRowLabel15().Location = New System.Drawing.Point(616, 606)
-        GetRowLabel15().Name = StringTable.ih(-820951280)
+        GetRowLabel15().Name = StringTable.GetString(-820951280)
         GetRowLabel15().Size = New System.Drawing.Size(30, 17)
         GetRowLabel15().TabIndex = 109
         '
         'RowLabel16
         '
         GetRowLabel16().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel16().Image = CType(resources.GetObject(StringTable.ih(-820951239)), System.Drawing.Image)
+        GetRowLabel16().Image = CType(resources.GetObject(StringTable.GetString(-820951239)), System.Drawing.Image)
         GetRowLabel16().Location = New System.Drawing.Point(544, 262)
-        GetRowLabel16().Name = StringTable.ih(-820951207)
+        GetRowLabel16().Name = StringTable.GetString(-820951207)
         GetRowLabel16().Size = New System.Drawing.Size(30, 17)
         GetRowLabel16().TabIndex = 108
         '
         'RowLabel17
         '
         GetRowLabel17().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel17().Image = CType(resources.GetObject(StringTable.ih(-820951229)), System.Drawing.Image)
+        GetRowLabel17().Image = CType(resources.GetObject(StringTable.GetString(-820951229)), System.Drawing.Image)
         GetRowLabel17().Location = New System.Drawing.Point(504, 262)
-        GetRowLabel17().Name = StringTable.ih(-820951198)
+        GetRowLabel17().Name = StringTable.GetString(-820951198)
         GetRowLabel17().Size = New System.Drawing.Size(30, 17)
         GetRowLabel17().TabIndex = 107
         '
         'RowLabel18
         '
         GetRowLabel18().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel18().Image = CType(resources.GetObject(StringTable.ih(-820951157)), System.Drawing.Image)
+        GetRowLabel18().Image = CType(resources.GetObject(StringTable.GetString(-820951157)), System.Drawing.Image)
         GetRowLabel18().Location = New System.Drawing.Point(376, 628)
-        GetRowLabel18().Name = StringTable.ih(-820951125)
+        GetRowLabel18().Name = StringTable.GetString(-820951125)
         GetRowLabel18().Size = New System.Drawing.Size(30, 17)
         GetRowLabel18().TabIndex = 106
         '
         'RowLabel19
         '
         GetRowLabel19().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel19().Image = CType(resources.GetObject(StringTable.ih(-820951091)), System.Drawing.Image)
+        GetRowLabel19().Image = CType(resources.GetObject(StringTable.GetString(-820951091)), System.Drawing.Image)
         GetRowLabel19().Location = New System.Drawing.Point(336, 628)
-        GetRowLabel19().Name = StringTable.ih(-820951060)
+        GetRowLabel19().Name = StringTable.GetString(-820951060)
         GetRowLabel19().Size = New System.Drawing.Size(30, 17)
         GetRowLabel19().TabIndex = 105
         '
         'RowLabel20
         '
         GetRowLabel20().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel20().Image = CType(resources.GetObject(StringTable.ih(-820953067)), System.Drawing.Image)
+        GetRowLabel20().Image = CType(resources.GetObject(StringTable.GetString(-820953067)), System.Drawing.Image)
         GetRowLabel20().Location = New System.Drawing.Point(177, 414)
-        GetRowLabel20().Name = StringTable.ih(-820953035)
+        GetRowLabel20().Name = StringTable.GetString(-820953035)
         GetRowLabel20().Size = New System.Drawing.Size(30, 17)
         GetRowLabel20().TabIndex = 104
         '
         'RowLabel21
         '
         GetRowLabel21().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel21().Image = CType(resources.GetObject(StringTable.ih(-820952993)), System.Drawing.Image)
+        GetRowLabel21().Image = CType(resources.GetObject(StringTable.GetString(-820952993)), System.Drawing.Image)
         GetRowLabel21().Location = New System.Drawing.Point(137, 414)
-        GetRowLabel21().Name = StringTable.ih(-820952962)
+        GetRowLabel21().Name = StringTable.GetString(-820952962)
         GetRowLabel21().Size = New System.Drawing.Size(30, 17)
         GetRowLabel21().TabIndex = 103
         '
         'RowLabel22
         '
         GetRowLabel22().BackColor = System.Drawing.Color.Transparent
-        GetRowLabel22().Image = CType(resources.GetObject(StringTable.ih(-820952985)), System.Drawing.Image)
+        GetRowLabel22().Image = CType(resources.GetObject(StringTable.GetString(-820952985)), System.Drawing.Image)
         GetRowLabel22().Location = New System.Drawing.Point(192, 92)
-        GetRowLabel22().Name = StringTable.ih(-820952953)
+        GetRowLabel22().Name = StringTable.GetString(-820952953)
         GetRowLabel22().Size = New System.Drawing.Size(30, 17)
         GetRowLabel22().TabIndex = 102
         '
@@ -1351,10 +1351,10 @@ Partial Class frmResearch
         Me.Controls.Add(GetCardPanel())
         Me.Controls.Add(GetTopPanel())
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.None
-        Me.Name = StringTable.ih(-820952919)
+        Me.Name = StringTable.GetString(-820952919)
         Me.ShowInTaskbar = False
         Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterScreen
-        Me.Text = StringTable.ih(-820952869)
+        Me.Text = StringTable.GetString(-820952869)
         GetDetailPanel().ResumeLayout(False)
         GetDetailPanel().PerformLayout()
         CType(GetPictureBox2(), System.ComponentModel.ISupportInitialize).EndInit()

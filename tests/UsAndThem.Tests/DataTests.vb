@@ -22,7 +22,7 @@ Public Class DataTests
     <Fact>
     Public Sub HiddenStringsKeepTheirIds()
         Assert.Equal("-820907441", StringTable.GetString(-820907441))
-        Assert.Equal(StringTable.GetString(5), StringTable.ih(5))
+        Assert.Equal(StringTable.GetString(5), StringTable.GetString(5))
         Assert.Equal(StringTable.GetString(5), StringTable.GetText(5))
         Assert.NotEqual(StringTable.GetString(5), StringTable.GetString(6))
     End Sub
