@@ -1,7 +1,7 @@
 ''' <summary>
 ''' The rows a query returns, with getters that read one cell by column name, row and table index.
 ''' A DBNull cell gives the caller's default; a missing table, row or column throws, as in
-''' DataSetValues. The short and repeated names the code uses are one-line aliases.
+''' DataSetValues. The other names the code uses are one-line aliases.
 ''' </summary>
 Public Class RecordSet
     Inherits DataSet
@@ -74,9 +74,6 @@ Public Class RecordSet
         Return GetNullableValue(column, row, tableIndex, defaultValue)
     End Function
 
-    Public Function jh(ByVal tableIndex As Integer) As Integer
-        Return GetRowCount(tableIndex)
-    End Function
     Public Function RowCount(ByVal tableIndex As Integer) As Integer
         Return GetRowCount(tableIndex)
     End Function
@@ -87,9 +84,6 @@ Public Class RecordSet
         Return GetRowCount(tableIndex)
     End Function
 
-    Public Function je(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As String) As String
-        Return GetStringOrDefault(column, row, tableIndex, defaultValue)
-    End Function
     Public Function GetString(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As String) As String
         Return GetStringOrDefault(column, row, tableIndex, defaultValue)
     End Function
@@ -103,9 +97,6 @@ Public Class RecordSet
         Return GetStringOrDefault(column, row, tableIndex, defaultValue)
     End Function
 
-    Public Function jc(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As Integer) As Integer
-        Return GetIntOrDefault(column, row, tableIndex, defaultValue)
-    End Function
     Public Function GetInt(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As Integer) As Integer
         Return GetIntOrDefault(column, row, tableIndex, defaultValue)
     End Function
@@ -122,9 +113,6 @@ Public Class RecordSet
         Return GetIntOrDefault(column, row, tableIndex, defaultValue)
     End Function
 
-    Public Function jb(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As Double) As Double
-        Return GetDoubleValue(column, row, tableIndex, defaultValue)
-    End Function
     Public Function GetDouble(ByVal column As String, ByVal row As Integer, ByVal tableIndex As Integer, ByVal defaultValue As Double) As Double
         Return GetDoubleValue(column, row, tableIndex, defaultValue)
     End Function

@@ -17,7 +17,7 @@ Partial Public Class frmGame
 
         turnCount = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Rules.ahc), Nothing)
         turnData = Database.FillProcedureDataSet(StringTable.GetString(-820934332))
-        If turnData.jh(0) <= 0 Then
+        If turnData.GetRowCount(0) <= 0 Then
             Return
         End If
 
@@ -27,15 +27,15 @@ Partial Public Class frmGame
         Dim troopId As String
         Dim pendingEvent As String
 
-        sectionIdText = turnData.je(StringTable.GetString(-820932274), 0, 0, String.Empty)
-        troopId = turnData.je(StringTable.GetString(-820934294), 0, 0, String.Empty)
-        successChance = turnData.jb(StringTable.GetString(-820932855), 0, 0, 0)
+        sectionIdText = turnData.GetStringOrDefault(StringTable.GetString(-820932274), 0, 0, String.Empty)
+        troopId = turnData.GetStringOrDefault(StringTable.GetString(-820934294), 0, 0, String.Empty)
+        successChance = turnData.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0)
         ' The cap keeps (100 - successChance) from going negative, so the stat gains below can
         ' never lower a stat.
         If successChance > 100 Then
             successChance = 100
         End If
-        actionCost = turnData.jc(StringTable.GetString(-820934313), 0, 0, 0)
+        actionCost = turnData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0)
 
         Dim iSectionId As Integer
 
@@ -48,7 +48,7 @@ Partial Public Class frmGame
         Dim pSectionName As String
         Dim pTroopName As String
 
-        pSectionName = GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty)
+        pSectionName = GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty)
         pTroopName = Database.ExecuteString(StringTable.GetString(-820919715) & troopId, Nothing)
 
         Dim roll As Integer
@@ -62,9 +62,9 @@ Partial Public Class frmGame
             Dim firstStat As Double, secondStat As Double
             Dim turnsLeft As Integer
 
-            firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-            secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-            turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+            firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+            secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+            turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
             ' The gain is a tenth of the missing chance. At 70 percent both stats rise by 3; at 45
             ' percent they rise by 5.5.
             firstStat += (100 - successChance) / 10
@@ -92,7 +92,7 @@ Partial Public Class frmGame
             If pendingEvent <> String.Empty Then
                 ' A zero in this nx field selects the short message with only the troop name. Any
                 ' other value adds the section name.
-                If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(11, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(12, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
@@ -101,7 +101,7 @@ Partial Public Class frmGame
                 Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.ahf & StringTable.GetString(-820934223) & pendingEvent, Nothing)
                 Database.ExecuteProcedure(StringTable.GetString(-820934177))
             Else
-                If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(22, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(23, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
@@ -117,7 +117,7 @@ Partial Public Class frmGame
             ' band. With a threshold of 35, half is 17.5, so the low band ends at 17 and the
             ' middle band runs from 18 to 35. A threshold of 100 or more leaves the top band empty
             ' for rolls up to 100.
-            failThreshold = 100 - successChance + GameState.nx.jc(StringTable.GetString(-820934428), 0, 0, 0)
+            failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
             failRoll = AppHelpers.RandomBetween(1, 100)
 
             ' The three tests don't overlap and together cover every integer roll, so exactly one
@@ -127,7 +127,7 @@ Partial Public Class frmGame
                 ShowTurnEvent(14, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
                 ' Only the low band writes this row from nx's two fields, and it does so before
                 ' the country events are shown.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.nx.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                 ShowCountryEvents(iSectionId)
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), sectionIdText), Nothing)
             End If
@@ -143,7 +143,7 @@ Partial Public Class frmGame
             ' stats alone.
             If failRoll > failThreshold Then
                 Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & sectionIdText, 1)
-                If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(22, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(23, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
@@ -152,9 +152,9 @@ Partial Public Class frmGame
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 ' In this band the first stat gains a twentieth of the missing chance, half the
                 ' success gain. At 70 percent it gains 1.5 while the second stat still gains 3.
                 firstStat += (100 - successChance) / 20
@@ -187,7 +187,7 @@ Partial Public Class frmGame
 
         Do
             actionData = Database.FillProcedureDataSet(StringTable.GetString(-820934202))
-            If actionData.jh(0) <= 0 Then
+            If actionData.GetRowCount(0) <= 0 Then
                 ' Continue Do jumps straight to the Loop While test, so a zero in jh(0) ends the
                 ' loop without touching nx or ny.
                 Continue Do
@@ -201,25 +201,25 @@ Partial Public Class frmGame
             Dim successChance As Double
             ' nx and ny are shared GameState fields that are replaced for every action.
             ' ApplyFatigue at the end of the pass reads this pass's nx.
-            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.je(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
-            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.je(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
+            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
+            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
             ' The cost is charged before the roll, so failed actions pay it too.
-            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.jc(StringTable.GetString(-820934313), 0, 0, 0))
-            successChance = actionData.jb(StringTable.GetString(-820932855), 0, 0, 0)
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
+            successChance = actionData.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0)
             If successChance > 100 Then
                 successChance = 100
             End If
 
             If roll <= successChance Then
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934084)))
-                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
 
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 firstStat += (100 - successChance) / 10
                 If firstStat > 99 Then
                     firstStat = 99
@@ -233,76 +233,76 @@ Partial Public Class frmGame
                     turnsLeft = 0
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 ' ny was read before these writes. The event text below therefore uses the values
                 ' loaded at the start of the pass.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
 
-                If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                    ShowTurnEvent(3, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                    ShowTurnEvent(3, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                 Else
-                    ShowTurnEvent(4, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820934491), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty))
+                    ShowTurnEvent(4, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty))
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.ny.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
 
                 ' Both conditions must hold. A zero or negative value in the keyed field skips
                 ' these updates, so no statement is ever keyed by it.
-                If GameState.ny.jc(StringTable.GetString(-820934509), 0, 0, 0) = 1 AndAlso GameState.ny.jc(StringTable.GetString(-820917392), 0, 0, 0) > 0 Then
-                    Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
+                If GameState.ny.GetIntOrDefault(StringTable.GetString(-820934509), 0, 0, 0) = 1 AndAlso GameState.ny.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0) > 0 Then
+                    Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
                     ' This check runs after the decrement above. Below 2, two statements keyed by
                     ' the same value run. Otherwise a second query's result, minus one, is written
                     ' back.
-                    If Database.ExecuteInt(StringTable.GetString(-820933961) & GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) < 2 Then
-                        Database.ExecuteInTransaction(StringTable.GetString(-820933945) & GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
-                        Database.ExecuteInTransaction(StringTable.GetString(-820933857) & GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                    If Database.ExecuteInt(StringTable.GetString(-820933961) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) < 2 Then
+                        Database.ExecuteInTransaction(StringTable.GetString(-820933945) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                        Database.ExecuteInTransaction(StringTable.GetString(-820933857) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
                     Else
                         Dim newCount As Integer
 
-                        newCount = Database.ExecuteInt(StringTable.GetString(-820933701) & GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) - 1
-                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), newCount, GameState.ny.je(StringTable.GetString(-820917392), 0, 0, String.Empty)), Nothing)
+                        newCount = Database.ExecuteInt(StringTable.GetString(-820933701) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) - 1
+                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), newCount, GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty)), Nothing)
                     End If
                 End If
 
                 ResetBoardView()
             Else
                 ' Runs on every failure, before the band roll, against ny's row.
-                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                 Dim failThreshold As Double
                 Dim failRoll As Integer
 
-                failThreshold = 100 - successChance + GameState.nx.jc(StringTable.GetString(-820934428), 0, 0, 0)
+                failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 failRoll = AppHelpers.RandomBetween(1, 100)
 
                 If failRoll < (failThreshold / 2) Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
-                    ShowTurnEvent(14, GameState.nx.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.je(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    ShowTurnEvent(14, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934384)))
-                    ShowTurnEvent(13, GameState.nx.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    ShowTurnEvent(13, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll > failThreshold Then
-                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
-                    If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                    If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                         ' The top band reports against ny's id and section but names nx's troop.
-                        ShowTurnEvent(24, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(24, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Else
-                        ShowTurnEvent(25, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(25, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     End If
 
                     Dim firstStat As Double, secondStat As Double
                     Dim turnsLeft As Integer
 
-                    firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-                    secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-                    turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                    firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                    secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                    turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     ' Same halved first-stat gain as the top failure band in ResolveTurn2.
                     firstStat += (100 - successChance) / 20
                     If firstStat > 99 Then
@@ -316,14 +316,14 @@ Partial Public Class frmGame
                     If turnsLeft < 0 Then
                         turnsLeft = 0
                     End If
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
             End If
 
             ' Applied after success and after every failure band, using the chance already capped
             ' at 100.
             ApplyFatigue(GameState.nx, successChance)
-        Loop While actionData.jh(0) <> 0
+        Loop While actionData.GetRowCount(0) <> 0
     End Sub
     ''' <summary>
     ''' Follows the same flow as ResolveTurnPrimary, with these differences. ny comes from a
@@ -335,7 +335,7 @@ Partial Public Class frmGame
 
         Do
             actionData = Database.FillProcedureDataSet(StringTable.GetString(-820935531))
-            If actionData.jh(0) <= 0 Then
+            If actionData.GetRowCount(0) <= 0 Then
                 Continue Do
             End If
             _currentPhase = GameState.GamePhase.aln
@@ -344,25 +344,25 @@ Partial Public Class frmGame
             roll = AppHelpers.RandomBetween(1, 100)
 
             Dim successChance As Double
-            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.je(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
+            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
             ' This query differs from the one in ResolveTurnPrimary, so ny's fields here come from
             ' another source even though the same keys are read below.
-            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820935502) & actionData.je(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
-            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.jc(StringTable.GetString(-820934313), 0, 0, 0))
-            successChance = actionData.jb(StringTable.GetString(-820932855), 0, 0, 0)
+            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820935502) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
+            successChance = actionData.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0)
             If successChance > 100 Then
                 successChance = 100
             End If
 
             If roll <= successChance Then
-                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
 
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 firstStat += (100 - successChance) / 10
                 If firstStat > 99 Then
                     firstStat = 99
@@ -376,61 +376,61 @@ Partial Public Class frmGame
                     turnsLeft = 0
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
 
                 Dim specialEventId As Integer
 
-                specialEventId = GameState.ny.jc(StringTable.GetString(-820935478), 0, 0, 0)
+                specialEventId = GameState.ny.GetIntOrDefault(StringTable.GetString(-820935478), 0, 0, 0)
 
                 ' Here the sound plays after the stat writes, just before the special event is
                 ' shown.
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934084)))
 
-                ShowSpecialEvent(specialEventId, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                ShowSpecialEvent(specialEventId, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
 
                 ' Success here ends with this statement instead of the one ResolveTurnPrimary
                 ' uses, still keyed by ny's id.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935431), GameState.ny.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935431), GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 ResetBoardView()
             Else
-                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                 Dim failThreshold As Double
                 Dim failRoll As Integer
 
-                failThreshold = 100 - successChance + GameState.nx.jc(StringTable.GetString(-820934428), 0, 0, 0)
+                failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 failRoll = AppHelpers.RandomBetween(1, 100)
 
                 If failRoll < (failThreshold / 2) Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
                     ' The event id comes from ny rather than being fixed, so what the low band
                     ' shows depends on the target's data.
-                    ShowTurnEvent(GameState.ny.jc(StringTable.GetString(-820935417), 0, 0, 0), GameState.nx.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.je(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    ShowTurnEvent(GameState.ny.GetIntOrDefault(StringTable.GetString(-820935417), 0, 0, 0), GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934384)))
-                    ShowTurnEvent(13, GameState.nx.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    ShowTurnEvent(13, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll > failThreshold Then
-                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
-                    If GameState.nx.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                        ShowTurnEvent(24, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                    If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                        ShowTurnEvent(24, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Else
-                        ShowTurnEvent(25, GameState.ny.jc(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(25, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     End If
 
                     Dim firstStat As Double, secondStat As Double
                     Dim turnsLeft As Integer
 
-                    firstStat = GameState.nx.jb(StringTable.GetString(-820932775), 0, 0, 0)
-                    secondStat = GameState.nx.jb(StringTable.GetString(-820908054), 0, 0, 0)
-                    turnsLeft = GameState.nx.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                    firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                    secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                    turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     firstStat += (100 - successChance) / 20
                     If firstStat > 99 Then
                         firstStat = 99
@@ -443,12 +443,12 @@ Partial Public Class frmGame
                     If turnsLeft < 0 Then
                         turnsLeft = 0
                     End If
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
             End If
 
             ApplyFatigue(GameState.nx, successChance)
-        Loop While actionData.jh(0) <> 0
+        Loop While actionData.GetRowCount(0) <> 0
     End Sub
 
 End Class

@@ -29,11 +29,11 @@ Partial Public Class frmGame
         End Select
         Do
             requests = Database.FillProcedureDataSet(actionName, New String() {})
-            If requests.jh(0) > 0 Then
-                Dim targetKey As String = requests.je(StringTable.GetString(-820932274), 0, 0, String.Empty)
-                Dim partnerKey As String = requests.je(StringTable.GetString(-820934294), 0, 0, String.Empty)
-                Dim chance As Integer = requests.jc(StringTable.GetString(-820932855), 0, 0, 0)
-                Dim cost As Integer = requests.jc(StringTable.GetString(-820934313), 0, 0, 0)
+            If requests.GetRowCount(0) > 0 Then
+                Dim targetKey As String = requests.GetStringOrDefault(StringTable.GetString(-820932274), 0, 0, String.Empty)
+                Dim partnerKey As String = requests.GetStringOrDefault(StringTable.GetString(-820934294), 0, 0, String.Empty)
+                Dim chance As Integer = requests.GetIntOrDefault(StringTable.GetString(-820932855), 0, 0, 0)
+                Dim cost As Integer = requests.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0)
                 ' A row missing either key or with zero chance stops the whole loop, not only
                 ' this request. Later rows are left for a later call.
                 If targetKey = String.Empty Or partnerKey = String.Empty Or chance = 0 Then
@@ -70,32 +70,32 @@ Partial Public Class frmGame
                             ' field scaled by chance. Example: 40 + 50 / 100 * 60 = 70. The
                             ' "/" gives a Double, and CInt rounds to the nearest integer, with
                             ' halves going to the even one.
-                            Database.ExecuteInTransaction(StringTable.GetString(-820935019) & CInt(partnerRow.jb(StringTable.GetString(-820934998), 0, 0, 0.0) + partnerRow.jb(StringTable.GetString(-820934954), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820935019) & CInt(partnerRow.GetDoubleValue(StringTable.GetString(-820934998), 0, 0, 0.0) + partnerRow.GetDoubleValue(StringTable.GetString(-820934954), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
                         ElseIf actionCase = StringTable.GetString(-820935341) Then
                             Dim secondaryColumn As String
                             Dim primaryColumn As String
                             ' The result of this query decides which column gains. The other
                             ' column is always derived from it.
-                            If Database.ExecuteInt(StringTable.GetString(-820917348) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing) = 1 Then
+                            If Database.ExecuteInt(StringTable.GetString(-820917348) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing) = 1 Then
                                 primaryColumn = StringTable.GetString(-820905469)
                                 secondaryColumn = StringTable.GetString(-820905441)
                             Else
                                 primaryColumn = StringTable.GetString(-820905441)
                                 secondaryColumn = StringTable.GetString(-820905469)
                             End If
-                            Dim primaryValue As Integer = partnerRow.jc(primaryColumn, 0, 0, 0)
-                            Dim secondaryValue As Integer = partnerRow.jc(secondaryColumn, 0, 0, 0)
+                            Dim primaryValue As Integer = partnerRow.GetIntOrDefault(primaryColumn, 0, 0, 0)
+                            Dim secondaryValue As Integer = partnerRow.GetIntOrDefault(secondaryColumn, 0, 0, 0)
                             primaryValue = CInt(primaryValue + secondaryValue / 100 * (chance / 4))
                             ' Recomputing secondary from primary keeps the two written values
                             ' summing to exactly 100.
                             secondaryValue = 100 - primaryValue
-                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), primaryColumn, primaryValue, secondaryColumn, secondaryValue, GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), primaryColumn, primaryValue, secondaryColumn, secondaryValue, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                         ElseIf actionCase = StringTable.GetString(-820935315) Then
-                            Database.ExecuteInTransaction(StringTable.GetString(-820934908) & CInt(partnerRow.jb(StringTable.GetString(-820934827), 0, 0, 0.0) + partnerRow.jb(StringTable.GetString(-820934787), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820934908) & CInt(partnerRow.GetDoubleValue(StringTable.GetString(-820934827), 0, 0, 0.0) + partnerRow.GetDoubleValue(StringTable.GetString(-820934787), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
                         ElseIf actionCase = StringTable.GetString(-820935278) Then
-                            Database.ExecuteInTransaction(StringTable.GetString(-820934801) & CInt(partnerRow.jb(StringTable.GetString(-820934722), 0, 0, 0.0) + partnerRow.jb(StringTable.GetString(-820934748), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820934801) & CInt(partnerRow.GetDoubleValue(StringTable.GetString(-820934722), 0, 0, 0.0) + partnerRow.GetDoubleValue(StringTable.GetString(-820934748), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
                         ElseIf actionCase = StringTable.GetString(-820935245) Then
-                            Database.ExecuteInTransaction(StringTable.GetString(-820934700) & CInt(partnerRow.jb(StringTable.GetString(-820934677), 0, 0, 0.0) + partnerRow.jb(StringTable.GetString(-820936687), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820934700) & CInt(partnerRow.GetDoubleValue(StringTable.GetString(-820934677), 0, 0, 0.0) + partnerRow.GetDoubleValue(StringTable.GetString(-820936687), 0, 0, 0.0) / 100 * chance) & StringTable.GetString(-820926118) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)
                         End If
                         ' These four procedures run in this fixed order after the success
                         ' write and before the board and stats refresh.
@@ -105,12 +105,12 @@ Partial Public Class frmGame
                         Database.ExecuteProcedure(StringTable.GetString(-820936549), New String() {})
                         ResetBoardView()
                         UpdateCountryStats(AppHelpers.GetEditionType())
-                        Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                        Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
                         ' These stats come from the snapshot taken at the start of the pass,
                         ' not from the values just written.
-                        Dim cunning As Double = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0)
-                        Dim charisma As Double = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0)
-                        Dim relationship As Integer = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                        Dim cunning As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0)
+                        Dim charisma As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0)
+                        Dim relationship As Integer = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                         ' The lower the chance, the bigger the gain. Example: chance 70 adds
                         ' 3.0 to cunning and to charisma, and both are capped at 99.
                         cunning = cunning + ((100 - chance) / 10)
@@ -120,54 +120,54 @@ Partial Public Class frmGame
                         relationship = relationship - 1
                         ' Relationship drops by 1 per success and is floored at 0.
                         If relationship < 0 Then relationship = 0
-                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         ' Event 1 omits the hero name. Event 2 adds it, with the same partner
                         ' and unit arguments.
-                        If GameState.GameVariables.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                            ShowTurnEvent(1, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932258), partnerRow.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), unitName})
+                        If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                            ShowTurnEvent(1, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932258), partnerRow.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), unitName})
                         Else
-                            ShowTurnEvent(2, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), partnerRow.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), unitName})
+                            ShowTurnEvent(2, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), partnerRow.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), unitName})
                         End If
                     Else
                         ' The failure outcome scales with how unlikely the action was plus a
                         ' hero stat. Example: chance 60, stat 10 gives a threshold of 50. Then
                         ' failRoll < 25 leads to event 14, 25 to 50 leads to event 13, and
                         ' above 50 leads to the counter branch.
-                        Dim failThreshold As Double = 100 - chance + GameState.GameVariables.jc(StringTable.GetString(-820934428), 0, 0, 0)
+                        Dim failThreshold As Double = 100 - chance + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                         Dim failRoll As Integer = AppHelpers.RandomBetween(1, 100)
                         ' The three checks at 106, 112 and 117 split failRoll into disjoint
                         ' ranges, so exactly one failure outcome applies.
                         If failRoll < failThreshold / 2 Then
                             SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934522)}))
-                            ShowTurnEvent(14, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
-                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.je(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
-                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                            ShowTurnEvent(14, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
+                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
+                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         End If
                         If failRoll <= failThreshold AndAlso failRoll >= failThreshold / 2 Then
                             SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934384)}))
-                            ShowTurnEvent(13, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
-                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                            ShowTurnEvent(13, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
+                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         End If
                         ' Only this outcome grants stat gains. Cunning rises half as fast as
                         ' on success: chance 70 adds 1.5.
                         If failRoll > failThreshold Then
-                            Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                            Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
                             SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820936542)}))
-                            If GameState.GameVariables.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                                ShowTurnEvent(18, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), unitName})
+                            If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                                ShowTurnEvent(18, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), unitName})
                             Else
-                                ShowTurnEvent(19, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), unitName})
+                                ShowTurnEvent(19, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), unitName})
                             End If
-                            Dim cunning As Double = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0)
-                            Dim charisma As Double = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0)
-                            Dim relationship As Integer = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                            Dim cunning As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0)
+                            Dim charisma As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0)
+                            Dim relationship As Integer = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                             cunning = cunning + ((100 - chance) / 20)
                             If cunning > 99 Then cunning = 99
                             charisma = charisma + ((100 - chance) / 10)
                             If charisma > 99 Then charisma = 99
                             relationship = relationship - 1
                             If relationship < 0 Then relationship = 0
-                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         End If
                     End If
                     ' Fatigue and the cost deduction apply after success and after failure
@@ -175,11 +175,11 @@ Partial Public Class frmGame
                     ApplyFatigue(GameState.GameVariables, chance)
                     ' The cost is taken from the record keyed by the snapshot's field, not
                     ' from the partner.
-                    Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty), cost)
+                    Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), cost)
                     UpdateCountryStats(AppHelpers.GetEditionType())
                 End If
             End If
-        Loop Until requests.jh(0) = 0
+        Loop Until requests.GetRowCount(0) = 0
     End Sub
 
     ''' <summary>
@@ -202,12 +202,12 @@ Partial Public Class frmGame
     Private Sub ResolveSingleEvent()
         Dim chosenRequest As RecordSet = Database.FillProcedureDataSet(StringTable.GetString(-820936500), New String() {})
         ' With no row, the method returns before the phase or any state changes.
-        If chosenRequest.jh(0) = 0 Then Exit Sub
+        If chosenRequest.GetRowCount(0) = 0 Then Exit Sub
 
         _currentPhase = GameState.GamePhase.MilitaryAid
-        Dim hero As String = chosenRequest.je(StringTable.GetString(-820913139), 0, 0, String.Empty)
-        Dim partnerHero As String = chosenRequest.je(StringTable.GetString(-820936467), 0, 0, String.Empty)
-        Dim requestBid As Integer = chosenRequest.jc(StringTable.GetString(-820932855), 0, 0, 0)
+        Dim hero As String = chosenRequest.GetStringOrDefault(StringTable.GetString(-820913139), 0, 0, String.Empty)
+        Dim partnerHero As String = chosenRequest.GetStringOrDefault(StringTable.GetString(-820936467), 0, 0, String.Empty)
+        Dim requestBid As Integer = chosenRequest.GetIntOrDefault(StringTable.GetString(-820932855), 0, 0, 0)
         ' Clamped like chance in ExecuteAction, so 100 - requestBid stays at or above 0.
         If requestBid > 100 Then requestBid = 100
         Dim roll As Integer = AppHelpers.RandomBetween(1, 100)
@@ -218,56 +218,56 @@ Partial Public Class frmGame
             Dim partnerHeroDataRow As RecordSet = Database.QueryDataSet(StringTable.GetString(-820935102) & partnerHero, Nothing)
             Dim secondaryColumn As String
             Dim primaryColumn As String
-            If Database.ExecuteInt(StringTable.GetString(-820917348) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing) = 1 Then
+            If Database.ExecuteInt(StringTable.GetString(-820917348) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing) = 1 Then
                 primaryColumn = StringTable.GetString(-820905469)
                 secondaryColumn = StringTable.GetString(-820905441)
             Else
                 primaryColumn = StringTable.GetString(-820905441)
                 secondaryColumn = StringTable.GetString(-820905469)
             End If
-            Dim primaryValue As Integer = partnerHeroDataRow.jc(primaryColumn, 0, 0, 0)
-            Dim secondaryValue As Integer = partnerHeroDataRow.jc(secondaryColumn, 0, 0, 0)
+            Dim primaryValue As Integer = partnerHeroDataRow.GetIntOrDefault(primaryColumn, 0, 0, 0)
+            Dim secondaryValue As Integer = partnerHeroDataRow.GetIntOrDefault(secondaryColumn, 0, 0, 0)
             ' Example: primary 50, secondary 50, requestBid 40 gives 50 + 50 / 100 * 10 = 55.
             ' Secondary then becomes 45.
             primaryValue = CInt(primaryValue + secondaryValue / 100 * (requestBid / 4))
             secondaryValue = 100 - primaryValue
-            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), primaryColumn, primaryValue, secondaryColumn, secondaryValue, GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), primaryColumn, primaryValue, secondaryColumn, secondaryValue, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
             UpdateCountryStats(AppHelpers.GetEditionType())
-            Dim cunning As Double = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0)
-            Dim charisma As Double = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0)
-            Dim relationship As Integer = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+            Dim cunning As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0)
+            Dim charisma As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0)
+            Dim relationship As Integer = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
             cunning = cunning + ((100 - requestBid) / 10)
             If cunning > 99 Then cunning = 99
             charisma = charisma + ((100 - requestBid) / 10)
             If charisma > 99 Then charisma = 99
             relationship = relationship - 1
             If relationship < 0 Then relationship = 0
-            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936477), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
-            ShowSpecialEvent(90, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), partnerHeroDataRow.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), MessageText.GetMessage(MessageText.MessageCode.hussar)})
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936477), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+            ShowSpecialEvent(90, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), partnerHeroDataRow.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820936527), MessageText.GetMessage(MessageText.MessageCode.hussar)})
         Else
-            Dim failThreshold As Double = 100 - requestBid + GameState.GameVariables.jc(StringTable.GetString(-820934428), 0, 0, 0)
+            Dim failThreshold As Double = 100 - requestBid + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
             Dim failRoll As Integer = AppHelpers.RandomBetween(1, 100)
             ' Here a failRoll at or below the threshold gives event 89. The branch at 201
             ' covers everything above it, so exactly one of the two runs.
             If failRoll <= failThreshold Then
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934084)}))
-                ShowSpecialEvent(89, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936374), GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                ShowSpecialEvent(89, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936374), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
             End If
             ' Only this outcome raises stats. Example: requestBid 60 adds 2.0 to cunning and
             ' 4.0 to charisma, with both capped at 99.
             If failRoll > failThreshold Then
-                ShowSpecialEvent(91, GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.je(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), MessageText.GetMessage(MessageText.MessageCode.hussar)})
-                Dim cunning As Double = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0)
-                Dim charisma As Double = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0)
-                Dim relationship As Integer = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                ShowSpecialEvent(91, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), MessageText.GetMessage(MessageText.MessageCode.hussar)})
+                Dim cunning As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0)
+                Dim charisma As Double = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0)
+                Dim relationship As Integer = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 cunning = cunning + ((100 - requestBid) / 20)
                 If cunning > 99 Then cunning = 99
                 charisma = charisma + ((100 - requestBid) / 10)
                 If charisma > 99 Then charisma = 99
                 relationship = relationship - 1
                 If relationship < 0 Then relationship = 0
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936477), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936477), CInt(cunning), CInt(charisma), relationship, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
             End If
         End If
     End Sub
@@ -284,11 +284,11 @@ Partial Public Class frmGame
         Dim moneyLimitDialog As New frmMoneyAllocationForMilitaryInterventionDialog()
         Do
             interventions = Database.FillProcedureDataSet(StringTable.GetString(-820936304), New String() {})
-            If interventions.jh(0) > 0 Then
-                Dim chance As Double = interventions.jb(StringTable.GetString(-820932855), 0, 0, 0.0)
+            If interventions.GetRowCount(0) > 0 Then
+                Dim chance As Double = interventions.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0.0)
                 If chance > 100 Then chance = 100
-                countryId = interventions.je(StringTable.GetString(-820933030), 0, 0, String.Empty)
-                moneyExpenditure = interventions.jb(StringTable.GetString(-820936272), 0, 0, 0.0)
+                countryId = interventions.GetStringOrDefault(StringTable.GetString(-820933030), 0, 0, String.Empty)
+                moneyExpenditure = interventions.GetDoubleValue(StringTable.GetString(-820936272), 0, 0, 0.0)
                 ' An empty country id leaves the method entirely, skipping the remaining
                 ' interventions.
                 If countryId = String.Empty Then
@@ -311,24 +311,24 @@ Partial Public Class frmGame
                         Database.UpdateIntField(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & countryId)
                     End If
                     Dim affectedHeroes As New RecordSet(String.Format(StringTable.GetString(-820936155), countryId, CInt(GameState.Session.ahc())))
-                    If affectedHeroes.jh(0) > 0 Then
-                        For heroIndex As Integer = 0 To affectedHeroes.jh(0) - 1
+                    If affectedHeroes.GetRowCount(0) > 0 Then
+                        For heroIndex As Integer = 0 To affectedHeroes.GetRowCount(0) - 1
                             ' Each affected hero rolls separately. A hero passes when the roll
                             ' is below their own stat, so a stat of 30 passes on values 0 to
                             ' 29.
                             Dim heroRoll As Integer = AppHelpers.RandomBetween(0, 99)
                             ' ShowCountryEvents runs before this hero's own result, and only
                             ' when the scalar query returns non-zero.
-                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & affectedHeroes.je(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)) <> 0 Then
-                                ShowCountryEvents(affectedHeroes.jc(StringTable.GetString(-820932475), heroIndex, 0, 0))
+                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & affectedHeroes.GetStringOrDefault(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)) <> 0 Then
+                                ShowCountryEvents(affectedHeroes.GetIntOrDefault(StringTable.GetString(-820932475), heroIndex, 0, 0))
                             End If
-                            If heroRoll < affectedHeroes.jc(StringTable.GetString(-820908054), heroIndex, 0, 0) Then
+                            If heroRoll < affectedHeroes.GetIntOrDefault(StringTable.GetString(-820908054), heroIndex, 0, 0) Then
                                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934084)}))
-                                ShowTurnEvent(42, affectedHeroes.jc(StringTable.GetString(-820932475), heroIndex, 0, 0), New String() {StringTable.GetString(-820932312), affectedHeroes.je(StringTable.GetString(-820919693), heroIndex, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
-                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & affectedHeroes.je(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)
+                                ShowTurnEvent(42, affectedHeroes.GetIntOrDefault(StringTable.GetString(-820932475), heroIndex, 0, 0), New String() {StringTable.GetString(-820932312), affectedHeroes.GetStringOrDefault(StringTable.GetString(-820919693), heroIndex, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
+                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & affectedHeroes.GetStringOrDefault(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)
                             Else
-                                ShowTurnEvent(96, affectedHeroes.jc(StringTable.GetString(-820932475), heroIndex, 0, 0), New String() {StringTable.GetString(-820932312), affectedHeroes.je(StringTable.GetString(-820919693), heroIndex, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
-                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & affectedHeroes.je(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)
+                                ShowTurnEvent(96, affectedHeroes.GetIntOrDefault(StringTable.GetString(-820932475), heroIndex, 0, 0), New String() {StringTable.GetString(-820932312), affectedHeroes.GetStringOrDefault(StringTable.GetString(-820919693), heroIndex, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
+                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & affectedHeroes.GetStringOrDefault(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)
                             End If
                         Next
                     End If
@@ -348,14 +348,14 @@ Partial Public Class frmGame
                 ' floored at 0, and the paired field rises by 3, capped at 100. Example: 98
                 ' becomes 100, not 101.
                 Dim allies As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Rules.ahf(), countryId), Nothing)
-                For allyIndex As Integer = 0 To allies.jh(0) - 1
-                    Database.DecrementCounterFloored(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.je(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 0)
-                    Database.IncrementCounterCapped(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.je(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 100)
+                For allyIndex As Integer = 0 To allies.GetRowCount(0) - 1
+                    Database.DecrementCounterFloored(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 0)
+                    Database.IncrementCounterCapped(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 100)
                 Next
                 ' Selecting the country happens once per intervention, after all of its
                 ' database writes.
                 SimulateLeftClick(CInt(countryId))
             End If
-        Loop Until interventions.jh(0) = 0
+        Loop Until interventions.GetRowCount(0) = 0
     End Sub
 End Class

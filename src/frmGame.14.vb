@@ -31,7 +31,7 @@ Partial Public Class frmGame
 
             pending = Database.FillProcedureDataSet(StringTable.GetString(-820937108), New String() {})
 
-            If pending.jh(0) > 0 Then
+            If pending.GetRowCount(0) > 0 Then
 
                 ' This is set to Battle as soon as a pending battle exists. Nothing in this
                 ' routine sets it back.
@@ -39,14 +39,14 @@ Partial Public Class frmGame
 
                 roll = AppHelpers.RandomBetween(1, 100)
 
-                targetCountry = pending.jc(StringTable.GetString(-820933030), 0, 0, 0)
+                targetCountry = pending.GetIntOrDefault(StringTable.GetString(-820933030), 0, 0, 0)
 
-                chance = pending.jb(StringTable.GetString(-820932855), 0, 0, 0.0)
+                chance = pending.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0.0)
                 ' The roll is drawn from 1 to 100, so any chance at or above 100 always wins. The
                 ' cap only bounds the stored value.
                 If chance > 100 Then chance = 100
 
-                sourceBlock = pending.jc(StringTable.GetString(-820907308), 0, 0, 0)
+                sourceBlock = pending.GetIntOrDefault(StringTable.GetString(-820907308), 0, 0, 0)
                 targetBlock = GetOppositeBlock(sourceBlock)
                 ' This picks the defender or attacker wording for every message below. It does not
                 ' change how the battle is resolved.
@@ -72,30 +72,30 @@ Partial Public Class frmGame
 
                     ' This block only runs if the block has a unit row whose linked value is
                     ' nonzero.
-                    If blockUnits.jh(0) > 0 AndAlso blockUnits.jc(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
+                    If blockUnits.GetRowCount(0) > 0 AndAlso blockUnits.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
 
-                        related = New RecordSet(StringTable.GetString(-820937591) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty))
+                        related = New RecordSet(StringTable.GetString(-820937591) & blockUnits.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty))
 
                         ' With two or fewer related rows, every related row is handled and the
                         ' record is removed. With more, the counter drops by 1 and each related
                         ' row is updated instead.
-                        If related.jh(0) <= 2 Then
+                        If related.GetRowCount(0) <= 2 Then
 
-                            Database.ExecuteInTransaction(StringTable.GetString(-820933945) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820933945) & blockUnits.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
 
-                            For i = 0 To related.jh(0) - 1
-                                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & related.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
+                            For i = 0 To related.GetRowCount(0) - 1
+                                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & related.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
                             Next
 
                         Else
 
-                            Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & blockUnits.je(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
+                            Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & blockUnits.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
 
-                            For i = 0 To related.jh(0) - 1
-                                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), Database.ExecuteString(StringTable.GetString(-820933961) & related.je(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), related.je(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
+                            For i = 0 To related.GetRowCount(0) - 1
+                                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), Database.ExecuteString(StringTable.GetString(-820933961) & related.GetStringOrDefault(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), related.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
                             Next
 
-                            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & blockUnits.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & blockUnits.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                         End If
 
@@ -107,10 +107,10 @@ Partial Public Class frmGame
                     ' same 100 cap and 0 floor as the fixed 5-point shift above.
                     aid = New RecordSet(StringTable.GetString(-820937462) & targetCountry)
 
-                    If aid.jh(0) > 0 Then
-                        For i = 0 To aid.jh(0) - 1
-                            Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.je(StringTable.GetString(-820937382), i, 0, String.Empty), aid.jc(StringTable.GetString(-820937399), i, 0, 0), 100)
-                            Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.je(StringTable.GetString(-820937382), i, 0, String.Empty), aid.jc(StringTable.GetString(-820937399), i, 0, 0), 0)
+                    If aid.GetRowCount(0) > 0 Then
+                        For i = 0 To aid.GetRowCount(0) - 1
+                            Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 100)
+                            Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 0)
                         Next
                     End If
 
@@ -120,11 +120,11 @@ Partial Public Class frmGame
 
                     If playerIsDefender Then
 
-                        ShowTurnEvent(47, 0, New String() {StringTable.GetString(-820932258), countryInfo.je(StringTable.GetString(-820920136), 0, 0, String.Empty)})
+                        ShowTurnEvent(47, 0, New String() {StringTable.GetString(-820932258), countryInfo.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty)})
 
                     Else
 
-                        ShowTurnEvent(9, 0, New String() {StringTable.GetString(-820932258), countryInfo.je(StringTable.GetString(-820920136), 0, 0, String.Empty)})
+                        ShowTurnEvent(9, 0, New String() {StringTable.GetString(-820932258), countryInfo.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty)})
 
                     End If
 
@@ -132,9 +132,9 @@ Partial Public Class frmGame
                     ' down, resolves the units of the target block.
                     units = New RecordSet(String.Format(StringTable.GetString(-820936155), targetCountry, sourceBlock))
 
-                    If units.jh(0) > 0 Then
+                    If units.GetRowCount(0) > 0 Then
 
-                        For i = 0 To units.jh(0) - 1
+                        For i = 0 To units.GetRowCount(0) - 1
 
                             ' The roll is drawn from 0 to 99 and tested with "<", so the unit
                             ' value acts as a percentage. For example, a value of 30 passes on 30
@@ -143,13 +143,13 @@ Partial Public Class frmGame
 
                             ' Here the country events are checked before the unit row is updated.
                             ' In the lost-battle loop they are checked after the update.
-                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
-                                ShowCountryEvents(units.jc(StringTable.GetString(-820932475), i, 0, 0))
+                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & units.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
+                                ShowCountryEvents(units.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0))
                             End If
 
-                            If survivalRoll < units.jc(StringTable.GetString(-820908054), i, 0, 0) Then
+                            If survivalRoll < units.GetIntOrDefault(StringTable.GetString(-820908054), i, 0, 0) Then
 
-                                If units.jc(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
+                                If units.GetIntOrDefault(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
                                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
 
@@ -161,19 +161,19 @@ Partial Public Class frmGame
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(17, units.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(17, units.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.GetStringOrDefault(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 Else
 
-                                    ShowTurnEvent(43, units.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(43, units.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), units.GetStringOrDefault(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & units.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             Else
 
-                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & units.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & units.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             End If
 
@@ -186,8 +186,8 @@ Partial Public Class frmGame
                     leaders = Database.QueryDataSet(String.Format(StringTable.GetString(-820937357), GameState.GetCountryBlock(targetCountry), targetCountry), Nothing)
 
                     With leaders
-                        For i = 0 To .jh(0) - 1
-                            ShowSpecialEvent(179, .jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820937300), .je(StringTable.GetString(-820920136), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
+                        For i = 0 To .GetRowCount(0) - 1
+                            ShowSpecialEvent(179, .GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820937300), .GetStringOrDefault(StringTable.GetString(-820920136), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
                         Next
                     End With
 
@@ -223,17 +223,17 @@ Partial Public Class frmGame
 
                     survivors = New RecordSet(String.Format(StringTable.GetString(-820936155), targetCountry, targetBlock))
 
-                    If survivors.jh(0) > 0 Then
-                        For i = 0 To survivors.jh(0) - 1
+                    If survivors.GetRowCount(0) > 0 Then
+                        For i = 0 To survivors.GetRowCount(0) - 1
 
                             survivalRoll = AppHelpers.RandomBetween(0, 99)
 
                             ' The roll compares the same way as in the won-battle loop, but only
                             ' the defender sees a message here. Both outcomes still update the
                             ' unit row.
-                            If survivalRoll < survivors.jc(StringTable.GetString(-820908054), i, 0, 0) Then
+                            If survivalRoll < survivors.GetIntOrDefault(StringTable.GetString(-820908054), i, 0, 0) Then
 
-                                If survivors.jc(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
+                                If survivors.GetIntOrDefault(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
                                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
 
@@ -245,27 +245,27 @@ Partial Public Class frmGame
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(40, survivors.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(40, survivors.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.GetStringOrDefault(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820936014) & survivors.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             Else
 
                                 If playerIsDefender Then
 
-                                    ShowTurnEvent(44, survivors.jc(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.je(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
+                                    ShowTurnEvent(44, survivors.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0), New String() {StringTable.GetString(-820932312), survivors.GetStringOrDefault(StringTable.GetString(-820919693), i, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & targetCountry, Nothing)})
 
                                 End If
 
-                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
+                                Database.ExecuteInTransaction(StringTable.GetString(-820935992) & survivors.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)
 
                             End If
 
-                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & survivors.je(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
+                            If CInt(Database.ExecuteScalar(StringTable.GetString(-820936090) & survivors.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty), Nothing)) <> 0 Then
 
-                                ShowCountryEvents(survivors.jc(StringTable.GetString(-820932475), i, 0, 0))
+                                ShowCountryEvents(survivors.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0))
 
                             End If
 
@@ -276,7 +276,7 @@ Partial Public Class frmGame
 
             End If
 
-        Loop While pending.jh(0) <> 0
+        Loop While pending.GetRowCount(0) <> 0
 
     End Sub
 
@@ -286,11 +286,11 @@ Partial Public Class frmGame
         Dim attack As RecordSet = Database.FillProcedureDataSet(StringTable.GetString(-820937072), New String() {})
 
         Dim strength As Integer
-        Dim attackType As String = attack.je(StringTable.GetString(-820936467), 0, 0, String.Empty)
-        Dim attackerID As String = attack.je(StringTable.GetString(-820937026), 0, 0, String.Empty)
-        Dim targetID As String = attack.je(StringTable.GetString(-820937038), 0, 0, String.Empty)
+        Dim attackType As String = attack.GetStringOrDefault(StringTable.GetString(-820936467), 0, 0, String.Empty)
+        Dim attackerID As String = attack.GetStringOrDefault(StringTable.GetString(-820937026), 0, 0, String.Empty)
+        Dim targetID As String = attack.GetStringOrDefault(StringTable.GetString(-820937038), 0, 0, String.Empty)
 
-        strength = attack.jc(StringTable.GetString(-820934313), 0, 0, 0)
+        strength = attack.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0)
 
         ' If any of the three fields comes back empty, the routine stops before any database
         ' change, sound or message.
@@ -307,23 +307,23 @@ Partial Public Class frmGame
         Database.IncrementCounterCapped(StringTable.GetString(-820908054), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & attackerID, 2, 99)
         Database.IncrementCounterCapped(StringTable.GetString(-820937055), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & targetID, 2, 99)
 
-        Database.ExecuteInTransaction(StringTable.GetString(-820937001) & GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty) & StringTable.GetString(-820936975) & targetID, Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820937001) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty) & StringTable.GetString(-820936975) & targetID, Nothing)
 
-        If Database.QueryDataSet(String.Format(StringTable.GetString(-820936932), GameState.ny.je(StringTable.GetString(-820934509), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing).jh(0) > 0 Then
+        If Database.QueryDataSet(String.Format(StringTable.GetString(-820936932), GameState.ny.GetStringOrDefault(StringTable.GetString(-820934509), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
             Database.ExecuteInTransaction(StringTable.GetString(-820936884) & targetID, Nothing)
         End If
 
         SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936819)}))
 
         ' A zero in this attacker field selects the message that leaves out the attacker's name.
-        If GameState.GameVariables.jc(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+        If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
 
             ' The target ID is converted with CInt, so it must hold integer text at this point.
-            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         Else
 
-            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         End If
 

@@ -29,14 +29,14 @@ Partial Public Class frmGame
 
         'bandiere
         If IsPhaseNone() Then
-            For countryIndex = 0 To countries.jh(0) - 1
+            For countryIndex = 0 To countries.GetRowCount(0) - 1
                 ' Only OwnerID 1 gets the pl flag; every other owner gets pm.
-                If countries.jc("OwnerID", countryIndex, 0, 0) = 1 Then
+                If countries.GetIntOrDefault("OwnerID", countryIndex, 0, 0) = 1 Then
                     ' Flags are centred on the country's X,Y by subtracting half the image size. \
                     ' is integer division, so an odd width of 33 shifts by 16.
-                    e.Graphics.DrawImage(GameState.pl, New Rectangle(countries.jc("X", countryIndex, 0, 0) - GameState.pl.Width \ 2, countries.jc("Y", countryIndex, 0, 0) - GameState.pl.Height \ 2, GameState.pl.Width, GameState.pl.Height), 0, 0, GameState.pl.Width, GameState.pl.Height, GraphicsUnit.Pixel)
+                    e.Graphics.DrawImage(GameState.pl, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.pl.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.pl.Height \ 2, GameState.pl.Width, GameState.pl.Height), 0, 0, GameState.pl.Width, GameState.pl.Height, GraphicsUnit.Pixel)
                 Else
-                    e.Graphics.DrawImage(GameState.pm, New Rectangle(countries.jc("X", countryIndex, 0, 0) - GameState.pm.Width \ 2, countries.jc("Y", countryIndex, 0, 0) - GameState.pm.Height \ 2, GameState.pm.Width, GameState.pm.Height), 0, 0, GameState.pm.Width, GameState.pm.Height, GraphicsUnit.Pixel)
+                    e.Graphics.DrawImage(GameState.pm, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.pm.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.pm.Height \ 2, GameState.pm.Width, GameState.pm.Height), 0, 0, GameState.pm.Width, GameState.pm.Height, GraphicsUnit.Pixel)
                 End If
             Next
         End If
@@ -54,10 +54,10 @@ Partial Public Class frmGame
                 ' lost and the loop goes on with the next point.
                 Try
                     If pointIndex = (battleLines.Tables(0).Rows.Count - 1) Then
-                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.jc("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.jc("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
+                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
                     Else
-                        e.Graphics.DrawLine(New System.Drawing.Pen(Color.Yellow, 1), battleLines.jc("X", pointIndex, 0, 0), battleLines.jc("Y", pointIndex, 0, 0), battleLines.jc("X", pointIndex + 1, 0, 0), battleLines.jc("Y", pointIndex + 1, 0, 0))
-                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.jc("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.jc("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
+                        e.Graphics.DrawLine(New System.Drawing.Pen(Color.Yellow, 1), battleLines.GetIntOrDefault("X", pointIndex, 0, 0), battleLines.GetIntOrDefault("Y", pointIndex, 0, 0), battleLines.GetIntOrDefault("X", pointIndex + 1, 0, 0), battleLines.GetIntOrDefault("Y", pointIndex + 1, 0, 0))
+                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
                     End If
                 Catch
                 End Try
@@ -313,16 +313,16 @@ Partial Public Class frmGame
                 ' This pass runs after the category loop, so rows above 6 overwrite what
                 ' categories 6 or 3 put in panels 06 and 19. Hide 1 goes to panel 06; anything
                 ' else goes to panel 19.
-                For extraIndex As Integer = 0 To units.jh(0) - 1
-                    If units.jc("Category", extraIndex, 0, 0) > 6 Then
-                        If units.jc("Hide", extraIndex, 0, 0) = 1 Then
+                For extraIndex As Integer = 0 To units.GetRowCount(0) - 1
+                    If units.GetIntOrDefault("Category", extraIndex, 0, 0) > 6 Then
+                        If units.GetIntOrDefault("Hide", extraIndex, 0, 0) = 1 Then
                             ' The file name is the unit's ImageName with ".gif" appended, under
                             ' GameState.nn.
-                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.je("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
-                            GetPicturePanel06().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.je("Category", extraIndex, 0, String.Empty), Nothing)
+                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
+                            GetPicturePanel06().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)
                         Else
-                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.je("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
-                            GetPicturePanel19().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.je("Category", extraIndex, 0, String.Empty), Nothing)
+                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
+                            GetPicturePanel19().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)
                         End If
                     End If
                 Next

@@ -243,7 +243,7 @@ Partial Public Class frmGame
             Case StringTable.GetString(-820917821), StringTable.GetString(-820917705), StringTable.GetString(-820917653), StringTable.GetString(-820917670), StringTable.GetString(-820917747)
                 'Upgrade button
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
-                If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
+                If GameState.GameVariables.GetStringOrDefault("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
                     ResolveSabotage(oLabel.Name, True)
                 Else
                     ResolveSabotage(oLabel.Name, False)
@@ -251,7 +251,7 @@ Partial Public Class frmGame
             Case StringTable.GetString(-820917786)
                 'Model selection dialog
                 GameState.GameVariables = CType(GetSelectedUnit().Tag, RecordSet)
-                If GameState.GameVariables.je("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
+                If GameState.GameVariables.GetStringOrDefault("SecondaryCategory", 0, 0, String.Empty) = "Best" Then
                     ShowRevolutionAllocation(True)
                 Else
                     ShowRevolutionAllocation(False)
@@ -274,12 +274,12 @@ Partial Public Class frmGame
         ' from there.
         GameState.ny = target
 
-        Dim str_model As String = GameState.GameVariables.je("CountTotal", 0, 0, String.Empty)
-        Dim str_target_model As String = target.je("CountTotal", 0, 0, String.Empty)
-        Dim str_target_name As String = Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.je("CountryId", 0, 0, String.Empty), Nothing)
+        Dim str_model As String = GameState.GameVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
+        Dim str_target_model As String = target.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
+        Dim str_target_name As String = Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing)
 
-        Dim max_arrests_model As Integer = GameState.GameVariables.jc("CountTotal", 0, 0, 0)
-        Dim max_arrests_target_model As Integer = target.jc("CountTotal", 0, 0, 0)
+        Dim max_arrests_model As Integer = GameState.GameVariables.GetIntOrDefault("CountTotal", 0, 0, 0)
+        Dim max_arrests_target_model As Integer = target.GetIntOrDefault("CountTotal", 0, 0, 0)
         Dim arrest_dialog As New frmMoneyAllocationForArrestDialog
 
         ' Caps the allocation at the population of the player's own race group.
@@ -300,10 +300,10 @@ Partial Public Class frmGame
                 Database.AdjustCounter("LARA's successfully arrest units.", "Stability=Stability + 15 : Active=0", "CountryId=" & str_model, 1)
 
                 'Increase accuracy and stealth of arrested unit decreases
-                Dim acc As Double = GameState.GameVariables.jb("Accuracy", 0, 0, 0.0)
-                Dim stealth As Double = GameState.GameVariables.jb("Stealth", 0, 0, 0.0)
+                Dim acc As Double = GameState.GameVariables.GetDoubleValue("Accuracy", 0, 0, 0.0)
+                Dim stealth As Double = GameState.GameVariables.GetDoubleValue("Stealth", 0, 0, 0.0)
 
-                Dim rounds_remaining As Integer = GameState.GameVariables.jc("RoundsRemaining", 0, 0, 0)
+                Dim rounds_remaining As Integer = GameState.GameVariables.GetIntOrDefault("RoundsRemaining", 0, 0, 0)
 
                 ' The gain is (100 - probability) / 10, so probability 70 adds 3. The result is
                 ' capped at 99.
@@ -324,20 +324,20 @@ Partial Public Class frmGame
                 End If
 
                 Database.ExecuteInTransaction(String.Format("Accuracy={0}, Stealth={1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
-                Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
 
                 ' ModelId 1 is recorded with type 1; every other model is recorded with type 2.
-                If GameState.ny.jc("ModelId", 0, 0, 0) = 1 Then
-                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 1, '')", GameState.ny.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing)
+                If GameState.ny.GetIntOrDefault("ModelId", 0, 0, 0) = 1 Then
+                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 1, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
                 Else
-                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
                 End If
 
-                If GameState.ny.jc("NumGuns", 0, 0, 0) = 1 AndAlso GameState.ny.jc("SELECT CountTotal From ForcePool Where CategoryId=", 0, 0, 0) > 0 Then
+                If GameState.ny.GetIntOrDefault("NumGuns", 0, 0, 0) = 1 AndAlso GameState.ny.GetIntOrDefault("SELECT CountTotal From ForcePool Where CategoryId=", 0, 0, 0) > 0 Then
                     ShowCountryEvents(max_arrests_target_model)
                 End If
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "Pickup.wav"))
-                ShowTurnEvent(30, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.je("ModelName", 0, 0, String.Empty), " by ", GameState.ny.je("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                ShowTurnEvent(30, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
                 Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0},'', 2,'')", max_arrests_target_model), Nothing)
                 ResetBoardView()
             Else
@@ -345,7 +345,7 @@ Partial Public Class frmGame
                 Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1003" & max_arrests_target_model, Nothing)
 
                 'Determine change that united units uprise and join arresting units
-                Dim uprising_probability As Double = (100 - arrest_probability) + GameState.GameVariables.jc("Loyalty", 0, 0, 0)
+                Dim uprising_probability As Double = (100 - arrest_probability) + GameState.GameVariables.GetIntOrDefault("Loyalty", 0, 0, 0)
                 Dim uprising_roll As Integer = AppHelpers.RandomBetween(1, 100)
                 ' After a failed arrest, the uprising chance is (100 - arrest probability) +
                 ' Loyalty. With probability 70 and Loyalty 20 it is 50: a roll below 25 brings all
@@ -354,16 +354,16 @@ Partial Public Class frmGame
                 If uprising_roll < uprising_probability / 2 Then
                     'All united units joint arresting units
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "Pickup.wav"))
-                    ShowTurnEvent(41, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.je("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                    ShowTurnEvent(41, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
 
-                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.GameVariables.je("ModelId", 0, 0, String.Empty), GameState.GameVariables.je("CountryId", 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
                     ShowCountryEvents(max_arrests_model)
                     Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0},'', 2,'')", str_model), Nothing)
                 End If
                 If uprising_roll <= uprising_probability AndAlso uprising_roll >= uprising_probability / 2 Then
                     'Some of the United units joint arresting units
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, ""))
-                    ShowTurnEvent(40, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.je("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                    ShowTurnEvent(40, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
                     ShowCountryEvents(max_arrests_model)
                     Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0},'', 2,'')", str_model), Nothing)
                 End If
@@ -373,13 +373,13 @@ Partial Public Class frmGame
                     'Reduce stability
                     Database.AdjustCounter("LARA's failed to arrest units.", "Stability=Stability + 15 : Active=0", "CountryId=" & str_model, 1)
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, ""))
-                    ShowTurnEvent(36, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.je("ModelName", 0, 0, String.Empty), " by ", GameState.ny.je("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                    ShowTurnEvent(36, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
 
 
-                    Dim acc As Double = GameState.GameVariables.jb("Accuracy", 0, 0, 0.0)
-                    Dim stealth As Double = GameState.GameVariables.jb("Stealth", 0, 0, 0.0)
+                    Dim acc As Double = GameState.GameVariables.GetDoubleValue("Accuracy", 0, 0, 0.0)
+                    Dim stealth As Double = GameState.GameVariables.GetDoubleValue("Stealth", 0, 0, 0.0)
 
-                    Dim rounds_remaining As Integer = GameState.GameVariables.jc("RoundsRemaining", 0, 0, 0)
+                    Dim rounds_remaining As Integer = GameState.GameVariables.GetIntOrDefault("RoundsRemaining", 0, 0, 0)
 
                     ' Accuracy gains half as much as on success, (100 - probability) / 20.
                     ' Probability 70 adds 1.5 to accuracy but 3 to stealth.
@@ -443,8 +443,8 @@ Partial Public Class frmGame
         GameState.ny = target
 
 
-        Dim str_model As String = GameState.GameVariables.je("CountTotal", 0, 0, String.Empty)
-        Dim str_target_model As String = GameState.ny.je("CountTotal", 0, 0, String.Empty)
+        Dim str_model As String = GameState.GameVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
+        Dim str_target_model As String = GameState.ny.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
 
         With bribe_dialog
             .GetCancelLabel().Text = MessageText.GetMessage(49)
@@ -463,22 +463,22 @@ Partial Public Class frmGame
                     ' Both sides gain 2, capped at 99.
                     Database.IncrementCounterCapped("Stealth", "Stability=Stability + 15 : Active=0", "CountryId=" & str_model, 2, 99)
                     Database.IncrementCounterCapped("SELECT [Loyalty] As result FROM __active_row", "Stability=Stability + 15 : Active=0", "CountryId=" & str_target_model, 2, 99)
-                    Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1178" & GameState.GameVariables.je("ModelId", 0, 0, String.Empty) & "" & str_target_model, Nothing)
+                    Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1178" & GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty) & "" & str_target_model, Nothing)
 
                     ' If a previous-state count above zero exists, bkk runs; otherwise the
                     ' target's country is clicked.
-                    If Database.QueryDataSet(String.Format("SELECT CountTotal As result FROM Previous_State WHERE CategoryId = {0} AND RaceId = {1} AND CountryId=@@id@@", GameState.ny.je("NumGuns", 0, 0, String.Empty), GameState.GameVariables.je("ModelId", 0, 0, String.Empty), GameState.ny.je("CountryId", 0, 0, String.Empty)), Nothing).jh(0) > 0 Then
+                    If Database.QueryDataSet(String.Format("SELECT CountTotal As result FROM Previous_State WHERE CategoryId = {0} AND RaceId = {1} AND CountryId=@@id@@", GameState.ny.GetStringOrDefault("NumGuns", 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
 
                         Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1186" & str_target_model, Nothing)
                         GameStatusUpdate(Nothing, Nothing)
                     Else
-                        SimulateLeftClick(GameState.ny.jc("CountryId", 0, 0, 0))
+                        SimulateLeftClick(GameState.ny.GetIntOrDefault("CountryId", 0, 0, 0))
                     End If
 
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "coup_plot.wav"))
 
                     ' CountTotal must be numeric here, because an empty value makes CInt throw.
-                    ShowTurnEvent(31, CInt(str_target_model), "Arrest[s] of type ", GameState.GameVariables.je("ModelName", 0, 0, String.Empty), " by ", GameState.ny.je("ModelName", 0, 0, String.Empty), " in ", Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.je("CountryId", 0, 0, String.Empty), Nothing))
+                    ShowTurnEvent(31, CInt(str_target_model), "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing))
 
                     ResetBoardView()
                 End If

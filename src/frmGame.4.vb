@@ -168,16 +168,16 @@ Partial Public Class frmGame
 
     Private Sub ShowTurnEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
         Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
-        Dim categoryId As Integer = eventData.jc(StringTable.GetString(-820919983), 0, 0, 0)
+        Dim categoryId As Integer = eventData.GetIntOrDefault(StringTable.GetString(-820919983), 0, 0, 0)
         Dim showPopup As Boolean = Database.ExecuteInt(StringTable.GetString(-820919999) & categoryId, Nothing) = 1
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
-            ' When .jh(0) is not positive, nothing is shown and nothing is logged.
-            If .jh(0) > 0 Then
-                index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
+            ' When .GetRowCount(0) is not positive, nothing is shown and nothing is logged.
+            If .GetRowCount(0) > 0 Then
+                index = AppHelpers.RandomBetween(0, .GetRowCount(0) - 1)
+                title = .GetStringOrDefault(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .GetStringOrDefault(StringTable.GetString(-820908777), index, 0, String.Empty)
                 ' Replacements are (token, value) pairs applied in order, so a later pair also
                 ' sees text put in by an earlier one. An empty or odd-length array skips all
                 ' substitution. The array itself must not be Nothing.
@@ -197,7 +197,7 @@ Partial Public Class frmGame
                 ' GameVariables wins over SelectedCountry when choosing what goes into the log
                 ' row. With neither set, those fields are logged as empty strings.
                 If GameState.GameVariables IsNot Nothing Then
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
                 ElseIf SelectedCountry IsNot Nothing Then
                     Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919929), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), SelectedCountry.Name, String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), CInt(_currentPhase)), Nothing)
                 Else
@@ -209,15 +209,15 @@ Partial Public Class frmGame
 
     Private Sub ShowSpecialEvent(ByVal eventId As Integer, ByVal pictureId As Integer, ByVal ParamArray replacements As String())
         Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
-        Dim categoryId As Integer = eventData.jc(StringTable.GetString(-820919983), 0, 0, 0)
+        Dim categoryId As Integer = eventData.GetIntOrDefault(StringTable.GetString(-820919983), 0, 0, 0)
         Dim showPopup As Boolean = Database.ExecuteInt(StringTable.GetString(-820919999) & categoryId, Nothing) = 1
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
-            If .jh(0) > 0 Then
-                index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
+            If .GetRowCount(0) > 0 Then
+                index = AppHelpers.RandomBetween(0, .GetRowCount(0) - 1)
+                title = .GetStringOrDefault(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .GetStringOrDefault(StringTable.GetString(-820908777), index, 0, String.Empty)
                 If replacements.Length > 0 And replacements.Length Mod 2 = 0 Then
                     For i = 0 To replacements.Length - 1 Step 2
                         title = title.Replace(replacements(i), replacements(i + 1))
@@ -234,7 +234,7 @@ Partial Public Class frmGame
                 ' This call uses GameState.GameVariables without a null check, so it must be set
                 ' before calling. The log row always gets 5 in the last slot instead of the
                 ' current phase.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820920136), 0, 0, String.Empty), String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), String.Empty, 0, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
             End If
         End With
     End Sub
@@ -249,10 +249,10 @@ Partial Public Class frmGame
         Dim body As String, title As String
         Dim index As Integer, i As Integer
         With eventData
-            If .jh(0) > 0 Then
-                index = AppHelpers.RandomBetween(0, .jh(0) - 1)
-                title = .je(StringTable.GetString(-820919920), index, 0, String.Empty)
-                body = .je(StringTable.GetString(-820908777), index, 0, String.Empty)
+            If .GetRowCount(0) > 0 Then
+                index = AppHelpers.RandomBetween(0, .GetRowCount(0) - 1)
+                title = .GetStringOrDefault(StringTable.GetString(-820919920), index, 0, String.Empty)
+                body = .GetStringOrDefault(StringTable.GetString(-820908777), index, 0, String.Empty)
                 If replacements.Length > 0 And replacements.Length Mod 2 = 0 Then
                     For i = 0 To replacements.Length - 1 Step 2
                         title = title.Replace(replacements(i), replacements(i + 1))
@@ -260,7 +260,7 @@ Partial Public Class frmGame
                     Next
                 End If
                 ' Passes 1 where the other event writers pass 0, and 5 as the last value.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty), GameState.ny.je(StringTable.GetString(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
             End If
         End With
     End Sub

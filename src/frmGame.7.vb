@@ -36,8 +36,8 @@ Partial Public Class frmGame
                 ' Argument order must match the placeholders of the format string. {0} is the new
                 ' number, {1} comes from the session row, {2} is the kind code (1 here), {3} and
                 ' {4} are the random name and code name, and {5} to {9} are five random values.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 1,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 1,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820925928), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820925866), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820925812), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820925754), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820925640), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820925583), Nothing))),
@@ -60,8 +60,8 @@ Partial Public Class frmGame
 
                 ' Every row is written in its own transaction. A failure partway keeps all rows
                 ' written before it, including those of earlier kinds.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 2,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 2,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820927236), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820927174), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820927120), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820927062), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820926948), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820926891), Nothing))),
@@ -82,8 +82,8 @@ Partial Public Class frmGame
                     NewID = CInt(MaxID) + 1
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 4,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 4,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820926560), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820928482), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820928428), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820928370), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820928320), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820928199), Nothing))),
@@ -105,8 +105,8 @@ Partial Public Class frmGame
                     NewID = CInt(MaxID) + 1
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 3,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 3,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820927868), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820927806), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820927688), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820927630), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820927580), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820929507), Nothing))),
@@ -127,8 +127,8 @@ Partial Public Class frmGame
                     NewID = CInt(MaxID) + 1
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 6,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 6,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820929176), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820929114), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820928996), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820928938), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820928888), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820928831), Nothing))),
@@ -149,8 +149,8 @@ Partial Public Class frmGame
                     NewID = CInt(MaxID) + 1
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 5,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 5,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820930484), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820930422), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820930368), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820930246), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820930196), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820930139), Nothing))),
@@ -171,8 +171,8 @@ Partial Public Class frmGame
                     NewID = CInt(MaxID) + 1
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.je(StringTable.GetString(-820917622), 0, 0, String.Empty), 7,
-                    GetRandomName(netStatus.jc(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820921271), NewID, netStatus.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), 7,
+                    GetRandomName(netStatus.GetIntOrDefault(StringTable.GetString(-820917622), 0, 0, 0)), GetRandomCodeName(),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820929744), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820929682), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820929628), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820931554), Nothing))),
                     AppHelpers.RandomBetween(CInt(Database.ExecuteScalar(StringTable.GetString(-820931504), Nothing)), CInt(Database.ExecuteScalar(StringTable.GetString(-820931447), Nothing))),

@@ -17,9 +17,9 @@ Partial Public Class frmGame
         objDialogBox.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.ResearchFundsTitle), MessageText.GetMessage(MessageText.MessageCode.ResearchFundsIntroduction), StringTable.GetString(-820940428), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
 
         h = objDialogBox.CurrentProbability
-        strPlayerName = GameState.GameVariables.je(StringTable.GetString(-820919693), 0, 0, String.Empty)
-        strTargetFacilityID = GameState.GameVariables.je(StringTable.GetString(-820932475), 0, 0, String.Empty)
-        intResult = GameState.GameVariables.jc(StringTable.GetString(-820932475), 0, 0, 0)
+        strPlayerName = GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty)
+        strTargetFacilityID = GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)
+        intResult = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0)
         ' SelectedCountry is read here, before the OK check, so it must be set even when the
         ' dialog is cancelled.
         strPlayerCountryID = SelectedCountry.Name
@@ -39,9 +39,9 @@ Partial Public Class frmGame
                 Dim targetAttitude As Double
                 Dim T10 As Integer
                 'Get some values
-                playerAttitude = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0#)
-                targetAttitude = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0#)
-                T10 = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                playerAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0#)
+                targetAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0#)
+                T10 = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 'Modify the values
                 playerAttitude += (100 - h) / 10
                 If playerAttitude > 99 Then playerAttitude = 99
@@ -80,7 +80,7 @@ Partial Public Class frmGame
                 Dim j As Integer
                 ' k grows with the failure chance plus a bonus read from game variables. With h =
                 ' 70 and a bonus of 10, k = 40.
-                k = (100 - h) + GameState.GameVariables.jc(StringTable.GetString(-820934428), 0, 0, 0)
+                k = (100 - h) + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 ' This is a fresh roll that does not depend on i. With k = 40, rolls 1 to 19 land
                 ' in the first band, 20 to 40 in the second and 41 to 100 in the third. The three
                 ' checks below never overlap and always cover every roll.
@@ -90,7 +90,7 @@ Partial Public Class frmGame
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
 
                     Call ShowTurnEvent(41, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.je(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.je(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                     Call ShowCountryEvents(intResult)
                     Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), strTargetFacilityID), Nothing)
                 End If
@@ -119,9 +119,9 @@ Partial Public Class frmGame
                     Dim targetAttitude As Double
                     Dim T10 As Integer
                     'Get some values:
-                    playerAttitude = GameState.GameVariables.jb(StringTable.GetString(-820932775), 0, 0, 0.0#)
-                    targetAttitude = GameState.GameVariables.jb(StringTable.GetString(-820908054), 0, 0, 0.0#)
-                    T10 = GameState.GameVariables.jc(StringTable.GetString(-820918069), 0, 0, 0)
+                    playerAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0#)
+                    targetAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0#)
+                    T10 = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     'Modify values:
                     playerAttitude += (100 - h) / 20
                     If playerAttitude > 99 Then playerAttitude = 99
@@ -202,8 +202,8 @@ Partial Public Class frmGame
         k = Database.QueryDataSet(String.Format(StringTable.GetString(-820941113), strCountryCodes, strCountryNames), Nothing)
         ' Returns String.Empty when no rows match, and callers treat that as "no event". Otherwise
         ' one row is chosen at random.
-        If k.jh(0) > 0 Then
-            strResult = k.je(StringTable.GetString(-820932475), AppHelpers.RandomBetween(0, k.jh(0) - 1), 0, String.Empty)
+        If k.GetRowCount(0) > 0 Then
+            strResult = k.GetStringOrDefault(StringTable.GetString(-820932475), AppHelpers.RandomBetween(0, k.GetRowCount(0) - 1), 0, String.Empty)
         End If
         Return strResult
     End Function
@@ -231,9 +231,9 @@ Partial Public Class frmGame
         ' dialog.
         i = AppHelpers.RandomBetween(0, k.Tables(0).Rows.Count - 1)
 
-        j0 = Database.QueryDataSet(StringTable.GetString(-820940966) & CStr(k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
+        j0 = Database.QueryDataSet(StringTable.GetString(-820940966) & CStr(k.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
 
-        o0.CreateDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.NamePrompt), j0.je(StringTable.GetString(-820920136), 0, 0, String.Empty), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
+        o0.CreateDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.NamePrompt), j0.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
         ' The flag is set and the text is read after the dialog returns, whichever way the dialog
         ' was closed.
         _inputEntered = True
@@ -251,24 +251,24 @@ Partial Public Class frmGame
         Dim i As Integer
         Dim count As Integer
 
-        l = j0.jc(StringTable.GetString(-820917392), 0, 0, 0)
+        l = j0.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0)
 
         ' Only units whose field equals 1 are processed; any other value leaves everything
         ' unchanged.
-        If j0.jc(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
+        If j0.GetIntOrDefault(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
             Exit Sub
         End If
-        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.jc(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
 
         k = Database.QueryDataSet(String.Format(StringTable.GetString(-820940850), l), Nothing)
 
         For j = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.jc(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.GetIntOrDefault(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
         Next j
         k = Database.QueryDataSet(String.Format(StringTable.GetString(-820942806), l), Nothing)
         For i = 0 To k.Tables(0).Rows.Count - 1
             ' Each row in the group has this field lowered by one.
-            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.jc(StringTable.GetString(-820941610), i, 0, 0) - 1, k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.GetIntOrDefault(StringTable.GetString(-820941610), i, 0, 0) - 1, k.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
         Next i
 
         count = CInt(Database.ExecuteScalar(StringTable.GetString(-820933961) & CStr(l), Nothing))
@@ -284,7 +284,7 @@ Partial Public Class frmGame
         ResetBoardView()
         ' The unit is reloaded from the database so that the tag reflects the writes above before
         ' the view is refreshed.
-        GetSelectedUnit().Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & j0.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+        GetSelectedUnit().Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & j0.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
         GameState.nu = True
         HandlePictureClick(GetSelectedUnit(), Nothing)
     End Sub
@@ -302,21 +302,21 @@ Partial Public Class frmGame
         Dim i As Integer
         Dim count As Integer
 
-        l = j0.jc(StringTable.GetString(-820917392), 0, 0, 0)
+        l = j0.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0)
 
-        If j0.jc(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
+        If j0.GetIntOrDefault(StringTable.GetString(-820934509), 0, 0, 0) <> 1 Then
             Exit Sub
         End If
-        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.jc(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
+        Database.ExecuteInTransaction(StringTable.GetString(-820940951) & CStr(j0.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0)), Nothing)
 
         k = Database.QueryDataSet(String.Format(StringTable.GetString(-820940850), l), Nothing)
 
         For j = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.jc(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(StringTable.GetString(-820937516) & CStr(k.GetIntOrDefault(StringTable.GetString(-820932475), j, 0, 0)), Nothing)
         Next j
         k = Database.QueryDataSet(String.Format(StringTable.GetString(-820942806), l), Nothing)
         For i = 0 To k.Tables(0).Rows.Count - 1
-            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.jc(StringTable.GetString(-820941610), i, 0, 0) - 1, k.jc(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
+            Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), k.GetIntOrDefault(StringTable.GetString(-820941610), i, 0, 0) - 1, k.GetIntOrDefault(StringTable.GetString(-820932475), i, 0, 0)), Nothing)
         Next i
 
         count = CInt(Database.ExecuteScalar(StringTable.GetString(-820933961) & CStr(l), Nothing))
@@ -332,23 +332,23 @@ Partial Public Class frmGame
         Dim xZY As New RecordSet(String.Format(StringTable.GetString(-820942578), lngCountryID))
 
         ' Runs only when a row exists and its group value is non-zero.
-        If xZY.jh(0) > 0 AndAlso xZY.jc(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
-            Dim k As New RecordSet(StringTable.GetString(-820937591) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty))
+        If xZY.GetRowCount(0) > 0 AndAlso xZY.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0) <> 0 Then
+            Dim k As New RecordSet(StringTable.GetString(-820937591) & xZY.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty))
             Dim j As Integer
             Dim i As Integer
             ' Small groups of up to two rows are handled as a whole. Larger groups lose one from
             ' their counter, each row is updated, and only this country's row is removed.
-            If k.jh(0) <= 2 Then
-                Database.ExecuteInTransaction(StringTable.GetString(-820933945) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
-                For j = 0 To k.jh(0) - 1
-                    Database.ExecuteInTransaction(StringTable.GetString(-820937516) & k.je(StringTable.GetString(-820932475), j, 0, String.Empty), Nothing)
+            If k.GetRowCount(0) <= 2 Then
+                Database.ExecuteInTransaction(StringTable.GetString(-820933945) & xZY.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                For j = 0 To k.GetRowCount(0) - 1
+                    Database.ExecuteInTransaction(StringTable.GetString(-820937516) & k.GetStringOrDefault(StringTable.GetString(-820932475), j, 0, String.Empty), Nothing)
                 Next j
             Else
-                Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & xZY.je(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
-                For i = 0 To k.jh(0) - 1
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), Database.ExecuteString(StringTable.GetString(-820933961) & k.je(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), k.je(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
+                Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & xZY.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
+                For i = 0 To k.GetRowCount(0) - 1
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820942714), Database.ExecuteString(StringTable.GetString(-820933961) & k.GetStringOrDefault(StringTable.GetString(-820917392), i, 0, String.Empty), Nothing), k.GetStringOrDefault(StringTable.GetString(-820932475), i, 0, String.Empty)), Nothing)
                 Next i
-                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & xZY.je(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820937516) & xZY.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
             End If
         End If
         ' Runs even when nothing matched, so the board is always redrawn.

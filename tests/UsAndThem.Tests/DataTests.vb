@@ -54,9 +54,9 @@ Public Class DataTests
     <Fact>
     Public Sub EmptyCellGivesTheDefault()
         Dim rs As RecordSet = Database.QueryDataSet("SELECT NULL AS A", Nothing)
-        Assert.Equal(7, rs.jc("A", 0, 0, 7))
-        Assert.Equal("x", rs.je("A", 0, 0, "x"))
-        Assert.Equal(2.5, rs.jb("A", 0, 0, 2.5))
+        Assert.Equal(7, rs.GetIntOrDefault("A", 0, 0, 7))
+        Assert.Equal("x", rs.GetStringOrDefault("A", 0, 0, "x"))
+        Assert.Equal(2.5, rs.GetDoubleValue("A", 0, 0, 2.5))
     End Sub
 
     ''' <summary>
