@@ -177,12 +177,6 @@ Public NotInheritable Class GameState
         End Get
     End Property
 
-    Public Shared ReadOnly Property nn As String
-        Get
-            Return DataPath
-        End Get
-    End Property
-
     Public Shared ReadOnly Property BasePath As String
         Get
             Return DataPath
@@ -276,30 +270,12 @@ Public NotInheritable Class GameState
     ''' </summary>
     Public Shared TargetVariables As RecordSet
 
-    Public Shared Property nx As RecordSet
-        Get
-            Return GameVariables
-        End Get
-        Set(ByVal value As RecordSet)
-            GameVariables = value
-        End Set
-    End Property
-
     Public Shared Property AttackerData As RecordSet
         Get
             Return GameVariables
         End Get
         Set(ByVal value As RecordSet)
             GameVariables = value
-        End Set
-    End Property
-
-    Public Shared Property ny As RecordSet
-        Get
-            Return TargetVariables
-        End Get
-        Set(ByVal value As RecordSet)
-            TargetVariables = value
         End Set
     End Property
 
@@ -865,14 +841,6 @@ Public NotInheritable Class GameSession
 
     Public Function GetNationType() As GameState.PlayerSide
         Return GetPlayerSide()
-    End Function
-
-    Public Function ahc() As GameState.PlayerSide
-        Return GetPlayerSide()
-    End Function
-
-    Public Function ahf() As Integer
-        Return GetSideKey()
     End Function
 
 End Class

@@ -57,9 +57,9 @@ Public NotInheritable Class SoundPlayer
                 ' Close comes before Open so the previous track is released before the next one
                 ' loads.
                 .Close()
-                ' Only this branch joins fileName onto GameState.nn. The other branches use
+                ' Only this branch joins fileName onto GameState.DataPath. The other branches use
                 ' fileName exactly as given.
-                .Open(AppHelpers.CombinePaths(New String() {GameState.nn, fileName}))
+                .Open(AppHelpers.CombinePaths(New String() {GameState.DataPath, fileName}))
                 .Looping = True
                 .Play()
             End With
@@ -142,35 +142,35 @@ Public NotInheritable Class SoundPlayer
         End If
     End Sub
     ''' <summary>
-    ''' Each category maps to one file under GameState.nn. A value outside these cases plays
+    ''' Each category maps to one file under GameState.DataPath. A value outside these cases plays
     ''' nothing.
     ''' </summary>
     Public Shared Sub PlayCategoryEffect(ByVal category As SoundCategory, ByVal looping As Boolean)
         Select Case category
             Case SoundCategory.Walk
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955542)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955542)}), looping)
             Case SoundCategory.BaseAttack
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955493)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955493)}), looping)
             Case SoundCategory.Attacker
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955517)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955517)}), looping)
             Case SoundCategory.AttackerDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955469)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955469)}), looping)
             Case SoundCategory.BaseDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955485)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955485)}), looping)
             Case SoundCategory.SoldierDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955442)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955442)}), looping)
             Case SoundCategory.SoldierDieUp
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955397)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955397)}), looping)
             Case SoundCategory.Hero
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955361)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955361)}), looping)
             Case SoundCategory.HeroDie
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955389)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955389)}), looping)
             Case SoundCategory.PanelButton
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955354)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955354)}), looping)
             Case SoundCategory.ClickCommand
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955314)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955314)}), looping)
             Case SoundCategory.DefendTower
-                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955282)}), looping)
+                PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955282)}), looping)
         End Select
     End Sub
     ''' <summary>
@@ -188,33 +188,33 @@ Public NotInheritable Class SoundPlayer
     Public Shared Sub PlayCategoryLoop(ByVal category As SoundCategory, ByVal looping As Boolean)
         Select Case category
             Case SoundCategory.Walk
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955542)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955542)}), looping)
             Case SoundCategory.BaseAttack
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955493)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955493)}), looping)
             Case SoundCategory.Attacker
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955517)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955517)}), looping)
             Case SoundCategory.AttackerDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955469)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955469)}), looping)
             Case SoundCategory.BaseDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955485)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955485)}), looping)
             Case SoundCategory.SoldierDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955442)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955442)}), looping)
             Case SoundCategory.SoldierDieUp
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955397)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955397)}), looping)
             Case SoundCategory.Hero
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955361)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955361)}), looping)
             Case SoundCategory.HeroDie
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955389)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955389)}), looping)
             Case SoundCategory.PanelButton
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955354)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955354)}), looping)
             Case SoundCategory.ClickCommand
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955314)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955314)}), looping)
             Case SoundCategory.DefendTower
-                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955282)}), looping)
+                PlaySoundLoop(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955282)}), looping)
         End Select
     End Sub
     Public Shared Sub PlayStartupSound()
-        PlaySound(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820955247)}), IntPtr.Zero, 1)
+        PlaySound(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820955247)}), IntPtr.Zero, 1)
     End Sub
     ''' <summary>
     ''' Stops the Windows Media Player stream first, then tries Ogg ids 0 through 11 inclusive. Each

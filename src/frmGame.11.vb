@@ -15,7 +15,7 @@ Partial Public Class frmGame
         Dim turnData As RecordSet = Nothing
         Dim turnCount As Integer
 
-        turnCount = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Rules.ahc), Nothing)
+        turnCount = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Rules.GetPlayerSide()), Nothing)
         turnData = Database.FillProcedureDataSet(StringTable.GetString(-820934332))
         If turnData.GetRowCount(0) <= 0 Then
             Return
@@ -43,12 +43,12 @@ Partial Public Class frmGame
         ' numeric section id. The text form is still used to build the keys below.
         iSectionId = CInt(sectionIdText)
 
-        GameState.nx = Database.QueryDataSet(StringTable.GetString(-820932879) & sectionIdText, Nothing)
+        GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820932879) & sectionIdText, Nothing)
 
         Dim pSectionName As String
         Dim pTroopName As String
 
-        pSectionName = GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty)
+        pSectionName = GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty)
         pTroopName = Database.ExecuteString(StringTable.GetString(-820919715) & troopId, Nothing)
 
         Dim roll As Integer
@@ -62,9 +62,9 @@ Partial Public Class frmGame
             Dim firstStat As Double, secondStat As Double
             Dim turnsLeft As Integer
 
-            firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-            secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-            turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+            firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+            secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+            turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
             ' The gain is a tenth of the missing chance. At 70 percent both stats rise by 3; at 45
             ' percent they rise by 5.5.
             firstStat += (100 - successChance) / 10
@@ -92,16 +92,16 @@ Partial Public Class frmGame
             If pendingEvent <> String.Empty Then
                 ' A zero in this nx field selects the short message with only the troop name. Any
                 ' other value adds the section name.
-                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(11, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(12, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
                 End If
 
-                Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.ahf & StringTable.GetString(-820934223) & pendingEvent, Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.GetSideKey() & StringTable.GetString(-820934223) & pendingEvent, Nothing)
                 Database.ExecuteProcedure(StringTable.GetString(-820934177))
             Else
-                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(22, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(23, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
@@ -117,23 +117,23 @@ Partial Public Class frmGame
             ' band. With a threshold of 35, half is 17.5, so the low band ends at 17 and the
             ' middle band runs from 18 to 35. A threshold of 100 or more leaves the top band empty
             ' for rolls up to 100.
-            failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
+            failThreshold = 100 - successChance + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
             failRoll = AppHelpers.RandomBetween(1, 100)
 
             ' The three tests don't overlap and together cover every integer roll, so exactly one
             ' band runs.
             If failRoll < (failThreshold / 2) Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
                 ShowTurnEvent(14, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
                 ' Only the low band writes this row from nx's two fields, and it does so before
                 ' the country events are shown.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                 ShowCountryEvents(iSectionId)
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), sectionIdText), Nothing)
             End If
 
             If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934384)))
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934384)))
                 ShowTurnEvent(13, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
                 ShowCountryEvents(iSectionId)
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), sectionIdText), Nothing)
@@ -143,7 +143,7 @@ Partial Public Class frmGame
             ' stats alone.
             If failRoll > failThreshold Then
                 Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & sectionIdText, 1)
-                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(22, iSectionId, StringTable.GetString(-820932258), pTroopName)
                 Else
                     ShowTurnEvent(23, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
@@ -152,9 +152,9 @@ Partial Public Class frmGame
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 ' In this band the first stat gains a twentieth of the missing chance, half the
                 ' success gain. At 70 percent it gains 1.5 while the second stat still gains 3.
                 firstStat += (100 - successChance) / 20
@@ -174,12 +174,12 @@ Partial Public Class frmGame
         End If
 
         ' The cost is charged after the outcome, whatever it was, against the row keyed by
-        ' GameState.Rules.ahc.
-        Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionCost)
+        ' GameState.Rules.GetPlayerSide().
+        Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.GetPlayerSide()), actionCost)
     End Sub
     ''' <summary>
     ''' Processes queued actions until the procedure result reports jh(0) as zero. Each pass reloads
-    ''' GameState.nx and GameState.ny from the action's two keys. It charges the cost before rolling
+    ''' GameState.GameVariables and GameState.TargetVariables from the action's two keys. It charges the cost before rolling
     ''' and applies fatigue after any outcome.
     ''' </summary>
     Private Sub ResolveTurnPrimary()
@@ -201,25 +201,25 @@ Partial Public Class frmGame
             Dim successChance As Double
             ' nx and ny are shared GameState fields that are replaced for every action.
             ' ApplyFatigue at the end of the pass reads this pass's nx.
-            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
-            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
+            GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
+            GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
             ' The cost is charged before the roll, so failed actions pay it too.
-            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.GetPlayerSide()), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
             successChance = actionData.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0)
             If successChance > 100 Then
                 successChance = 100
             End If
 
             If roll <= successChance Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934084)))
-                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934084)))
+                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
 
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 firstStat += (100 - successChance) / 10
                 If firstStat > 99 Then
                     firstStat = 99
@@ -233,76 +233,76 @@ Partial Public Class frmGame
                     turnsLeft = 0
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 ' ny was read before these writes. The event text below therefore uses the values
                 ' loaded at the start of the pass.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
 
-                If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                    ShowTurnEvent(3, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                    ShowTurnEvent(3, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                 Else
-                    ShowTurnEvent(4, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty))
+                    ShowTurnEvent(4, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty))
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
 
                 ' Both conditions must hold. A zero or negative value in the keyed field skips
                 ' these updates, so no statement is ever keyed by it.
-                If GameState.ny.GetIntOrDefault(StringTable.GetString(-820934509), 0, 0, 0) = 1 AndAlso GameState.ny.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0) > 0 Then
-                    Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
+                If GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820934509), 0, 0, 0) = 1 AndAlso GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820917392), 0, 0, 0) > 0 Then
+                    Database.DecrementCounter(StringTable.GetString(-820933999), StringTable.GetString(-820934009), StringTable.GetString(-820932003) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), 1)
                     ' This check runs after the decrement above. Below 2, two statements keyed by
                     ' the same value run. Otherwise a second query's result, minus one, is written
                     ' back.
-                    If Database.ExecuteInt(StringTable.GetString(-820933961) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) < 2 Then
-                        Database.ExecuteInTransaction(StringTable.GetString(-820933945) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
-                        Database.ExecuteInTransaction(StringTable.GetString(-820933857) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                    If Database.ExecuteInt(StringTable.GetString(-820933961) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) < 2 Then
+                        Database.ExecuteInTransaction(StringTable.GetString(-820933945) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
+                        Database.ExecuteInTransaction(StringTable.GetString(-820933857) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing)
                     Else
                         Dim newCount As Integer
 
-                        newCount = Database.ExecuteInt(StringTable.GetString(-820933701) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) - 1
-                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), newCount, GameState.ny.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty)), Nothing)
+                        newCount = Database.ExecuteInt(StringTable.GetString(-820933701) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty), Nothing) - 1
+                        Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820933824), newCount, GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917392), 0, 0, String.Empty)), Nothing)
                     End If
                 End If
 
                 ResetBoardView()
             Else
                 ' Runs on every failure, before the band roll, against ny's row.
-                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                 Dim failThreshold As Double
                 Dim failRoll As Integer
 
-                failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
+                failThreshold = 100 - successChance + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 failRoll = AppHelpers.RandomBetween(1, 100)
 
                 If failRoll < (failThreshold / 2) Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
-                    ShowTurnEvent(14, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
+                    ShowTurnEvent(14, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934384)))
-                    ShowTurnEvent(13, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934384)))
+                    ShowTurnEvent(13, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll > failThreshold Then
-                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
-                    If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                    If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                         ' The top band reports against ny's id and section but names nx's troop.
-                        ShowTurnEvent(24, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(24, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Else
-                        ShowTurnEvent(25, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(25, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     End If
 
                     Dim firstStat As Double, secondStat As Double
                     Dim turnsLeft As Integer
 
-                    firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-                    secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-                    turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                    firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                    secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                    turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     ' Same halved first-stat gain as the top failure band in ResolveTurn2.
                     firstStat += (100 - successChance) / 20
                     If firstStat > 99 Then
@@ -316,13 +316,13 @@ Partial Public Class frmGame
                     If turnsLeft < 0 Then
                         turnsLeft = 0
                     End If
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
             End If
 
             ' Applied after success and after every failure band, using the chance already capped
             ' at 100.
-            ApplyFatigue(GameState.nx, successChance)
+            ApplyFatigue(GameState.GameVariables, successChance)
         Loop While actionData.GetRowCount(0) <> 0
     End Sub
     ''' <summary>
@@ -344,25 +344,25 @@ Partial Public Class frmGame
             roll = AppHelpers.RandomBetween(1, 100)
 
             Dim successChance As Double
-            GameState.nx = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
+            GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
             ' This query differs from the one in ResolveTurnPrimary, so ny's fields here come from
             ' another source even though the same keys are read below.
-            GameState.ny = Database.QueryDataSet(StringTable.GetString(-820935502) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
-            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.ahc), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
+            GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820935502) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.GetPlayerSide()), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
             successChance = actionData.GetDoubleValue(StringTable.GetString(-820932855), 0, 0, 0)
             If successChance > 100 Then
                 successChance = 100
             End If
 
             If roll <= successChance Then
-                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
 
                 Dim firstStat As Double, secondStat As Double
                 Dim turnsLeft As Integer
 
-                firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-                secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-                turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 firstStat += (100 - successChance) / 10
                 If firstStat > 99 Then
                     firstStat = 99
@@ -376,61 +376,61 @@ Partial Public Class frmGame
                     turnsLeft = 0
                 End If
 
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
 
                 Dim specialEventId As Integer
 
-                specialEventId = GameState.ny.GetIntOrDefault(StringTable.GetString(-820935478), 0, 0, 0)
+                specialEventId = GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820935478), 0, 0, 0)
 
                 ' Here the sound plays after the stat writes, just before the special event is
                 ' shown.
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934084)))
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934084)))
 
-                ShowSpecialEvent(specialEventId, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                ShowSpecialEvent(specialEventId, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
 
                 ' Success here ends with this statement instead of the one ResolveTurnPrimary
                 ' uses, still keyed by ny's id.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935431), GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935431), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 ResetBoardView()
             Else
-                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.ny.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
+                Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                 Dim failThreshold As Double
                 Dim failRoll As Integer
 
-                failThreshold = 100 - successChance + GameState.nx.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
+                failThreshold = 100 - successChance + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 failRoll = AppHelpers.RandomBetween(1, 100)
 
                 If failRoll < (failThreshold / 2) Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
                     ' The event id comes from ny rather than being fixed, so what the low band
                     ' shows depends on the target's data.
-                    ShowTurnEvent(GameState.ny.GetIntOrDefault(StringTable.GetString(-820935417), 0, 0, 0), GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.nx.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    ShowTurnEvent(GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820935417), 0, 0, 0), GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll <= failThreshold AndAlso failRoll >= (failThreshold / 2) Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934384)))
-                    ShowTurnEvent(13, GameState.nx.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934384)))
+                    ShowTurnEvent(13, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
 
                 If failRoll > failThreshold Then
-                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
-                    If GameState.nx.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                        ShowTurnEvent(24, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                    Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
+                    If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
+                        ShowTurnEvent(24, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Else
-                        ShowTurnEvent(25, GameState.ny.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.nx.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.nx.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
+                        ShowTurnEvent(25, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     End If
 
                     Dim firstStat As Double, secondStat As Double
                     Dim turnsLeft As Integer
 
-                    firstStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
-                    secondStat = GameState.nx.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
-                    turnsLeft = GameState.nx.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                    firstStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0)
+                    secondStat = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0)
+                    turnsLeft = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     firstStat += (100 - successChance) / 20
                     If firstStat > 99 Then
                         firstStat = 99
@@ -443,11 +443,11 @@ Partial Public Class frmGame
                     If turnsLeft < 0 Then
                         turnsLeft = 0
                     End If
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.nx.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 End If
             End If
 
-            ApplyFatigue(GameState.nx, successChance)
+            ApplyFatigue(GameState.GameVariables, successChance)
         Loop While actionData.GetRowCount(0) <> 0
     End Sub
 

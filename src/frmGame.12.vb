@@ -53,15 +53,15 @@ Partial Public Class frmGame
                     If roll <= chance Then
                         Select Case actionName
                             Case StringTable.GetString(-820935375)
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820935220)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820935220)}))
                             Case StringTable.GetString(-820935341)
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820935184)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820935184)}))
                             Case StringTable.GetString(-820935315)
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820935148)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820935148)}))
                             Case StringTable.GetString(-820935278)
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820935116)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820935116)}))
                             Case StringTable.GetString(-820935245)
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820935073)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820935073)}))
                         End Select
                         Dim partnerRow As RecordSet = Database.QueryDataSet(StringTable.GetString(-820935102) & partnerKey, Nothing)
                         Dim actionCase As String = actionName
@@ -138,13 +138,13 @@ Partial Public Class frmGame
                         ' The three checks at 106, 112 and 117 split failRoll into disjoint
                         ' ranges, so exactly one failure outcome applies.
                         If failRoll < failThreshold / 2 Then
-                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934522)}))
+                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820934522)}))
                             ShowTurnEvent(14, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
                             Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)
                             Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         End If
                         If failRoll <= failThreshold AndAlso failRoll >= failThreshold / 2 Then
-                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934384)}))
+                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820934384)}))
                             ShowTurnEvent(13, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
                             Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932182), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                         End If
@@ -152,7 +152,7 @@ Partial Public Class frmGame
                         ' on success: chance 70 adds 1.5.
                         If failRoll > failThreshold Then
                             Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
-                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820936542)}))
+                            SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820936542)}))
                             If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                                 ShowTurnEvent(18, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), StringTable.GetString(-820936527), unitName})
                             Else
@@ -250,7 +250,7 @@ Partial Public Class frmGame
             ' Here a failRoll at or below the threshold gives event 89. The branch at 201
             ' covers everything above it, so exactly one of the two runs.
             If failRoll <= failThreshold Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.nn, StringTable.GetString(-820934084)}))
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths({GameState.DataPath, StringTable.GetString(-820934084)}))
                 ShowSpecialEvent(89, GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), New String() {StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)})
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820936374), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
             End If
@@ -277,7 +277,7 @@ Partial Public Class frmGame
     ''' success or failure effects, shifts allied values and then selects the country.
     ''' </summary>
     Private Sub ResolveMilitaryInterventions()
-        Dim moneyLimit As Integer = Database.ExecuteInt(StringTable.GetString(-820919328) & CInt(GameState.Session.ahc()), Nothing)
+        Dim moneyLimit As Integer = Database.ExecuteInt(StringTable.GetString(-820919328) & CInt(GameState.Session.GetPlayerSide()), Nothing)
         Dim moneyExpenditure As Double
         Dim countryId As String
         Dim interventions As RecordSet
@@ -296,13 +296,13 @@ Partial Public Class frmGame
                 End If
                 ' The money is deducted before the roll, so it is spent whether the
                 ' intervention succeeds or fails.
-                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Rules.ahc()), CInt(moneyExpenditure))
+                Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Rules.GetPlayerSide()), CInt(moneyExpenditure))
                 _currentPhase = GameState.GamePhase.MilitaryIntervention
                 Dim roll As Integer = AppHelpers.RandomBetween(1, 100)
                 If roll <= chance Then
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936277)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820936277)}))
                     ShowTurnEvent(15, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
-                    SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.nn, CStr(GameState.oh) & StringTable.GetString(-820907441)}), True)
+                    SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, CStr(GameState.oh) & StringTable.GetString(-820907441)}), True)
                     ' When the country's value is under 70, the pair is reset to 70 and 30.
                     ' That raises it to at least 70 while keeping the two fields summing to
                     ' 100. A value of 70 or more is left unchanged.
@@ -310,7 +310,7 @@ Partial Public Class frmGame
                         Database.UpdateIntField(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), 70, StringTable.GetString(-820932003) & countryId)
                         Database.UpdateIntField(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & countryId)
                     End If
-                    Dim affectedHeroes As New RecordSet(String.Format(StringTable.GetString(-820936155), countryId, CInt(GameState.Session.ahc())))
+                    Dim affectedHeroes As New RecordSet(String.Format(StringTable.GetString(-820936155), countryId, CInt(GameState.Session.GetPlayerSide())))
                     If affectedHeroes.GetRowCount(0) > 0 Then
                         For heroIndex As Integer = 0 To affectedHeroes.GetRowCount(0) - 1
                             ' Each affected hero rolls separately. A hero passes when the roll
@@ -323,7 +323,7 @@ Partial Public Class frmGame
                                 ShowCountryEvents(affectedHeroes.GetIntOrDefault(StringTable.GetString(-820932475), heroIndex, 0, 0))
                             End If
                             If heroRoll < affectedHeroes.GetIntOrDefault(StringTable.GetString(-820908054), heroIndex, 0, 0) Then
-                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934084)}))
+                                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820934084)}))
                                 ShowTurnEvent(42, affectedHeroes.GetIntOrDefault(StringTable.GetString(-820932475), heroIndex, 0, 0), New String() {StringTable.GetString(-820932312), affectedHeroes.GetStringOrDefault(StringTable.GetString(-820919693), heroIndex, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
                                 Database.ExecuteInTransaction(StringTable.GetString(-820936014) & affectedHeroes.GetStringOrDefault(StringTable.GetString(-820932475), heroIndex, 0, String.Empty), Nothing)
                             Else
@@ -336,18 +336,18 @@ Partial Public Class frmGame
                     ' Sets this country's field to 12 after a successful intervention only.
                     Database.UpdateIntField(StringTable.GetString(-820935927), StringTable.GetString(-820936140), 12, StringTable.GetString(-820932003) & countryId)
                     Database.ExecuteProcedure(StringTable.GetString(-820935892), New String() {})
-                    UpdateCountryStats(GameState.Rules.ahc())
+                    UpdateCountryStats(GameState.Rules.GetPlayerSide())
                 Else
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820935864)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820935864)}))
                     ShowTurnEvent(95, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
                     ' The failure write is keyed by both the session value and the country id.
-                    Database.ExecuteInTransaction(StringTable.GetString(-820935819) & CInt(GameState.Session.ahc()) & StringTable.GetString(-820935793) & countryId, Nothing)
-                    UpdateCountryStats(GameState.Rules.ahc())
+                    Database.ExecuteInTransaction(StringTable.GetString(-820935819) & CInt(GameState.Session.GetPlayerSide()) & StringTable.GetString(-820935793) & countryId, Nothing)
+                    UpdateCountryStats(GameState.Rules.GetPlayerSide())
                 End If
                 ' Runs after success and failure alike. Each ally's first field drops by 3,
                 ' floored at 0, and the paired field rises by 3, capped at 100. Example: 98
                 ' becomes 100, not 101.
-                Dim allies As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Rules.ahf(), countryId), Nothing)
+                Dim allies As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Rules.GetSideKey(), countryId), Nothing)
                 For allyIndex As Integer = 0 To allies.GetRowCount(0) - 1
                     Database.DecrementCounterFloored(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 0)
                     Database.IncrementCounterCapped(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 100)

@@ -116,7 +116,7 @@ Partial Public Class frmGame
 
                     UpdateCountryStats(AppHelpers.GetEditionType())
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820935864)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820935864)}))
 
                     If playerIsDefender Then
 
@@ -151,11 +151,11 @@ Partial Public Class frmGame
 
                                 If units.GetIntOrDefault(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820932348)}))
 
                                 Else
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934384)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820934384)}))
 
                                 End If
 
@@ -197,7 +197,7 @@ Partial Public Class frmGame
 
                 Else
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936277)}))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820936277)}))
 
                     If playerIsDefender Then
 
@@ -235,11 +235,11 @@ Partial Public Class frmGame
 
                                 If survivors.GetIntOrDefault(StringTable.GetString(-820917622), i, 0, 0) = AppHelpers.GetEditionCode() Then
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820932348)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820932348)}))
 
                                 Else
 
-                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820934384)}))
+                                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820934384)}))
 
                                 End If
 
@@ -299,31 +299,31 @@ Partial Public Class frmGame
         ' These shared values are replaced with the attacker and target rows. Any later code that
         ' reads them will see these rows.
         GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820932879) & attackerID, Nothing)
-        GameState.ny = Database.QueryDataSet(StringTable.GetString(-820932879) & targetID, Nothing)
+        GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820932879) & targetID, Nothing)
 
         ' The strength is subtracted but the value is held at 0. Both counters below rise by 2 and
         ' stop at 99.
-        Database.DecrementCounterFloored(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Rules.ahc()), strength, 0)
+        Database.DecrementCounterFloored(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CInt(GameState.Rules.GetPlayerSide()), strength, 0)
         Database.IncrementCounterCapped(StringTable.GetString(-820908054), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & attackerID, 2, 99)
         Database.IncrementCounterCapped(StringTable.GetString(-820937055), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & targetID, 2, 99)
 
         Database.ExecuteInTransaction(StringTable.GetString(-820937001) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty) & StringTable.GetString(-820936975) & targetID, Nothing)
 
-        If Database.QueryDataSet(String.Format(StringTable.GetString(-820936932), GameState.ny.GetStringOrDefault(StringTable.GetString(-820934509), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
+        If Database.QueryDataSet(String.Format(StringTable.GetString(-820936932), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820934509), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
             Database.ExecuteInTransaction(StringTable.GetString(-820936884) & targetID, Nothing)
         End If
 
-        SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.nn, StringTable.GetString(-820936819)}))
+        SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820936819)}))
 
         ' A zero in this attacker field selects the message that leaves out the attacker's name.
         If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
 
             ' The target ID is converted with CInt, so it must hold integer text at this point.
-            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(7, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         Else
 
-            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
+            ShowTurnEvent(8, CInt(targetID), New String() {StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & attackType, Nothing)})
 
         End If
 

@@ -75,7 +75,7 @@ Partial Public Class frmGame
 
             ' The same message is drawn in white for the Democratic side and in yellow for any
             ' other side.
-            If GameState.Session.ahc() = GameState.PlayerSide.Democratic Then
+            If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Democratic Then
                 e.Graphics.DrawString(MessageText.GetMessage(MessageText.MessageCode.HiddenArmedForces), _regularFont, System.Drawing.Brushes.White, _heroCount + 30, _invalidateTop + 140)
             Else
                 e.Graphics.DrawString(MessageText.GetMessage(MessageText.MessageCode.HiddenArmedForces), _regularFont, System.Drawing.Brushes.Yellow, _heroCount + 30, _invalidateTop + 140)
@@ -125,9 +125,9 @@ Partial Public Class frmGame
 
             If SelectedCountry.Government = 1 Then
                 ' Image.FromFile keeps the file open for as long as the image lives.
-                GameState.pf = Image.FromFile(GameState.nn & "\AttachmentGovernment\Democratic.gif")
+                GameState.pf = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Democratic.gif")
             Else
-                GameState.pf = Image.FromFile(GameState.nn & "\AttachmentGovernment\Autocratic.gif")
+                GameState.pf = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Autocratic.gif")
             End If
 
             GetInfoLabel04().Image = GameState.pf
@@ -146,7 +146,7 @@ Partial Public Class frmGame
             ' the mode stored in HideTechnologyLevelN: 1 repeats a mark, 2 shows a prefix plus a
             ' ym value, 3 shows the number. Any other mode leaves that label's text as it was for
             ' the previously shown country.
-            If SelectedCountry.Government <> GameState.Session.ahc() Then
+            If SelectedCountry.Government <> GameState.Session.GetPlayerSide() Then
 
                 GetInfoLabel17().Text = MessageText.GetMessage(MessageText.MessageCode.Technology)
                 Select Case DataSetValues.GetIntOrDefault(countryData, "HideTechnologyLevel1", 0, 0, 0)
@@ -291,22 +291,22 @@ Partial Public Class frmGame
                     ' overwrites the image and Tag set by an earlier one.
                     Select Case DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0)
                         Case 1
-                            GetPicturePanel23().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Commander.gif"}))
+                            GetPicturePanel23().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Commander.gif"}))
                             GetPicturePanel23().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                         Case 2
-                            GetPicturePanel21().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Warheads.gif"}))
+                            GetPicturePanel21().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Warheads.gif"}))
                             GetPicturePanel21().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                         Case 3
-                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Vehicles.gif"}))
+                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Vehicles.gif"}))
                             GetPicturePanel19().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                         Case 4
-                            GetPicturePanel04().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Aircrafts.gif"}))
+                            GetPicturePanel04().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Aircrafts.gif"}))
                             GetPicturePanel04().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                         Case 5
-                            GetPicturePanel05().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Ships.gif"}))
+                            GetPicturePanel05().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Ships.gif"}))
                             GetPicturePanel05().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                         Case 6
-                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, "AttachmentUnit\Bases.gif"}))
+                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, "AttachmentUnit\Bases.gif"}))
                             GetPicturePanel06().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & DataSetValues.GetIntOrDefault(units, "Category", unitIndex, 0, 0), Nothing)
                     End Select
                 Next
@@ -317,11 +317,11 @@ Partial Public Class frmGame
                     If units.GetIntOrDefault("Category", extraIndex, 0, 0) > 6 Then
                         If units.GetIntOrDefault("Hide", extraIndex, 0, 0) = 1 Then
                             ' The file name is the unit's ImageName with ".gif" appended, under
-                            ' GameState.nn.
-                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
+                            ' GameState.DataPath.
+                            GetPicturePanel06().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
                             GetPicturePanel06().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)
                         Else
-                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.nn, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
+                            GetPicturePanel19().Image = Image.FromFile(AppHelpers.CombinePaths(New String() {GameState.DataPath, Database.ExecuteString("SELECT ImageName FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)}) & ".gif")
                             GetPicturePanel19().Tag = Database.QueryDataSet("SELECT * FROM Unit WHERE ID = " & units.GetStringOrDefault("Category", extraIndex, 0, String.Empty), Nothing)
                         End If
                     End If
@@ -414,9 +414,9 @@ Partial Public Class frmGame
                         ' Ministers of the player's own side are always shown. Others are shown
                         ' only when the queried record's ID is 1, so a hidden minister keeps
                         ' whatever image the panel already had.
-                        If side = GameState.Session.ahc() Then
+                        If side = GameState.Session.GetPlayerSide() Then
                             ' Minister images are read from Environment.CurrentDirectory, not
-                            ' GameState.nn, so they depend on the process working directory.
+                            ' GameState.DataPath, so they depend on the process working directory.
                             portrait.Image = Image.FromFile(AppHelpers.CombinePaths(New String() {Environment.CurrentDirectory, "AttachmentDistrict", imageName}))
                         Else
                             If DataSetValues.GetIntOrDefault(portrait.Tag, "ID", 0, 0, 0) = 1 Then

@@ -137,18 +137,18 @@ Partial Public Class frmGame
                 'Set our flags
                 Dim previousFlag As Image = GameState.pe
                 If SelectedCountry.Government = 1 Then
-                    GameState.pe = Image.FromFile(GameState.nn & "\flag.bmp")
+                    GameState.pe = Image.FromFile(GameState.DataPath & "\flag.bmp")
                     ' And does not short-circuit, so the IsActive query runs even when the player
                     ' side does not match. Label42 shows only when the player's side matches the
                     ' government and the country is inactive.
-                    If GameState.Session.ahc = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & SelectedCountry.ID, Nothing)) = 0 Then
+                    If GameState.Session.GetPlayerSide() = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & SelectedCountry.ID, Nothing)) = 0 Then
                         GetLabel42().Visible = True
                     Else
                         GetLabel42().Visible = False
                     End If
                 Else
-                    GameState.pe = Image.FromFile(GameState.nn & "\flag2.bmp")
-                    If GameState.Session.ahc = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & SelectedCountry.ID, Nothing)) = 0 Then
+                    GameState.pe = Image.FromFile(GameState.DataPath & "\flag2.bmp")
+                    If GameState.Session.GetPlayerSide() = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & SelectedCountry.ID, Nothing)) = 0 Then
                         GetLabel42().Visible = True
                     Else
                         GetLabel42().Visible = False
@@ -179,15 +179,15 @@ Partial Public Class frmGame
     ''' </summary>
     Public Sub SetupDisplayWhenPlacingUnitsFromForcePool(ByVal country_id As Integer)
         If GameState.GetCountryBlock(country_id) = 1 Then
-            GameState.pe = Image.FromFile(GameState.nn & "\flag.bmp")
-            If GameState.Session.ahc = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
+            GameState.pe = Image.FromFile(GameState.DataPath & "\flag.bmp")
+            If GameState.Session.GetPlayerSide() = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
                 GetLabel42().Visible = True
             Else
                 GetLabel42().Visible = False
             End If
         Else
-            GameState.pe = Image.FromFile(GameState.nn & "\flag2.bmp")
-            If GameState.Session.ahc = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
+            GameState.pe = Image.FromFile(GameState.DataPath & "\flag2.bmp")
+            If GameState.Session.GetPlayerSide() = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
                 GetLabel42().Visible = True
             Else
                 GetLabel42().Visible = False
@@ -268,15 +268,15 @@ Partial Public Class frmGame
 
     Private Sub ShowArrestDialog(ByVal target As RecordSet)
         'Allow us to get a project unit
-        Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.ahc, Nothing)
+        Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.GetPlayerSide(), Nothing)
 
-        ' The target goes into GameState.ny before the dialog opens, and the writes below read it
+        ' The target goes into GameState.TargetVariables before the dialog opens, and the writes below read it
         ' from there.
-        GameState.ny = target
+        GameState.TargetVariables = target
 
         Dim str_model As String = GameState.GameVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
         Dim str_target_model As String = target.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
-        Dim str_target_name As String = Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing)
+        Dim str_target_name As String = Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing)
 
         Dim max_arrests_model As Integer = GameState.GameVariables.GetIntOrDefault("CountTotal", 0, 0, 0)
         Dim max_arrests_target_model As Integer = target.GetIntOrDefault("CountTotal", 0, 0, 0)
@@ -324,20 +324,20 @@ Partial Public Class frmGame
                 End If
 
                 Database.ExecuteInTransaction(String.Format("Accuracy={0}, Stealth={1}, RoundsRemaining={2} Where Active=1 AND ModelName='{3}' AND CountryId=@@id@@", CInt(acc), CInt(stealth), rounds_remaining, str_model), Nothing)
-                Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
+                Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.TargetVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
 
                 ' ModelId 1 is recorded with type 1; every other model is recorded with type 2.
-                If GameState.ny.GetIntOrDefault("ModelId", 0, 0, 0) = 1 Then
-                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 1, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
+                If GameState.TargetVariables.GetIntOrDefault("ModelId", 0, 0, 0) = 1 Then
+                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 1, '')", GameState.TargetVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
                 Else
-                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.ny.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
+                    Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.TargetVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
                 End If
 
-                If GameState.ny.GetIntOrDefault("NumGuns", 0, 0, 0) = 1 AndAlso GameState.ny.GetIntOrDefault("SELECT CountTotal From ForcePool Where CategoryId=", 0, 0, 0) > 0 Then
+                If GameState.TargetVariables.GetIntOrDefault("NumGuns", 0, 0, 0) = 1 AndAlso GameState.TargetVariables.GetIntOrDefault("SELECT CountTotal From ForcePool Where CategoryId=", 0, 0, 0) > 0 Then
                     ShowCountryEvents(max_arrests_target_model)
                 End If
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "Pickup.wav"))
-                ShowTurnEvent(30, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, "Pickup.wav"))
+                ShowTurnEvent(30, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.TargetVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
                 Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0},'', 2,'')", max_arrests_target_model), Nothing)
                 ResetBoardView()
             Else
@@ -353,7 +353,7 @@ Partial Public Class frmGame
                 ' branches runs, and at 100 or more the failed branch can never run.
                 If uprising_roll < uprising_probability / 2 Then
                     'All united units joint arresting units
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "Pickup.wav"))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, "Pickup.wav"))
                     ShowTurnEvent(41, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
 
                     Database.ExecuteInTransaction(String.Format("INSERT INTO __system_actions (m, c, t, t2, d) Values ('@@c@@', {0}, '{1}', 2, '')", GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing)
@@ -362,7 +362,7 @@ Partial Public Class frmGame
                 End If
                 If uprising_roll <= uprising_probability AndAlso uprising_roll >= uprising_probability / 2 Then
                     'Some of the United units joint arresting units
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, ""))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, ""))
                     ShowTurnEvent(40, max_arrests_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
                     ShowCountryEvents(max_arrests_model)
                     Database.ExecuteInTransaction(String.Format("INSERT INTO __sys_am (m, c, t, t2, d) Values ('@@c@@', {0},'', 2,'')", str_model), Nothing)
@@ -372,8 +372,8 @@ Partial Public Class frmGame
                 If uprising_roll > uprising_probability Then
                     'Reduce stability
                     Database.AdjustCounter("LARA's failed to arrest units.", "Stability=Stability + 15 : Active=0", "CountryId=" & str_model, 1)
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, ""))
-                    ShowTurnEvent(36, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, ""))
+                    ShowTurnEvent(36, max_arrests_target_model, "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.TargetVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", str_target_name)
 
 
                     Dim acc As Double = GameState.GameVariables.GetDoubleValue("Accuracy", 0, 0, 0.0)
@@ -404,7 +404,7 @@ Partial Public Class frmGame
             End If
 
             'Do npd change
-            Database.DecrementCounter("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.ahc), CInt(arrest_dialog.Value))
+            Database.DecrementCounter("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.GetPlayerSide()), CInt(arrest_dialog.Value))
 
             ' Runs after success and failure alike, once the spend above is written, so the
             ' figures shown include it.
@@ -437,14 +437,14 @@ Partial Public Class frmGame
     Private Sub ShowBribeDialog(ByVal target As RecordSet)
 
         'Allow us to bribe units
-        Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.ahc, Nothing)
+        Dim city_population As Integer = Database.ExecuteInt("SELECT Population FROM PopulationGroups WHERE RaceId=" & GameState.Session.GetPlayerSide(), Nothing)
         Dim bribe_dialog As New frmMoneyAllocationForBribeDialog
 
-        GameState.ny = target
+        GameState.TargetVariables = target
 
 
         Dim str_model As String = GameState.GameVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
-        Dim str_target_model As String = GameState.ny.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
+        Dim str_target_model As String = GameState.TargetVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
 
         With bribe_dialog
             .GetCancelLabel().Text = MessageText.GetMessage(49)
@@ -458,7 +458,7 @@ Partial Public Class frmGame
                     AppHelpers.ShowSmallDialog(MessageText.GetMessage(52), MessageText.GetMessage(132), MessageText.GetMessage(72), False, Nothing)
                 Else
                     ' The amount spent is subtracted with a floor of 0.
-                    Database.DecrementCounterFloored("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.ahc), .Value, 0)
+                    Database.DecrementCounterFloored("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.GetPlayerSide()), .Value, 0)
 
                     ' Both sides gain 2, capped at 99.
                     Database.IncrementCounterCapped("Stealth", "Stability=Stability + 15 : Active=0", "CountryId=" & str_model, 2, 99)
@@ -467,18 +467,18 @@ Partial Public Class frmGame
 
                     ' If a previous-state count above zero exists, bkk runs; otherwise the
                     ' target's country is clicked.
-                    If Database.QueryDataSet(String.Format("SELECT CountTotal As result FROM Previous_State WHERE CategoryId = {0} AND RaceId = {1} AND CountryId=@@id@@", GameState.ny.GetStringOrDefault("NumGuns", 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
+                    If Database.QueryDataSet(String.Format("SELECT CountTotal As result FROM Previous_State WHERE CategoryId = {0} AND RaceId = {1} AND CountryId=@@id@@", GameState.TargetVariables.GetStringOrDefault("NumGuns", 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault("ModelId", 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty)), Nothing).GetRowCount(0) > 0 Then
 
                         Database.ExecuteInTransaction("DO NOTHING CALL base.cs Line 1186" & str_target_model, Nothing)
                         GameStatusUpdate(Nothing, Nothing)
                     Else
-                        SimulateLeftClick(GameState.ny.GetIntOrDefault("CountryId", 0, 0, 0))
+                        SimulateLeftClick(GameState.TargetVariables.GetIntOrDefault("CountryId", 0, 0, 0))
                     End If
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, "coup_plot.wav"))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, "coup_plot.wav"))
 
                     ' CountTotal must be numeric here, because an empty value makes CInt throw.
-                    ShowTurnEvent(31, CInt(str_target_model), "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.ny.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.ny.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing))
+                    ShowTurnEvent(31, CInt(str_target_model), "Arrest[s] of type ", GameState.GameVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " by ", GameState.TargetVariables.GetStringOrDefault("ModelName", 0, 0, String.Empty), " in ", Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & GameState.TargetVariables.GetStringOrDefault("CountryId", 0, 0, String.Empty), Nothing))
 
                     ResetBoardView()
                 End If

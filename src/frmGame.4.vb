@@ -81,7 +81,7 @@ Partial Public Class frmGame
         Database.ExecuteProcedure(StringTable.GetString(-820918543), New String() {})
         Database.ExecuteProcedure(StringTable.GetString(-820918511), New String() {})
         Database.ExecuteProcedure(StringTable.GetString(-820918486), New String() {})
-        UpdateCountryStats(GameState.Session.ahc())
+        UpdateCountryStats(GameState.Session.GetPlayerSide())
         ' Repaints only a strip 44 pixels high that runs from _boardBottom to x = 1024; with
         ' _boardBottom at 600 the strip is 424 wide. The stored procedures and UpdateCountryStats
         ' run first, so the repaint shows their results.
@@ -89,7 +89,7 @@ Partial Public Class frmGame
     End Sub
 
     Private Function IsBlockUnclaimed() As Boolean
-        Dim table As DataSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820918461), Database.ExecuteScalar(StringTable.GetString(-820918356) & _baseX, Nothing), SelectedCountry.ID, CInt(GameState.Session.ahc())), Nothing)
+        Dim table As DataSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820918461), Database.ExecuteScalar(StringTable.GetString(-820918356) & _baseX, Nothing), SelectedCountry.ID, CInt(GameState.Session.GetPlayerSide())), Nothing)
 
         ' Any returned row means the block is taken; only an empty result counts as unclaimed.
         If table.Tables(0).Rows.Count > 0 Then
@@ -242,7 +242,7 @@ Partial Public Class frmGame
 
     ''' <summary>
     ''' Never shows a popup, whatever the event category. It only writes the log row, and it needs
-    ''' both GameState.GameVariables and GameState.ny to be set.
+    ''' both GameState.GameVariables and GameState.TargetVariables to be set.
     ''' </summary>
     Private Sub ShowCountryEvent(ByVal eventId As Integer, ByVal replacements As String())
         Dim eventData As RecordSet = Database.QueryDataSet(StringTable.GetString(-820920064) & eventId, Nothing)
@@ -260,7 +260,7 @@ Partial Public Class frmGame
                     Next
                 End If
                 ' Passes 1 where the other event writers pass 0, and 5 as the last value.
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), GameState.ny.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820919710), 0, Database.EscapeQuote(title), Database.EscapeQuote(body), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), 1, Database.ExecuteInt(StringTable.GetString(-820904558), Nothing), 5), Nothing)
             End If
         End With
     End Sub

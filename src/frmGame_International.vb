@@ -9,7 +9,7 @@ Partial Public Class frmGame
         Dim strPlayerCountryID As String
         Dim strTargetFacilityID As String
 
-        lngMaxResearchValue = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Session.ahc()), Nothing)
+        lngMaxResearchValue = Database.ExecuteInt(StringTable.GetString(-820919328) & CStr(GameState.Session.GetPlayerSide()), Nothing)
 
         Dim objDialogBox As New frmMoneyAllocationForStealResearchDialog
         objDialogBox.MaxValue = lngMaxResearchValue
@@ -31,7 +31,7 @@ Partial Public Class frmGame
             ' i runs from 1 to 100, so h works as a success percentage: h = 70 succeeds on rolls 1
             ' to 70. h of 0 or less never succeeds, and h of 100 or more always does.
             If i <= h Then
-                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820941185)))
+                SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820941185)))
                 Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
 
                 'Define variables:
@@ -63,12 +63,12 @@ Partial Public Class frmGame
                     Call ShowEventDialog(CPK)
 
                     ' These writes run only after the event dialog has been closed.
-                    Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.ahf() & StringTable.GetString(-820934223) & CPK, Nothing)
+                    Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.GetSideKey() & StringTable.GetString(-820934223) & CPK, Nothing)
                     Database.ExecuteProcedure(StringTable.GetString(-820934177), New String() {})
 
                     ' A follow-up form is shown only when the query counts at least one matching
                     ' row.
-                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820941209), GameState.Session.ahf(), CPK), Nothing) > 0 Then
+                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820941209), GameState.Session.GetSideKey(), CPK), Nothing) > 0 Then
                         My.Forms.frmResearch.ShowDialog()
                     End If
                 Else
@@ -87,7 +87,7 @@ Partial Public Class frmGame
                 j = AppHelpers.RandomBetween(1, 100)
                 If j < k / 2 Then
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820934522)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
 
                     Call ShowTurnEvent(41, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
                     Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
@@ -97,7 +97,7 @@ Partial Public Class frmGame
 
                 If j <= k AndAlso j >= k / 2 Then
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820932348)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820932348)))
 
                     Call ShowTurnEvent(40, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
                     Call ShowCountryEvents(intResult)
@@ -110,7 +110,7 @@ Partial Public Class frmGame
 
                     Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
 
-                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820936542)))
+                    SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820936542)))
 
                     Call ShowTurnEvent(38, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
 
@@ -137,7 +137,7 @@ Partial Public Class frmGame
 
             ' The allocated amount is deducted after every outcome, success or failure, but only
             ' when OK was pressed.
-            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Session.ahc()), CInt(objDialogBox.Value))
+            Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Session.GetPlayerSide()), CInt(objDialogBox.Value))
 
             UpdateCountryStats(AppHelpers.GetEditionType())
             ApplyFatigue(GameState.GameVariables, h)
@@ -164,7 +164,7 @@ Partial Public Class frmGame
             'Begin updating the form
             .SuspendLayout()
             'Set graphic
-            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.nn, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820932418), 0, 0, String.Empty)))
+            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820932418), 0, 0, String.Empty)))
             .__n53ddac1bbe7d734ea71d1890().Text = MessageText.GetMessage(MessageText.MessageCode.EventDialogTitle)
             'Set text
             .GetNameLabel().Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820920136), 0, 0, String.Empty)
@@ -191,7 +191,7 @@ Partial Public Class frmGame
         Dim strCountryNames As String
 
         ' The same two strings are passed in opposite order depending on the player's side.
-        If GameState.Session.ahc() = GameState.PlayerSide.Western Then
+        If GameState.Session.GetPlayerSide() = GameState.PlayerSide.Western Then
             strCountryNames = StringTable.GetString(-820933349)
             strCountryCodes = StringTable.GetString(-820933392)
         Else
