@@ -26,11 +26,4 @@ Public Class AllocationSlider
         Return GetChecked()
     End Function
 
-    ''' <summary>
-    ''' The lock setter under the name the designer calls: the same as SetChecked.
-    ''' </summary>
-    Public Sub ago(ByVal value As Boolean)
-        SetChecked(value)
-    End Sub
-
 End Class

@@ -57,7 +57,7 @@ Module DisplaySettings
 
     Public Sub ApplyTestMode()
         ' This guard stops savedMode from being overwritten with the test mode on a second call.
-        If GameState.oi Then Exit Sub
+        If GameState.IsFullScreen Then Exit Sub
         ' -1 (ENUM_CURRENT_SETTINGS) reads the active mode rather than a listed one.
         EnumDisplaySettings(0, -1, savedMode)
         EnumDisplaySettings(0, -1, testMode)
@@ -71,20 +71,20 @@ Module DisplaySettings
             ' Flag 0 changes the mode only for this session, without writing it to the registry.
             result = ChangeDisplaySettings(testMode, 0)
             Dim modeValue As Integer = 50332672
-            GameState.oi = True
+            GameState.IsFullScreen = True
         Else
-            GameState.oi = False
+            GameState.IsFullScreen = False
         End If
     End Sub
 
     Public Sub RestoreDisplayMode()
-        If Not GameState.oi Then Exit Sub
+        If Not GameState.IsFullScreen Then Exit Sub
         Dim modeValue As Integer
         Dim emptyMode As DevMode = CType(Nothing, DevMode)
         ChangeDisplaySettings(emptyMode, 0)
         ChangeDisplaySettings(savedMode, 0)
         modeValue = CInt(savedMode.PelsHeight * 65536.0 + savedMode.PaperWidth)
-        GameState.oi = False
+        GameState.IsFullScreen = False
     End Sub
 
     Public Function GetRefreshRate() As Integer

@@ -332,20 +332,12 @@ Public NotInheritable Class GameState
         Return StringTable.GetString(-820905469)
     End Function
 
-    Public Shared Function yt(ByVal countryId As Integer) As String
-        Return GetControlColumn(countryId)
-    End Function
-
     ''' <summary>
     ''' The support column of the other bloc, the one GetControlColumn does not return.
     ''' </summary>
     Public Shared Function GetOpposingControlColumn(ByVal countryId As Integer) As String
         If GetCountryBlock(countryId) = 1 Then Return StringTable.GetString(-820905469)
         Return StringTable.GetString(-820905441)
-    End Function
-
-    Public Shared Function yv(ByVal countryId As Integer) As String
-        Return GetOpposingControlColumn(countryId)
     End Function
 
     ''' <summary>
@@ -375,7 +367,7 @@ Public NotInheritable Class GameState
     Public Shared StatusChanged As Boolean
     Public Shared UpdateOob As Boolean
     Public Shared blnMenuClick As Boolean
-    Public Shared nu As Boolean
+    Public Shared PlainCountryClick As Boolean
 
     ''' <summary>
     ''' The computer opponent's level: False and True run their own start procedures, UseDefault
@@ -388,7 +380,7 @@ Public NotInheritable Class GameState
     ''' </summary>
     Public Shared GameResult As TriState = TriState.UseDefault
 
-    Public Shared oq As TurnPhase = TurnPhase.None
+    Public Shared CurrentTurnPhase As TurnPhase = TurnPhase.None
 
     ''' <summary>
     ''' The phase number of the selected country; its sound plays when it changes.
@@ -411,7 +403,7 @@ Public NotInheritable Class GameState
     ''' <summary>
     ''' The played-time percentage the time bar shows.
     ''' </summary>
-    Public Shared nv As Double
+    Public Shared PlayedTimePercent As Double
 
     Public Shared TurnSnapshot As DataSet
 
@@ -434,7 +426,7 @@ Public NotInheritable Class GameState
     ''' </summary>
     Public Shared Sub RefreshGlobals()
         SupportLevel = CalculateSupport()
-        nv = yf()
+        PlayedTimePercent = GetPlayedTimePercent()
     End Sub
 
     ''' <summary>
@@ -448,7 +440,7 @@ Public NotInheritable Class GameState
     ''' <summary>
     ''' The played-time percentage, kept in the Game table's MeterWidth.
     ''' </summary>
-    Public Shared Function yf() As Double
+    Public Shared Function GetPlayedTimePercent() As Double
         Return Database.ExecuteDouble("SELECT MeterWidth FROM Game", Nothing)
     End Function
 
@@ -456,7 +448,7 @@ Public NotInheritable Class GameState
     ''' A side's figures for the status bar: Politics, Economy, Cash and IntelligenceAvailable of the
     ''' side's population group.
     ''' </summary>
-    Public Shared Function yn(ByVal side As PlayerSide) As DataSet
+    Public Shared Function GetSideFigures(ByVal side As PlayerSide) As DataSet
         Return Database.QueryDataSet("SELECT * FROM PopulationGroups WHERE RaceId = @side", New String() {"side", CStr(CInt(side))})
     End Function
 
@@ -464,7 +456,7 @@ Public NotInheritable Class GameState
     ''' The player's figures at the end of a turn.
     ''' </summary>
     Public Shared Function CreateSnapshot() As DataSet
-        Return yn(Session.GetPlayerSide())
+        Return GetSideFigures(Session.GetPlayerSide())
     End Function
 
     Public Shared Function GetCurrentPeriod() As Integer
@@ -481,7 +473,7 @@ Public NotInheritable Class GameState
     ''' <summary>
     ''' A technology level as the text after its caption.
     ''' </summary>
-    Public Shared Function ym(ByVal level As Integer) As String
+    Public Shared Function GetLevelText(ByVal level As Integer) As String
         Return CStr(level)
     End Function
 
@@ -503,15 +495,6 @@ Public NotInheritable Class GameState
     ''' Whether the screen is in the full-screen display mode DisplaySettings applies.
     ''' </summary>
     Public Shared IsFullScreen As Boolean
-
-    Public Shared Property oi As Boolean
-        Get
-            Return IsFullScreen
-        End Get
-        Set(ByVal value As Boolean)
-            IsFullScreen = value
-        End Set
-    End Property
 
     ''' <summary>
     ''' The research screen's device category, kept between openings of the screen.
@@ -565,17 +548,17 @@ Public NotInheritable Class GameState
     ' The game screen's art. Nothing in the code names the files these come from, so they start as
     ' blank placeholders that the screen can draw.
     Public Shared MainMap As Image = New Bitmap(1024, 768)
-    Public Shared pb As Image = New Bitmap(1, 1)
-    Public Shared pc As Image = New Bitmap(1, 1)
-    Public Shared pd As Image = New Bitmap(1, 1)
-    Public Shared pe As Image = New Bitmap(1, 1)
-    Public Shared pf As Image = New Bitmap(1, 1)
-    Public Shared pg As Image = New Bitmap(1, 1)
-    Public Shared pj As Image = New Bitmap(1, 1)
-    Public Shared pl As Image = New Bitmap(1, 1)
-    Public Shared pm As Image = New Bitmap(1, 1)
-    Public Shared pr As Image = New Bitmap(1, 1)
-    Public Shared ps As Image = New Bitmap(1, 1)
+    Public Shared TopBarImage As Image = New Bitmap(1, 1)
+    Public Shared HeadbarImage As Image = New Bitmap(1, 1)
+    Public Shared TimeBarImage As Image = New Bitmap(1, 1)
+    Public Shared FlagImage As Image = New Bitmap(1, 1)
+    Public Shared GovernmentImage As Image = New Bitmap(1, 1)
+    Public Shared PieceImage As Image = New Bitmap(1, 1)
+    Public Shared ContactMarkerImage As Image = New Bitmap(1, 1)
+    Public Shared FirstOwnerFlagImage As Image = New Bitmap(1, 1)
+    Public Shared OtherOwnerFlagImage As Image = New Bitmap(1, 1)
+    Public Shared PanelBackgroundImage As Image = New Bitmap(1, 1)
+    Public Shared PanelAnimationImage As Image = New Bitmap(1, 1)
     Public Shared ProgressImage As Image = New Bitmap(1, 1)
     Public Shared SelectionFrameImage As Image = New Bitmap(1, 1)
     Public Shared RandomisedExecutivesImage As Image = New Bitmap(1, 1)
@@ -599,7 +582,7 @@ Public NotInheritable Class GameState
     Public Shared SplashImage As Image
     Public Shared Screenshot As Image
 
-    Public Shared nk As New System.Drawing.Imaging.ImageAttributes()
+    Public Shared ContactMarkerAttributes As New System.Drawing.Imaging.ImageAttributes()
     Public Shared FrameAttributes As New System.Drawing.Imaging.ImageAttributes()
     Public Shared NeonAttributes As New System.Drawing.Imaging.ImageAttributes()
 
@@ -610,25 +593,24 @@ Public NotInheritable Class GameState
     ''' <summary>
     ''' The Windows Media Player that plays the music.
     ''' </summary>
-    Public Shared ua As New WMPLib.WindowsMediaPlayerClass
+    Public Shared MediaPlayer As New WMPLib.WindowsMediaPlayerClass
 
     ''' <summary>
-    ''' Music on (om) and sound effects on (ol).
+    ''' Music on and sound effects on.
     ''' </summary>
-    Public Shared om As Boolean = True
-    Public Shared ol As Boolean = True
+    Public Shared MusicOn As Boolean = True
+    Public Shared SoundEffectsOn As Boolean = True
 
     ''' <summary>
     ''' The play mode of the current and of the previous PlayMedia call.
     ''' </summary>
-    Public Shared oe As SoundPlayer.PlayMode
-    Public Shared [of] As SoundPlayer.PlayMode
+    Public Shared CurrentPlayMode As SoundPlayer.PlayMode
+    Public Shared PreviousPlayMode As SoundPlayer.PlayMode
 
     Public Shared Mode As ModeState = ModeState.Normal
 
     ' Numbers of sound files (number & extension). Nothing in the code sets them.
     Public Shared SoundTheme As Integer
-    Public Shared oh As Integer
     Public Shared CurrentMusicTrack As Integer
     Public Shared MenuSoundIndex As Integer
 

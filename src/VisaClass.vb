@@ -19,10 +19,10 @@ Public NotInheritable Class SoundPlayer
     Public Shared BackgroundMusic As New Media.MP3Player
     Public Shared _currentPlayId As Integer = -1
     Public Shared Function PlayMedia(ByVal fileName As String, ByVal mode As PlayMode) As Integer
-        ' The current mode is copied into GameState.[of] before it is overwritten. Swapping these
+        ' The current mode is copied into GameState.PreviousPlayMode before it is overwritten. Swapping these
         ' two lines would lose the previous value.
-        GameState.[of] = GameState.oe
-        GameState.oe = mode
+        GameState.PreviousPlayMode = GameState.CurrentPlayMode
+        GameState.CurrentPlayMode = mode
         ' The extension decides the backend. Only the first branch returns PlaySound's result;
         ' every other path returns the Function default of 0.
         If fileName.EndsWith(StringTable.GetString(-820907441)) Then
@@ -70,8 +70,8 @@ Public NotInheritable Class SoundPlayer
             mciSendStringA(StringTable.GetString(-820955591) & fileName & StringTable.GetString(-820955603), String.Empty, 0, IntPtr.Zero)
             mciSendStringA(StringTable.GetString(-820955569), String.Empty, 0, My.Forms.frmGame.Handle)
         ElseIf fileName.EndsWith(StringTable.GetString(-820955529)) Then
-            GameState.ua.URL = fileName
-            GameState.ua.controls.play()
+            GameState.MediaPlayer.URL = fileName
+            GameState.MediaPlayer.controls.play()
         End If
     End Function
     Public Shared Sub PlayUrl(ByVal url As String)
@@ -120,18 +120,18 @@ Public NotInheritable Class SoundPlayer
         End If
     End Sub
     Public Shared Sub PlayWmpIfEnabled(ByVal url As String)
-        ' Plays only when GameState.om is set. StopWmp has no such check.
-        If GameState.om Then
-            GameState.ua.URL = url
-            GameState.ua.controls.play()
+        ' Plays only when GameState.MusicOn is set. StopWmp has no such check.
+        If GameState.MusicOn Then
+            GameState.MediaPlayer.URL = url
+            GameState.MediaPlayer.controls.play()
         End If
     End Sub
     Public Shared Sub StopWmp()
-        GameState.ua.controls.stop()
+        GameState.MediaPlayer.controls.stop()
     End Sub
     Public Shared Sub PlaySoundEffect(ByVal fileName As String, ByVal looping As Boolean)
-        ' Effects are silent unless GameState.ol is set. PlaySoundLoop does not check this flag.
-        If GameState.ol Then
+        ' Effects are silent unless GameState.SoundEffectsOn is set. PlaySoundLoop does not check this flag.
+        If GameState.SoundEffectsOn Then
             If looping Then
                 ' 9 is SND_ASYNC or SND_LOOP, so the sound repeats until another PlaySound call
                 ' replaces it.
@@ -221,7 +221,7 @@ Public NotInheritable Class SoundPlayer
     ''' failure is swallowed so that one bad id does not stop the loop early.
     ''' </summary>
     Public Shared Sub StopAllOggTracks()
-        GameState.ua.controls.stop()
+        GameState.MediaPlayer.controls.stop()
         Dim playId As Integer = 0
         Do
             Try

@@ -37,11 +37,11 @@ Public Class frmConsole
                         Case "music"
                             Select Case value
                                 Case "on"
-                                    ' om is the flag the menu and the game play their music by.
-                                    GameState.om = True
+                                    ' MusicOn is the flag the menu and the game play their music by.
+                                    GameState.MusicOn = True
                                     txtOutput.AppendText("Music on")
                                 Case "off"
-                                    GameState.om = False
+                                    GameState.MusicOn = False
                                     SoundPlayer.StopWmp()
                                     txtOutput.AppendText("Music off")
                             End Select

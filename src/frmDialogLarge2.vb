@@ -72,7 +72,7 @@ Public Class frmDialogLarge2
     ''' <summary>
     ''' The headline label.
     ''' </summary>
-    Public Function __n53ddac1bbe7d734ea71d1890() As Label
+    Public Function GetHeadlineLabel() As Label
         Return lblHeadline
     End Function
 

@@ -8,7 +8,7 @@ Partial Public Class frmGame
     ''' <summary>
     ''' Resolves one queued action from a single procedure result. It rolls the action against its
     ''' success chance and writes the outcome. Unlike the looping resolvers, it charges the action
-    ''' cost only at the end and applies no fatigue. When jh(0) is zero or below it returns before
+    ''' cost only at the end and applies no fatigue. When GetRowCount(0) is zero or below it returns before
     ''' charging anything.
     ''' </summary>
     Private Sub ResolveTurn2()
@@ -90,7 +90,7 @@ Partial Public Class frmGame
             ' When GetPendingEventName returns an empty name, events 22 and 23 are shown. These
             ' are the same messages the top failure band shows.
             If pendingEvent <> String.Empty Then
-                ' A zero in this nx field selects the short message with only the troop name. Any
+                ' A zero in this GameVariables field selects the short message with only the troop name. Any
                 ' other value adds the section name.
                 If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
                     ShowTurnEvent(11, iSectionId, StringTable.GetString(-820932258), pTroopName)
@@ -112,7 +112,7 @@ Partial Public Class frmGame
             Dim failRoll As Integer
 
             ' The failure roll is split into three bands by a threshold: the missing chance plus a
-            ' modifier read from nx. With chance 70 and modifier 10 the threshold is 40. Rolls
+            ' modifier read from GameVariables. With chance 70 and modifier 10 the threshold is 40. Rolls
             ' below 20 fall in the low band, 20 to 40 in the middle band, and above 40 in the top
             ' band. With a threshold of 35, half is 17.5, so the low band ends at 17 and the
             ' middle band runs from 18 to 35. A threshold of 100 or more leaves the top band empty
@@ -125,7 +125,7 @@ Partial Public Class frmGame
             If failRoll < (failThreshold / 2) Then
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
                 ShowTurnEvent(14, iSectionId, StringTable.GetString(-820932312), pSectionName, StringTable.GetString(-820932258), pTroopName)
-                ' Only the low band writes this row from nx's two fields, and it does so before
+                ' Only the low band writes this row from GameVariables's two fields, and it does so before
                 ' the country events are shown.
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934568), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
                 ShowCountryEvents(iSectionId)
@@ -178,7 +178,7 @@ Partial Public Class frmGame
         Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.GetPlayerSide()), actionCost)
     End Sub
     ''' <summary>
-    ''' Processes queued actions until the procedure result reports jh(0) as zero. Each pass reloads
+    ''' Processes queued actions until the procedure result reports GetRowCount(0) as zero. Each pass reloads
     ''' GameState.GameVariables and GameState.TargetVariables from the action's two keys. It charges the cost before rolling
     ''' and applies fatigue after any outcome.
     ''' </summary>
@@ -188,8 +188,8 @@ Partial Public Class frmGame
         Do
             actionData = Database.FillProcedureDataSet(StringTable.GetString(-820934202))
             If actionData.GetRowCount(0) <= 0 Then
-                ' Continue Do jumps straight to the Loop While test, so a zero in jh(0) ends the
-                ' loop without touching nx or ny.
+                ' Continue Do jumps straight to the Loop While test, so a zero in GetRowCount(0) ends the
+                ' loop without touching GameVariables or TargetVariables.
                 Continue Do
             End If
 
@@ -199,8 +199,8 @@ Partial Public Class frmGame
             roll = AppHelpers.RandomBetween(1, 100)
 
             Dim successChance As Double
-            ' nx and ny are shared GameState fields that are replaced for every action.
-            ' ApplyFatigue at the end of the pass reads this pass's nx.
+            ' GameVariables and TargetVariables are shared GameState fields that are replaced for every action.
+            ' ApplyFatigue at the end of the pass reads this pass's GameVariables.
             GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
             GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
             ' The cost is charged before the roll, so failed actions pay it too.
@@ -234,7 +234,7 @@ Partial Public Class frmGame
                 End If
 
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(firstStat), CInt(secondStat), turnsLeft, GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
-                ' ny was read before these writes. The event text below therefore uses the values
+                ' TargetVariables was read before these writes. The event text below therefore uses the values
                 ' loaded at the start of the pass.
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934108), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty)), Nothing)
 
@@ -266,7 +266,7 @@ Partial Public Class frmGame
 
                 ResetBoardView()
             Else
-                ' Runs on every failure, before the band roll, against ny's row.
+                ' Runs on every failure, before the band roll, against TargetVariables's row.
                 Database.ExecuteInTransaction(StringTable.GetString(-820933642) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
 
                 Dim failThreshold As Double
@@ -291,7 +291,7 @@ Partial Public Class frmGame
                 If failRoll > failThreshold Then
                     Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), 1)
                     If GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934473), 0, 0, 0) = 0 Then
-                        ' The top band reports against ny's id and section but names nx's troop.
+                        ' The top band reports against TargetVariables's id and section but names GameVariables's troop.
                         ShowTurnEvent(24, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Else
                         ShowTurnEvent(25, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820934491), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
@@ -326,9 +326,9 @@ Partial Public Class frmGame
         Loop While actionData.GetRowCount(0) <> 0
     End Sub
     ''' <summary>
-    ''' Follows the same flow as ResolveTurnPrimary, with these differences. ny comes from a
-    ''' different query. Success shows a special event whose id is read from ny and ends with its
-    ''' own statement. The low failure band also takes its event id from ny.
+    ''' Follows the same flow as ResolveTurnPrimary, with these differences. TargetVariables comes from a
+    ''' different query. Success shows a special event whose id is read from TargetVariables and ends with its
+    ''' own statement. The low failure band also takes its event id from TargetVariables.
     ''' </summary>
     Private Sub ResolveTurnSecondary()
         Dim actionData As RecordSet = Nothing
@@ -345,7 +345,7 @@ Partial Public Class frmGame
 
             Dim successChance As Double
             GameState.GameVariables = Database.QueryDataSet(StringTable.GetString(-820934172) & actionData.GetStringOrDefault(StringTable.GetString(-820920416), 0, 0, String.Empty), Nothing)
-            ' This query differs from the one in ResolveTurnPrimary, so ny's fields here come from
+            ' This query differs from the one in ResolveTurnPrimary, so TargetVariables's fields here come from
             ' another source even though the same keys are read below.
             GameState.TargetVariables = Database.QueryDataSet(StringTable.GetString(-820935502) & actionData.GetStringOrDefault(StringTable.GetString(-820932868), 0, 0, String.Empty), Nothing)
             Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Rules.GetPlayerSide()), actionData.GetIntOrDefault(StringTable.GetString(-820934313), 0, 0, 0))
@@ -390,7 +390,7 @@ Partial Public Class frmGame
                 ShowSpecialEvent(specialEventId, GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820920136), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
 
                 ' Success here ends with this statement instead of the one ResolveTurnPrimary
-                ' uses, still keyed by ny's id.
+                ' uses, still keyed by TargetVariables's id.
                 Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935431), GameState.TargetVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)), Nothing)
                 ResetBoardView()
             Else
@@ -404,7 +404,7 @@ Partial Public Class frmGame
 
                 If failRoll < (failThreshold / 2) Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820934522)))
-                    ' The event id comes from ny rather than being fixed, so what the low band
+                    ' The event id comes from TargetVariables rather than being fixed, so what the low band
                     ' shows depends on the target's data.
                     ShowTurnEvent(GameState.TargetVariables.GetIntOrDefault(StringTable.GetString(-820935417), 0, 0, 0), GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0), StringTable.GetString(-820932312), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty), StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820919715) & GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing))
                     Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820935680), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820908054), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917622), 0, 0, String.Empty), GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820917558), 0, 0, String.Empty), 1), Nothing)

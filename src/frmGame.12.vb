@@ -4,7 +4,7 @@ Partial Public Class frmGame
     ''' <summary>
     ''' Resolves every pending request of one aid type. Each pass reruns the procedure named by
     ''' actionName, rolls against the row's chance, applies the success or failure effects, then
-    ''' charges cost. The loop ends when jh(0) returns 0 or when a row has an empty key or zero
+    ''' charges cost. The loop ends when GetRowCount(0) returns 0 or when a row has an empty key or zero
     ''' chance.
     ''' </summary>
     Private Sub ExecuteAction(ByVal actionName As String)
@@ -302,13 +302,13 @@ Partial Public Class frmGame
                 If roll <= chance Then
                     SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, StringTable.GetString(-820936277)}))
                     ShowTurnEvent(15, 0, New String() {StringTable.GetString(-820932258), Database.ExecuteString(StringTable.GetString(-820936234) & countryId, Nothing)})
-                    SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, CStr(GameState.oh) & StringTable.GetString(-820907441)}), True)
+                    SoundPlayer.PlaySoundEffect(AppHelpers.CombinePaths(New String() {GameState.DataPath, CStr(GameState.SoundTheme) & StringTable.GetString(-820907441)}), True)
                     ' When the country's value is under 70, the pair is reset to 70 and 30.
                     ' That raises it to at least 70 while keeping the two fields summing to
                     ' 100. A value of 70 or more is left unchanged.
-                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820936220), GameState.yt(CInt(countryId)), countryId), Nothing) < 70 Then
-                        Database.UpdateIntField(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), 70, StringTable.GetString(-820932003) & countryId)
-                        Database.UpdateIntField(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & countryId)
+                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820936220), GameState.GetControlColumn(CInt(countryId)), countryId), Nothing) < 70 Then
+                        Database.UpdateIntField(GameState.GetControlColumn(CInt(countryId)), StringTable.GetString(-820936140), 70, StringTable.GetString(-820932003) & countryId)
+                        Database.UpdateIntField(GameState.GetOpposingControlColumn(CInt(countryId)), StringTable.GetString(-820936140), 30, StringTable.GetString(-820932003) & countryId)
                     End If
                     Dim affectedHeroes As New RecordSet(String.Format(StringTable.GetString(-820936155), countryId, CInt(GameState.Session.GetPlayerSide())))
                     If affectedHeroes.GetRowCount(0) > 0 Then
@@ -349,8 +349,8 @@ Partial Public Class frmGame
                 ' becomes 100, not 101.
                 Dim allies As RecordSet = Database.QueryDataSet(String.Format(StringTable.GetString(-820935716), GameState.Rules.GetSideKey(), countryId), Nothing)
                 For allyIndex As Integer = 0 To allies.GetRowCount(0) - 1
-                    Database.DecrementCounterFloored(GameState.yt(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 0)
-                    Database.IncrementCounterCapped(GameState.yv(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 100)
+                    Database.DecrementCounterFloored(GameState.GetControlColumn(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 0)
+                    Database.IncrementCounterCapped(GameState.GetOpposingControlColumn(CInt(countryId)), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & allies.GetStringOrDefault(StringTable.GetString(-820932475), allyIndex, 0, String.Empty), 3, 100)
                 Next
                 ' Selecting the country happens once per intervention, after all of its
                 ' database writes.

@@ -65,8 +65,8 @@ Partial Public Class frmGame
                     ' Moves 5 points from one influence counter to the other. The gain stops at
                     ' 100 and the loss stops at 0. For example, 97 and 2 become 100 and 0, so the
                     ' pair does not always keep its total.
-                    Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 100)
-                    Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 0)
+                    Database.IncrementCounterCapped(GameState.GetControlColumn(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 100)
+                    Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & targetCountry, 5, 0)
 
                     blockUnits = New RecordSet(String.Format(StringTable.GetString(-820937637), targetCountry, targetBlock))
 
@@ -109,8 +109,8 @@ Partial Public Class frmGame
 
                     If aid.GetRowCount(0) > 0 Then
                         For i = 0 To aid.GetRowCount(0) - 1
-                            Database.IncrementCounterCapped(GameState.yt(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 100)
-                            Database.DecrementCounterFloored(GameState.yv(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 0)
+                            Database.IncrementCounterCapped(GameState.GetControlColumn(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 100)
+                            Database.DecrementCounterFloored(GameState.GetOpposingControlColumn(targetCountry), StringTable.GetString(-820936140), StringTable.GetString(-820932003) & aid.GetStringOrDefault(StringTable.GetString(-820937382), i, 0, String.Empty), aid.GetIntOrDefault(StringTable.GetString(-820937399), i, 0, 0), 0)
                         Next
                     End If
 
@@ -213,13 +213,13 @@ Partial Public Class frmGame
                     ' other side gets the remainder, so the two shares always add up to 100. For
                     ' example, 45 becomes 65, which is clamped to 70, giving 70 and 30. A value of
                     ' 90 gives 100 and 0.
-                    armySplit = Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.yt(targetCountry) & StringTable.GetString(-820937135) & targetCountry, Nothing)
+                    armySplit = Database.ExecuteInt(StringTable.GetString(-820937181) & GameState.GetControlColumn(targetCountry) & StringTable.GetString(-820937135) & targetCountry, Nothing)
                     armySplit = armySplit + 20
 
                     If armySplit < 70 Then armySplit = 70
                     If armySplit > 100 Then armySplit = 100
 
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), GameState.yt(targetCountry), armySplit, GameState.yv(targetCountry), 100 - armySplit, targetCountry), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820934972), GameState.GetControlColumn(targetCountry), armySplit, GameState.GetOpposingControlColumn(targetCountry), 100 - armySplit, targetCountry), Nothing)
 
                     survivors = New RecordSet(String.Format(StringTable.GetString(-820936155), targetCountry, targetBlock))
 

@@ -6,10 +6,10 @@ Partial Public Class frmGame
     ''' </summary>
     <DebuggerStepThrough()>
     Private Sub frmGame_Paint(ByVal sender As Object, ByVal e As PaintEventArgs) Handles Me.Paint
-        ' nv is the played-time percentage. The destination width scales pd.Width by nv/100, and
-        ' the source crop is nv pixels wide. For example, with nv = 40 and pd.Width = 300, the bar
-        ' is drawn 120 px wide from the first 40 px of the image.
-        Dim timeWidth As Integer = CInt(GameState.nv)
+        ' The destination width scales TimeBarImage.Width by PlayedTimePercent / 100, and the source
+        ' crop is PlayedTimePercent pixels wide. For example, with PlayedTimePercent = 40 and
+        ' TimeBarImage.Width = 300, the bar is drawn 120 px wide from the first 40 px of the image.
+        Dim timeWidth As Integer = CInt(GameState.PlayedTimePercent)
         Dim countries As RecordSet = Database.QueryDataSet("Select MeterWidth, OwnerID, X, Y FROM Game", Nothing)
 
         Dim countryIndex As Integer
@@ -17,26 +17,26 @@ Partial Public Class frmGame
         Dim battleLines As RecordSet
 
         'sfondo dell'headbar
-        e.Graphics.DrawImage(GameState.pc, New Rectangle(0, 0, GameState.pc.Width, GameState.pc.Height), 0, 0, GameState.pc.Width, GameState.pc.Height, GraphicsUnit.Pixel)
+        e.Graphics.DrawImage(GameState.HeadbarImage, New Rectangle(0, 0, GameState.HeadbarImage.Width, GameState.HeadbarImage.Height), 0, 0, GameState.HeadbarImage.Width, GameState.HeadbarImage.Height, GraphicsUnit.Pixel)
         'barra del tempo giocato
-        e.Graphics.DrawImage(GameState.pd, New Rectangle(_boardBottom, _margin, CInt(GameState.pd.Width * GameState.nv / 100), GameState.pd.Height), 0, 0, timeWidth, GameState.pd.Height, GraphicsUnit.Pixel)
+        e.Graphics.DrawImage(GameState.TimeBarImage, New Rectangle(_boardBottom, _margin, CInt(GameState.TimeBarImage.Width * GameState.PlayedTimePercent / 100), GameState.TimeBarImage.Height), 0, 0, timeWidth, GameState.TimeBarImage.Height, GraphicsUnit.Pixel)
         'barra di sopra
-        e.Graphics.DrawImage(GameState.pb, New Rectangle(_score, _cellSize, GameState.pb.Width, GameState.pb.Height), 0, 0, GameState.pb.Width, GameState.pb.Height, GraphicsUnit.Pixel)
+        e.Graphics.DrawImage(GameState.TopBarImage, New Rectangle(_score, _cellSize, GameState.TopBarImage.Width, GameState.TopBarImage.Height), 0, 0, GameState.TopBarImage.Width, GameState.TopBarImage.Height, GraphicsUnit.Pixel)
         'barra di sopra
-        e.Graphics.DrawImage(GameState.pe, New Rectangle(_boardWidth, _boardHeight, GameState.pe.Width, GameState.pe.Height), 0, 0, GameState.pe.Width, GameState.pe.Height, GraphicsUnit.Pixel)
+        e.Graphics.DrawImage(GameState.FlagImage, New Rectangle(_boardWidth, _boardHeight, GameState.FlagImage.Width, GameState.FlagImage.Height), 0, 0, GameState.FlagImage.Width, GameState.FlagImage.Height, GraphicsUnit.Pixel)
         'barra sotto
-        e.Graphics.DrawImage(GameState.pg, New Rectangle(_countryCount, _pieceY, GameState.pg.Width, GameState.pg.Height), 0, 0, GameState.pg.Width, GameState.pg.Height, GraphicsUnit.Pixel)
+        e.Graphics.DrawImage(GameState.PieceImage, New Rectangle(_countryCount, _pieceY, GameState.PieceImage.Width, GameState.PieceImage.Height), 0, 0, GameState.PieceImage.Width, GameState.PieceImage.Height, GraphicsUnit.Pixel)
 
         'bandiere
         If IsPhaseNone() Then
             For countryIndex = 0 To countries.GetRowCount(0) - 1
-                ' Only OwnerID 1 gets the pl flag; every other owner gets pm.
+                ' Only OwnerID 1 gets the FirstOwnerFlagImage flag; every other owner gets OtherOwnerFlagImage.
                 If countries.GetIntOrDefault("OwnerID", countryIndex, 0, 0) = 1 Then
                     ' Flags are centred on the country's X,Y by subtracting half the image size. \
                     ' is integer division, so an odd width of 33 shifts by 16.
-                    e.Graphics.DrawImage(GameState.pl, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.pl.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.pl.Height \ 2, GameState.pl.Width, GameState.pl.Height), 0, 0, GameState.pl.Width, GameState.pl.Height, GraphicsUnit.Pixel)
+                    e.Graphics.DrawImage(GameState.FirstOwnerFlagImage, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.FirstOwnerFlagImage.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.FirstOwnerFlagImage.Height \ 2, GameState.FirstOwnerFlagImage.Width, GameState.FirstOwnerFlagImage.Height), 0, 0, GameState.FirstOwnerFlagImage.Width, GameState.FirstOwnerFlagImage.Height, GraphicsUnit.Pixel)
                 Else
-                    e.Graphics.DrawImage(GameState.pm, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.pm.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.pm.Height \ 2, GameState.pm.Width, GameState.pm.Height), 0, 0, GameState.pm.Width, GameState.pm.Height, GraphicsUnit.Pixel)
+                    e.Graphics.DrawImage(GameState.OtherOwnerFlagImage, New Rectangle(countries.GetIntOrDefault("X", countryIndex, 0, 0) - GameState.OtherOwnerFlagImage.Width \ 2, countries.GetIntOrDefault("Y", countryIndex, 0, 0) - GameState.OtherOwnerFlagImage.Height \ 2, GameState.OtherOwnerFlagImage.Width, GameState.OtherOwnerFlagImage.Height), 0, 0, GameState.OtherOwnerFlagImage.Width, GameState.OtherOwnerFlagImage.Height, GraphicsUnit.Pixel)
                 End If
             Next
         End If
@@ -54,10 +54,10 @@ Partial Public Class frmGame
                 ' lost and the loop goes on with the next point.
                 Try
                     If pointIndex = (battleLines.Tables(0).Rows.Count - 1) Then
-                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
+                        e.Graphics.DrawImage(GameState.ContactMarkerImage, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.ContactMarkerImage.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.ContactMarkerImage.Height \ 2, GameState.ContactMarkerImage.Width, GameState.ContactMarkerImage.Height), 0, 0, GameState.ContactMarkerImage.Width, GameState.ContactMarkerImage.Height, GraphicsUnit.Pixel, GameState.ContactMarkerAttributes)
                     Else
                         e.Graphics.DrawLine(New System.Drawing.Pen(Color.Yellow, 1), battleLines.GetIntOrDefault("X", pointIndex, 0, 0), battleLines.GetIntOrDefault("Y", pointIndex, 0, 0), battleLines.GetIntOrDefault("X", pointIndex + 1, 0, 0), battleLines.GetIntOrDefault("Y", pointIndex + 1, 0, 0))
-                        e.Graphics.DrawImage(GameState.pj, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.pj.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.pj.Height \ 2, GameState.pj.Width, GameState.pj.Height), 0, 0, GameState.pj.Width, GameState.pj.Height, GraphicsUnit.Pixel, GameState.nk)
+                        e.Graphics.DrawImage(GameState.ContactMarkerImage, New Rectangle(battleLines.GetIntOrDefault("X", pointIndex, 0, 0) - GameState.ContactMarkerImage.Width \ 2, battleLines.GetIntOrDefault("Y", pointIndex, 0, 0) - GameState.ContactMarkerImage.Height \ 2, GameState.ContactMarkerImage.Width, GameState.ContactMarkerImage.Height), 0, 0, GameState.ContactMarkerImage.Width, GameState.ContactMarkerImage.Height, GraphicsUnit.Pixel, GameState.ContactMarkerAttributes)
                     End If
                 Catch
                 End Try
@@ -67,11 +67,11 @@ Partial Public Class frmGame
         'pannello
         If HasPendingMoves() Then
 
-            e.Graphics.DrawImage(GameState.pr, New Rectangle(_heroCount, _invalidateTop, GameState.pr.Width, GameState.pr.Height), 0, 0, GameState.pr.Width, GameState.pr.Height, GraphicsUnit.Pixel)
-            ' The visible height grows in thirds of ps.Height with _animationStep, and the source
-            ' crop starts 150 px in. For example, ps.Height = 90 and _animationStep = 2 draw 60
+            e.Graphics.DrawImage(GameState.PanelBackgroundImage, New Rectangle(_heroCount, _invalidateTop, GameState.PanelBackgroundImage.Width, GameState.PanelBackgroundImage.Height), 0, 0, GameState.PanelBackgroundImage.Width, GameState.PanelBackgroundImage.Height, GraphicsUnit.Pixel)
+            ' The visible height grows in thirds of PanelAnimationImage.Height with _animationStep, and the source
+            ' crop starts 150 px in. For example, PanelAnimationImage.Height = 90 and _animationStep = 2 draw 60
             ' px.
-            e.Graphics.DrawImage(GameState.ps, New Rectangle(_heroCount + 150, _invalidateTop, GameState.ps.Width, CInt(GameState.ps.Height / 3 * _animationStep)), 150, 0, GameState.ps.Width, CInt(GameState.ps.Height / 3 * _animationStep), GraphicsUnit.Pixel)
+            e.Graphics.DrawImage(GameState.PanelAnimationImage, New Rectangle(_heroCount + 150, _invalidateTop, GameState.PanelAnimationImage.Width, CInt(GameState.PanelAnimationImage.Height / 3 * _animationStep)), 150, 0, GameState.PanelAnimationImage.Width, CInt(GameState.PanelAnimationImage.Height / 3 * _animationStep), GraphicsUnit.Pixel)
 
             ' The same message is drawn in white for the Democratic side and in yellow for any
             ' other side.
@@ -125,12 +125,12 @@ Partial Public Class frmGame
 
             If SelectedCountry.Government = 1 Then
                 ' Image.FromFile keeps the file open for as long as the image lives.
-                GameState.pf = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Democratic.gif")
+                GameState.GovernmentImage = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Democratic.gif")
             Else
-                GameState.pf = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Autocratic.gif")
+                GameState.GovernmentImage = Image.FromFile(GameState.DataPath & "\AttachmentGovernment\Autocratic.gif")
             End If
 
-            GetInfoLabel04().Image = GameState.pf
+            GetInfoLabel04().Image = GameState.GovernmentImage
             GetInfoLabel22().Text = MessageText.GetMessage(MessageText.MessageCode.Action)
             ' A missing value reads as 0 and shows as 0%.
             GetInfoLabel21().Text = DataSetValues.GetDecimalOrDefault(countryData, "Move", 0, 0, 0).ToString(StringTable.GetString(-820905000)) & "%"
@@ -144,8 +144,8 @@ Partial Public Class frmGame
 
             ' The player's own government sees exact figures. Other governments see each level in
             ' the mode stored in HideTechnologyLevelN: 1 repeats a mark, 2 shows a prefix plus a
-            ' ym value, 3 shows the number. Any other mode leaves that label's text as it was for
-            ' the previously shown country.
+            ' GetLevelText value, 3 shows the number. Any other mode leaves that label's text as it
+            ' was for the previously shown country.
             If SelectedCountry.Government <> GameState.Session.GetPlayerSide() Then
 
                 GetInfoLabel17().Text = MessageText.GetMessage(MessageText.MessageCode.Technology)
@@ -158,7 +158,7 @@ Partial Public Class frmGame
                             GetInfoLabel16().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel16().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0))
+                        GetInfoLabel16().Text = StringTable.GetString(-820907227) & GameState.GetLevelText(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel1", 0, 0, 0))
                     Case 3
                         GetInfoLabel16().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel1", 0, 0, 0).ToString("#0")
                 End Select
@@ -170,7 +170,7 @@ Partial Public Class frmGame
                             GetInfoLabel15().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel15().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0))
+                        GetInfoLabel15().Text = StringTable.GetString(-820907227) & GameState.GetLevelText(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel2", 0, 0, 0))
                     Case 3
                         GetInfoLabel15().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel2", 0, 0, 0).ToString("#0")
                 End Select
@@ -182,7 +182,7 @@ Partial Public Class frmGame
                             GetInfoLabel12().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel12().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0))
+                        GetInfoLabel12().Text = StringTable.GetString(-820907227) & GameState.GetLevelText(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel3", 0, 0, 0))
                     Case 3
                         GetInfoLabel12().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel3", 0, 0, 0).ToString("#0")
                 End Select
@@ -194,7 +194,7 @@ Partial Public Class frmGame
                             GetInfoLabel11().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel11().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0))
+                        GetInfoLabel11().Text = StringTable.GetString(-820907227) & GameState.GetLevelText(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel4", 0, 0, 0))
                     Case 3
                         GetInfoLabel11().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel4", 0, 0, 0).ToString("#0")
                 End Select
@@ -206,7 +206,7 @@ Partial Public Class frmGame
                             GetInfoLabel09().Text &= StringTable.GetString(-820907219)
                         Next
                     Case 2
-                        GetInfoLabel09().Text = StringTable.GetString(-820907227) & GameState.ym(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0))
+                        GetInfoLabel09().Text = StringTable.GetString(-820907227) & GameState.GetLevelText(DataSetValues.GetIntOrDefault(countryData, "TechnologyLevel5", 0, 0, 0))
                     Case 3
                         GetInfoLabel09().Text = DataSetValues.GetDecimalOrDefault(countryData, "TechnologyLevel5", 0, 0, 0).ToString("#0")
                 End Select

@@ -114,7 +114,7 @@ Partial Public Class frmGame
         '((Media Penetration % / 10) + (International Opinion / 60)) * (Remaining rounds of combat / 12)
     End Function
     Private Sub UpdateCountryStats(ByVal side As GameState.PlayerSide)
-        Dim stats As DataSet = GameState.yn(side)
+        Dim stats As DataSet = GameState.GetSideFigures(side)
         GetLabel34().Text = String.Empty
         GetLabel352().Text = String.Empty
         GetLabel36().Text = String.Empty
@@ -125,7 +125,7 @@ Partial Public Class frmGame
         GetLabel36().Text = MessageText.GetMessage(45) & ": " & DataSetValues.GetIntOrDefault(stats, "Cash", 0, 0, 0).ToString("N0")
         GetLabel37().Text = MessageText.GetMessage(47) & ": " & DataSetValues.GetIntOrDefault(stats, "IntelligenceAvailable", 0, 0, 0).ToString("N0")
 
-        GameState.nv = GameState.yf()
+        GameState.PlayedTimePercent = GameState.GetPlayedTimePercent()
 
     End Sub
     ''' <summary>
@@ -135,9 +135,9 @@ Partial Public Class frmGame
         If Not IsNothing(SelectedCountry) Then
             Try
                 'Set our flags
-                Dim previousFlag As Image = GameState.pe
+                Dim previousFlag As Image = GameState.FlagImage
                 If SelectedCountry.Government = 1 Then
-                    GameState.pe = Image.FromFile(GameState.DataPath & "\flag.bmp")
+                    GameState.FlagImage = Image.FromFile(GameState.DataPath & "\flag.bmp")
                     ' And does not short-circuit, so the IsActive query runs even when the player
                     ' side does not match. Label42 shows only when the player's side matches the
                     ' government and the country is inactive.
@@ -147,22 +147,22 @@ Partial Public Class frmGame
                         GetLabel42().Visible = False
                     End If
                 Else
-                    GameState.pe = Image.FromFile(GameState.DataPath & "\flag2.bmp")
+                    GameState.FlagImage = Image.FromFile(GameState.DataPath & "\flag2.bmp")
                     If GameState.Session.GetPlayerSide() = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & SelectedCountry.ID, Nothing)) = 0 Then
                         GetLabel42().Visible = True
                     Else
                         GetLabel42().Visible = False
                     End If
                 End If
-                If previousFlag IsNot Nothing AndAlso previousFlag IsNot GameState.pe Then
+                If previousFlag IsNot Nothing AndAlso previousFlag IsNot GameState.FlagImage Then
                     previousFlag.Dispose()
                 End If
                 ' Centres the piece image on the midpoint of the country and subregion
                 ' coordinates. The \ binds before the minus, so half the image width is
                 ' subtracted: country x 100 and subregion x 200 give 150, and a 40-pixel image
                 ' gives 130.
-                _countryCount = CInt(Database.ExecuteScalar("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.pg.Width \ 2
-                _pieceY = CInt(Database.ExecuteScalar("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.pg.Height \ 2
+                _countryCount = CInt(Database.ExecuteScalar("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.PieceImage.Width \ 2
+                _pieceY = CInt(Database.ExecuteScalar("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing)) - GameState.PieceImage.Height \ 2
 
                 ShowCountryDetails()
                 ShowCountryForces()
@@ -179,14 +179,14 @@ Partial Public Class frmGame
     ''' </summary>
     Public Sub SetupDisplayWhenPlacingUnitsFromForcePool(ByVal country_id As Integer)
         If GameState.GetCountryBlock(country_id) = 1 Then
-            GameState.pe = Image.FromFile(GameState.DataPath & "\flag.bmp")
+            GameState.FlagImage = Image.FromFile(GameState.DataPath & "\flag.bmp")
             If GameState.Session.GetPlayerSide() = GameState.PlayerSide.RO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
                 GetLabel42().Visible = True
             Else
                 GetLabel42().Visible = False
             End If
         Else
-            GameState.pe = Image.FromFile(GameState.DataPath & "\flag2.bmp")
+            GameState.FlagImage = Image.FromFile(GameState.DataPath & "\flag2.bmp")
             If GameState.Session.GetPlayerSide() = GameState.PlayerSide.CO And CInt(Database.ExecuteScalar("SELECT IsActive FROM Countries WHERE ID=" & country_id, Nothing)) = 0 Then
                 GetLabel42().Visible = True
             Else
@@ -197,14 +197,14 @@ Partial Public Class frmGame
         ' The old piece rectangle is captured before _countryCount and _pieceY are overwritten, so
         ' both the old and new positions are repainted.
         Dim previous_country_name_region As Rectangle
-        previous_country_name_region = New Rectangle(_countryCount, _pieceY, GameState.pg.Width, GameState.pg.Height)
-        _countryCount = CInt(Database.ExecuteScalar("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & country_id, Nothing)) - GameState.pg.Width \ 2
-        _pieceY = CInt(Database.ExecuteScalar("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & country_id, Nothing)) - GameState.pg.Height \ 2
+        previous_country_name_region = New Rectangle(_countryCount, _pieceY, GameState.PieceImage.Width, GameState.PieceImage.Height)
+        _countryCount = CInt(Database.ExecuteScalar("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & country_id, Nothing)) - GameState.PieceImage.Width \ 2
+        _pieceY = CInt(Database.ExecuteScalar("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & country_id, Nothing)) - GameState.PieceImage.Height \ 2
 
-        ' The flag area is invalidated with the size of the image just loaded into pe.
-        Invalidate(New Rectangle(_boardWidth, _boardHeight, GameState.pe.Width, GameState.pe.Height))
+        ' The flag area is invalidated with the size of the image just loaded into FlagImage.
+        Invalidate(New Rectangle(_boardWidth, _boardHeight, GameState.FlagImage.Width, GameState.FlagImage.Height))
         Me.Invalidate(previous_country_name_region)
-        Invalidate(New Rectangle(_countryCount, _pieceY, GameState.pg.Width, GameState.pg.Height))
+        Invalidate(New Rectangle(_countryCount, _pieceY, GameState.PieceImage.Width, GameState.PieceImage.Height))
         GetInfoLabel23().Text = Database.ExecuteString("SELECT Name FROM Countries WHERE ID=" & country_id, Nothing)
     End Sub
 
@@ -418,7 +418,7 @@ Partial Public Class frmGame
 
             ' The flag is set before a synthetic left click at the selected country's midpoint,
             ' which selects that country again.
-            GameState.nu = True
+            GameState.PlainCountryClick = True
             OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, Database.ExecuteInt("SELECT (Country.x + SubRegion.x)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing), Database.ExecuteInt("SELECT (Country.y + SubRegion.y)/2 FROM Country, SubRegion WHERE Country.Id=SubRegion.CountryID AND Country.Id=" & SelectedCountry.ID, Nothing), 0))
             ' Returning here skips the click below, so only Cancel or another result reaches it.
             Return

@@ -4,7 +4,7 @@ Partial Public Class frmGame
     ''' <summary>
     ''' True while a message dialog over the game screen is open; frmPastDue sets and clears it.
     ''' </summary>
-    Public bde As Boolean
+    Public IsPastDueShown As Boolean
 
 #Region "Controls"
     ' The code reaches the designer's controls through these accessors; each returns the control

@@ -4,7 +4,7 @@ Partial Public Class frmGame
     Private Function CanIncreaseSupply(ByVal currentCountry As DataSet) As Boolean
         ' Both checks must hold. AndAlso skips the second query when the first comparison already
         ' fails. The second result must be at least 50: 49 fails and 50 passes.
-        If CInt(Database.ExecuteScalar(StringTable.GetString(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)) <> DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917622), 0, 0, 0) AndAlso Database.ExecuteInt(String.Format(StringTable.GetString(-820917270), GameState.yv(DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), Nothing) > 49 Then
+        If CInt(Database.ExecuteScalar(StringTable.GetString(-820917348) & DataSetValues.GetStringOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, String.Empty), Nothing)) <> DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917622), 0, 0, 0) AndAlso Database.ExecuteInt(String.Format(StringTable.GetString(-820917270), GameState.GetOpposingControlColumn(DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), DataSetValues.GetIntOrDefault(currentCountry, StringTable.GetString(-820917558), 0, 0, 0)), Nothing) > 49 Then
             Return True
         End If
         Return False
@@ -28,10 +28,10 @@ Partial Public Class frmGame
     End Function
 
     Private Sub SimulateLeftClick(ByVal country_id As Integer)
-        ' Clears the unit selection and sets GameState.nu before the click, so OnMapClick handles
+        ' Clears the unit selection and sets GameState.PlainCountryClick before the click, so OnMapClick handles
         ' it as a plain country click. OnMapClick receives Nothing as sender.
         SetSelectedUnit(Nothing)
-        GameState.nu = True
+        GameState.PlainCountryClick = True
         ' The click position comes from the database by country id: the first query gives X and
         ' the second gives Y.
         OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(System.Windows.Forms.MouseButtons.Left, 1, Database.ExecuteInt(StringTable.GetString(-820919147) & country_id, Nothing), Database.ExecuteInt(StringTable.GetString(-820919128) & country_id, Nothing), 0))
@@ -55,7 +55,7 @@ Partial Public Class frmGame
 
     <System.Diagnostics.DebuggerStepThrough()>
     Private Function IsPhaseNone() As Boolean
-        Return GameState.oq = GameState.TurnPhase.None
+        Return GameState.CurrentTurnPhase = GameState.TurnPhase.None
     End Function
 
     Private Function HasPendingMoves() As Boolean

@@ -13,7 +13,7 @@ Partial Public Class frmGame
 
         Dim objDialogBox As New frmMoneyAllocationForStealResearchDialog
         objDialogBox.MaxValue = lngMaxResearchValue
-        objDialogBox.__n504bd8b5b521266b543fdad0().Text = MessageText.GetMessage(MessageText.MessageCode.ResearchFundsCaption)
+        objDialogBox.GetCaptionLabel().Text = MessageText.GetMessage(MessageText.MessageCode.ResearchFundsCaption)
         objDialogBox.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.ResearchFundsTitle), MessageText.GetMessage(MessageText.MessageCode.ResearchFundsIntroduction), StringTable.GetString(-820940428), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
 
         h = objDialogBox.CurrentProbability
@@ -142,7 +142,7 @@ Partial Public Class frmGame
             UpdateCountryStats(AppHelpers.GetEditionType())
             ApplyFatigue(GameState.GameVariables, h)
 
-            GameState.nu = True
+            GameState.PlainCountryClick = True
             ' A click is simulated at the selected country's stored map position so that the map
             ' reflects the new values.
             OnMapClick(Nothing, New System.Windows.Forms.MouseEventArgs(MouseButtons.Left, 1, Database.ExecuteInt(StringTable.GetString(-820919147) & SelectedCountry.ID, Nothing), Database.ExecuteInt(StringTable.GetString(-820919128) & SelectedCountry.ID, Nothing), 0))
@@ -165,7 +165,7 @@ Partial Public Class frmGame
             .SuspendLayout()
             'Set graphic
             .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820932418), 0, 0, String.Empty)))
-            .__n53ddac1bbe7d734ea71d1890().Text = MessageText.GetMessage(MessageText.MessageCode.EventDialogTitle)
+            .GetHeadlineLabel().Text = MessageText.GetMessage(MessageText.MessageCode.EventDialogTitle)
             'Set text
             .GetNameLabel().Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820920136), 0, 0, String.Empty)
             Dim i As Label = .GetInfoTextLabel()
@@ -238,7 +238,7 @@ Partial Public Class frmGame
         ' was closed.
         _inputEntered = True
         _board = New RecordSet(CType(GetSelectedUnit().Tag, DataSet))
-        _inputText = o0.__n2b375e5fe20becdb188f8c4c().Text
+        _inputText = o0.GetInputTextBox().Text
         AppHelpers.ShowSmallDialog(String.Empty, MessageText.GetMessage(MessageText.MessageCode.ChooseTargetPrompt), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), True, Nothing)
     End Sub
 
@@ -285,7 +285,7 @@ Partial Public Class frmGame
         ' The unit is reloaded from the database so that the tag reflects the writes above before
         ' the view is refreshed.
         GetSelectedUnit().Tag = Database.QueryDataSet(StringTable.GetString(-820934172) & j0.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty), Nothing)
-        GameState.nu = True
+        GameState.PlainCountryClick = True
         HandlePictureClick(GetSelectedUnit(), Nothing)
     End Sub
 

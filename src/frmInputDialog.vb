@@ -9,7 +9,7 @@ Public Class frmInputDialog
     ''' <summary>
     ''' The text box holding the player's input.
     ''' </summary>
-    Public Function __n2b375e5fe20becdb188f8c4c() As TextBox
+    Public Function GetInputTextBox() As TextBox
         Return txtInput
     End Function
 

@@ -595,7 +595,7 @@ Public Class frmMenu
     End Sub
 
     Private Sub SavePlayerSettings()
-        System.IO.File.WriteAllLines(playerSettingsFile, New String() {"volume = " & CInt(GameState.Mode), "music = " & GameState.om, "mute = " & SoundPlayer.BackgroundMusic.MuteAll})
+        System.IO.File.WriteAllLines(playerSettingsFile, New String() {"volume = " & CInt(GameState.Mode), "music = " & GameState.MusicOn, "mute = " & SoundPlayer.BackgroundMusic.MuteAll})
     End Sub
 
     ''' <summary>
@@ -610,13 +610,13 @@ Public Class frmMenu
                 Case "volume"
                     GameState.Mode = CType(CInt(value), GameState.ModeState)
                 Case "music"
-                    GameState.om = CBool(value)
+                    GameState.MusicOn = CBool(value)
                 Case "mute"
                     SoundPlayer.BackgroundMusic.MuteAll = CBool(value)
             End Select
         Next
         ' The menu's music has already started.
-        If Not GameState.om Then SoundPlayer.StopWmp()
+        If Not GameState.MusicOn Then SoundPlayer.StopWmp()
     End Sub
 
     ''' <summary>

@@ -83,7 +83,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
     ''' <summary>
     ''' The one label CreateDialog leaves alone, which the caller fills before it.
     ''' </summary>
-    Public Function __n504bd8b5b521266b543fdad0() As Label
+    Public Function GetCaptionLabel() As Label
         Return lblCancel
     End Function
 

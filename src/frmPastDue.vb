@@ -8,7 +8,7 @@ Public Class frmPastDue
     Private Sub frmMissionAccomplished_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' Clears the flag set in Load on every close path: button, Enter, Escape or any other
         ' close.
-        frmGame.bde = False
+        frmGame.IsPastDueShown = False
     End Sub
 
     Private Sub frmMissionAccomplished_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyUp
@@ -22,7 +22,7 @@ Public Class frmPastDue
     End Sub
 
     Private Sub frmMissionAccomplished_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        frmGame.bde = True
+        frmGame.IsPastDueShown = True
         ' Only runs if the designer's "OK" text was cleared.
         If lblButton.Text = String.Empty Then
             lblButton.Text = MessageText.GetMessage(MessageText.MessageCode.STR_OK)

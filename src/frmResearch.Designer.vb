@@ -355,7 +355,7 @@ Partial Class frmResearch
         '
         GetSlider1().BackColor = System.Drawing.Color.Transparent
         GetSlider1().Image = CType(resources.GetObject(StringTable.GetString(-820949957)), System.Drawing.Image)
-        GetSlider1().ago(False)
+        GetSlider1().SetChecked(False)
         GetSlider1().Location = New System.Drawing.Point(728, 48)
         GetSlider1().Name = StringTable.GetString(-820949934)
         GetSlider1().Size = New System.Drawing.Size(7, 13)
@@ -374,7 +374,7 @@ Partial Class frmResearch
         '
         GetSlider2().BackColor = System.Drawing.Color.Transparent
         GetSlider2().Image = CType(resources.GetObject(StringTable.GetString(-820949839)), System.Drawing.Image)
-        GetSlider2().ago(False)
+        GetSlider2().SetChecked(False)
         GetSlider2().Location = New System.Drawing.Point(520, 48)
         GetSlider2().Name = StringTable.GetString(-820949817)
         GetSlider2().Size = New System.Drawing.Size(7, 13)
@@ -498,7 +498,7 @@ Partial Class frmResearch
         '
         GetSlider3().BackColor = System.Drawing.Color.Transparent
         GetSlider3().Image = CType(resources.GetObject(StringTable.GetString(-820949353)), System.Drawing.Image)
-        GetSlider3().ago(False)
+        GetSlider3().SetChecked(False)
         GetSlider3().Location = New System.Drawing.Point(224, 48)
         GetSlider3().Name = StringTable.GetString(-820949336)
         GetSlider3().Size = New System.Drawing.Size(7, 13)
