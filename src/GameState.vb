@@ -86,7 +86,7 @@ Public NotInheritable Class GameState
         Sabotage = 8
         Revolution = 9
         InfoAndResult = 10
-        aln = 11
+        QueuedAction = 11
     End Enum
 
     ''' <summary>

@@ -60,11 +60,11 @@ Partial Public Class frmDialogLarge3
     End Sub
 
     ''' <summary>
-    ''' Load runs inside ShowDialog, after CreateDialog has set the caption, so message 72 is used
+    ''' Load runs inside ShowDialog, after CreateDialog has set the caption, so the OK message is used
     ''' only when no button_caption was passed in.
     ''' </summary>
     Private Sub frmDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Not custom_button_caption Then lblButton.Text = MessageText.GetMessage(72)
+        If Not custom_button_caption Then lblButton.Text = MessageText.GetMessage(MessageText.MessageCode.OK)
         Me.Focus()
     End Sub
 

@@ -193,7 +193,7 @@ Partial Public Class frmGame
                 Continue Do
             End If
 
-            _currentPhase = GameState.GamePhase.aln
+            _currentPhase = GameState.GamePhase.QueuedAction
             Dim roll As Integer
 
             roll = AppHelpers.RandomBetween(1, 100)
@@ -338,7 +338,7 @@ Partial Public Class frmGame
             If actionData.GetRowCount(0) <= 0 Then
                 Continue Do
             End If
-            _currentPhase = GameState.GamePhase.aln
+            _currentPhase = GameState.GamePhase.QueuedAction
             Dim roll As Integer
 
             roll = AppHelpers.RandomBetween(1, 100)

@@ -284,8 +284,8 @@ Partial Public Class frmGame
 
         ' Caps the allocation at the population of the player's own race group.
         arrest_dialog.MaxValue = city_population
-        arrest_dialog.GetCancelLabel().Text = MessageText.GetMessage(49)
-        arrest_dialog.CreateDialog(MessageText.GetMessage(53), MessageText.GetMessage(91), "10", MessageText.GetMessage(72), False)
+        arrest_dialog.GetCancelLabel().Text = MessageText.GetMessage(MessageText.MessageCode.Cancel)
+        arrest_dialog.CreateDialog(MessageText.GetMessage(53), MessageText.GetMessage(91), "10", MessageText.GetMessage(MessageText.MessageCode.OK), False)
 
         Dim arrest_probability As Double = arrest_dialog.CurrentProbability
         If arrest_dialog.DialogResult = DialogResult.OK Then
@@ -447,15 +447,15 @@ Partial Public Class frmGame
         Dim str_target_model As String = GameState.TargetVariables.GetStringOrDefault("CountTotal", 0, 0, String.Empty)
 
         With bribe_dialog
-            .GetCancelLabel().Text = MessageText.GetMessage(49)
-            .CreateDialog(MessageText.GetMessage(52), MessageText.GetMessage(72), False)
+            .GetCancelLabel().Text = MessageText.GetMessage(MessageText.MessageCode.Cancel)
+            .CreateDialog(MessageText.GetMessage(52), MessageText.GetMessage(MessageText.MessageCode.OK), False)
             If .DialogResult = DialogResult.OK Then
                 ' A confirmed bribe ends the rival pick, as a confirmed arrest ends the ally pick.
                 _canSelectRival = False
                 ' The bribe dialog sets no maximum, so an amount above the population is refused
                 ' here with a message, and nothing is spent or written.
                 If .Value > city_population Then
-                    AppHelpers.ShowSmallDialog(MessageText.GetMessage(52), MessageText.GetMessage(132), MessageText.GetMessage(72), False, Nothing)
+                    AppHelpers.ShowSmallDialog(MessageText.GetMessage(52), MessageText.GetMessage(MessageText.MessageCode.NotEnoughMoney), MessageText.GetMessage(MessageText.MessageCode.OK), False, Nothing)
                 Else
                     ' The amount spent is subtracted with a floor of 0.
                     Database.DecrementCounterFloored("LARA's (Attacker's political power penetration) - (Target population's economic penetratation)", "Werewolf=Werewolf + 1", "CountryId=" & CStr(GameState.Session.GetPlayerSide()), .Value, 0)

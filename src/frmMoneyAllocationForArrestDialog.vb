@@ -66,7 +66,7 @@ Public Class frmMoneyAllocationForArrestDialog
         If big_fonts = True Then
             lblProbability.Font = lblTitle.Font
         End If
-        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
+        ' The Probability message is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
         lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", GetArrestProbability().ToString())
         ShowDialog()
     End Sub

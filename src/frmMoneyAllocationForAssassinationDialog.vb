@@ -87,7 +87,7 @@ Public Class frmMoneyAllocationForAssassinationDialog
         lblValue.Text = value_label_text
         lblProceed.Text = button_caption
         If big_fonts Then lblProbability.Font = lblTitle.Font
-        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
+        ' The Probability message is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
         ' fWeAreTryingToAssassinateAHero must be set before this call, since the probability is
         ' computed here with it.
         lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbabilityPercentage.ToString)

@@ -54,13 +54,13 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     lblTitle.Text = MessageText.GetMessage(CType(130, MessageCode))
     ' Both helpers also set CurrentProbability and CurrentMoneyNeeded, so the caller can read them
     ' once ShowDialog returns.
-    lblProbability.Text = MessageText.GetMessage(CType(90, MessageCode)).Replace(StringTable.GetString(-820946388), GetPressureProbabilityCorrection.ToString)
+    lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace(StringTable.GetString(-820946388), GetPressureProbabilityCorrection.ToString)
     lblMessage.Text = MessageText.GetMessage(CType(131, MessageCode)).Replace(StringTable.GetString(-820947903), GetNeededMoney)
     lblProceed.Text = button_caption
     If big_fonts Then
       lblProbability.Font = lblTitle.Font
     End If
-    lblCancel.Text = MessageText.GetMessage(CType(49, MessageCode))
+    lblCancel.Text = MessageText.GetMessage(MessageText.MessageCode.Cancel)
 
     ShowDialog()
   End Sub

@@ -24,7 +24,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
     End Sub
 
     Private Sub frmMoneyAllocationForRevolutionDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If Me.lblProceed.Text = String.Empty Then Me.lblProceed.Text = MessageText.GetMessage(CType(72, MessageText.MessageCode))
+        If Me.lblProceed.Text = String.Empty Then Me.lblProceed.Text = MessageText.GetMessage(MessageText.MessageCode.OK)
         ' Reassigning the property runs its setter, which redraws the amount and probability
         ' labels. The setter never writes _value, so the amount itself stays unchanged.
         Value = Value
@@ -76,8 +76,8 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
         If big_fonts Then
             Me.lblProbability.Font = Me.lblTitle.Font
         End If
-        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
-        Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", getCurrentProbability().ToString)
+        ' The Probability message is shared by the money dialogs, so they all fill its one placeholder, "%%%%".
+        Me.lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", getCurrentProbability().ToString)
         Me.ShowDialog()
     End Sub
 
@@ -161,7 +161,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
             Me.lblValue.Text = Value.ToString("### ### ##0") & "$"
             ' getCurrentProbability also hides or shows the right arrow and the message, so every
             ' assignment to Value can change what is visible.
-            Me.lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", getCurrentProbability())
+            Me.lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", getCurrentProbability())
         End Set
     End Property
 

@@ -79,7 +79,7 @@ Public Class frmMoneyAllocationForSabotageDialog
     ''' <remarks></remarks>
     Private Sub frmMoneyAllocationForSabotageDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If lblProceed.Text = String.Empty Then
-            lblProceed.Text = MessageText.GetMessage(CType(72, MessageText.MessageCode))
+            lblProceed.Text = MessageText.GetMessage(MessageText.MessageCode.OK)
         End If
 
         ' Reassigning Value reruns its setter, so the amount and probability labels are redrawn
@@ -148,7 +148,7 @@ Public Class frmMoneyAllocationForSabotageDialog
         End If
 
         ' Computing this before showing also sets Target for the Load handler.
-        lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", CalculateProbability())
+        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbability())
 
         Me.ShowDialog()
     End Sub
@@ -236,11 +236,11 @@ Public Class frmMoneyAllocationForSabotageDialog
             ' leaves the probability text unchanged.
             Select Case Target
                 Case 1
-                    lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", CalculateProbability())
+                    lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbability())
                 Case 2
                     lblProbability.Text = MessageText.GetMessage(CType(92, MessageText.MessageCode)).Replace("%%%%", CalculateProbability())
                 Case 3 ' pro-humans
-                    lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", CalculateProbability())
+                    lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", CalculateProbability())
             End Select
         End Set
     End Property

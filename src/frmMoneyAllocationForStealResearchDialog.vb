@@ -38,7 +38,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
 
     Private Sub Me_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        If lblProceed.Text = String.Empty Then lblProceed.Text = MessageText.GetMessage(CType(72, MessageText.MessageCode))
+        If lblProceed.Text = String.Empty Then lblProceed.Text = MessageText.GetMessage(MessageText.MessageCode.OK)
         ' Assigning the current amount back to itself only runs the setter, which fills the amount
         ' and probability labels and sets the arrow visibility before the form is first drawn.
         Value = Value
@@ -104,9 +104,9 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
         If big_fonts = True Then
             lblProbability.Font = lblTitle.Font
         End If
-        ' Message 90 is shared by the money dialogs, so they all fill its one placeholder, "%%%%",
+        ' The Probability message is shared by the money dialogs, so they all fill its one placeholder, "%%%%",
         ' with the rounded percentage.
-        lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", Format_Probability_Value().ToString())
+        lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", Format_Probability_Value().ToString())
 
         'Отображаем диалог
         ShowDialog()
@@ -208,7 +208,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
             ' change m_MoneyPerTurn first and then assign Value. The thousands separator follows
             ' the current culture.
             lblValue.Text = newValue.ToString("#,##0") + " ‡-"
-            lblProbability.Text = MessageText.GetMessage(CType(90, MessageText.MessageCode)).Replace("%%%%", Format_Probability_Value())
+            lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", Format_Probability_Value())
         End Set
     End Property
 
