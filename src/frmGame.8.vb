@@ -3,24 +3,24 @@ Partial Public Class frmGame
 
     ''' <summary>
     ''' Creates the pending units for the current player, one unit type at a time. Four of each
-    ''' unit's five stats are adjusted by AddCapped using a modifier from q0. Nothing is
+    ''' unit's five stats are adjusted by AddCapped using a modifier from pending. Nothing is
     ''' deducted from the player's resources here. Each unit is written by its own
     ''' ExecuteInTransaction call, so no single transaction spans the whole batch.
     ''' </summary>
     Private Sub BuildReport()
         ' This query is keyed by faction. LoadAndReport uses the same query text keyed by
         ' player id.
-        Dim q0 As RecordSet = Database.QueryDataSet(StringTable.GetText(-820930923) & CStr(GameState.Rules.GetFaction()), Nothing)
+        Dim pending As RecordSet = Database.QueryDataSet(StringTable.GetText(-820930923) & CStr(GameState.Rules.GetFaction()), Nothing)
         ' BuildReport adds getFort type-6 units whether or not the pending type-6 count is
         ' positive. Both branches of the type-6 block below use it.
-        Dim getFort As Integer = q0.GetInt(StringTable.GetText(-820930897), 0, 0, 0)
+        Dim getFort As Integer = pending.GetInt(StringTable.GetText(-820930897), 0, 0, 0)
 
         ' Type codes are written in the order 1, 2, 4, 3, 6, 5, 7. Ids therefore rise in that
         ' order, not by type code.
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921291), 0, 0, 0) > 0 Then
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921291), 0, 0, 0) > 0 Then
             ' VB evaluates the For bound once when the loop starts. The count is read here and
             ' in the If above, but not again on each pass.
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921291), 0, 0, 0) - 1
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921291), 0, 0, 0) - 1
                 ' The id is read again for every unit, after the previous unit's insert, and
                 ' the new unit gets one more than the value returned at that moment. Nothing
                 ' else may insert between this read and the write below, or two units could
@@ -29,7 +29,7 @@ Partial Public Class frmGame
                 ' The ten format arguments must stay in the order the template's placeholders
                 ' expect: id, player id, type code, name, code name, then five stats. The
                 ' first stat is a plain draw. The other four each pass through AddCapped with
-                ' the same modifier read from q0.
+                ' the same modifier read from pending.
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
                     CInt(GameState.Rules.GetPlayerId()),
@@ -37,15 +37,15 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925928), Nothing), Database.ExecuteInt(StringTable.GetText(-820925866), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925812), Nothing), Database.ExecuteInt(StringTable.GetText(-820925754), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925640), Nothing), Database.ExecuteInt(StringTable.GetText(-820925583), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925526), Nothing), Database.ExecuteInt(StringTable.GetText(-820925470), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927398), Nothing), Database.ExecuteInt(StringTable.GetText(-820927345), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925812), Nothing), Database.ExecuteInt(StringTable.GetText(-820925754), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925640), Nothing), Database.ExecuteInt(StringTable.GetText(-820925583), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820925526), Nothing), Database.ExecuteInt(StringTable.GetText(-820925470), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927398), Nothing), Database.ExecuteInt(StringTable.GetText(-820927345), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820920416), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820920416), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820920416), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820920416), 0, 0, 0) - 1
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -54,15 +54,15 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927236), Nothing), Database.ExecuteInt(StringTable.GetText(-820927174), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927120), Nothing), Database.ExecuteInt(StringTable.GetText(-820927062), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926948), Nothing), Database.ExecuteInt(StringTable.GetText(-820926891), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926834), Nothing), Database.ExecuteInt(StringTable.GetText(-820926778), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926658), Nothing), Database.ExecuteInt(StringTable.GetText(-820926605), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927120), Nothing), Database.ExecuteInt(StringTable.GetText(-820927062), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926948), Nothing), Database.ExecuteInt(StringTable.GetText(-820926891), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926834), Nothing), Database.ExecuteInt(StringTable.GetText(-820926778), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926658), Nothing), Database.ExecuteInt(StringTable.GetText(-820926605), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921669), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921669), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921669), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921669), 0, 0, 0) - 1
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -71,15 +71,15 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820926560), Nothing), Database.ExecuteInt(StringTable.GetText(-820928482), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928428), Nothing), Database.ExecuteInt(StringTable.GetText(-820928370), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928320), Nothing), Database.ExecuteInt(StringTable.GetText(-820928199), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928142), Nothing), Database.ExecuteInt(StringTable.GetText(-820928086), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928030), Nothing), Database.ExecuteInt(StringTable.GetText(-820927913), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928428), Nothing), Database.ExecuteInt(StringTable.GetText(-820928370), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928320), Nothing), Database.ExecuteInt(StringTable.GetText(-820928199), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928142), Nothing), Database.ExecuteInt(StringTable.GetText(-820928086), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928030), Nothing), Database.ExecuteInt(StringTable.GetText(-820927913), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905398), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905398), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905398), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905398), 0, 0, 0) - 1
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -88,19 +88,19 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927868), Nothing), Database.ExecuteInt(StringTable.GetText(-820927806), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927688), Nothing), Database.ExecuteInt(StringTable.GetText(-820927630), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927580), Nothing), Database.ExecuteInt(StringTable.GetText(-820929507), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929450), Nothing), Database.ExecuteInt(StringTable.GetText(-820929394), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929338), Nothing), Database.ExecuteInt(StringTable.GetText(-820929221), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927688), Nothing), Database.ExecuteInt(StringTable.GetText(-820927630), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820927580), Nothing), Database.ExecuteInt(StringTable.GetText(-820929507), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929450), Nothing), Database.ExecuteInt(StringTable.GetText(-820929394), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929338), Nothing), Database.ExecuteInt(StringTable.GetText(-820929221), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820924298), 0, 0, 0) > 0 Then
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820924298), 0, 0, 0) > 0 Then
 
             ' This loop runs count + getFort times, so the getFort units come on top of the
             ' pending type-6 count. With a count of 2 and getFort of 1, i runs from 0 to 2 and
             ' three type-6 units are written.
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820924298), 0, 0, 0) - 1 + getFort
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820924298), 0, 0, 0) - 1 + getFort
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -109,10 +109,10 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929176), Nothing), Database.ExecuteInt(StringTable.GetText(-820929114), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928996), Nothing), Database.ExecuteInt(StringTable.GetText(-820928938), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928888), Nothing), Database.ExecuteInt(StringTable.GetText(-820928831), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928710), Nothing), Database.ExecuteInt(StringTable.GetText(-820928654), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928598), Nothing), Database.ExecuteInt(StringTable.GetText(-820930529), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928996), Nothing), Database.ExecuteInt(StringTable.GetText(-820928938), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928888), Nothing), Database.ExecuteInt(StringTable.GetText(-820928831), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928710), Nothing), Database.ExecuteInt(StringTable.GetText(-820928654), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820928598), Nothing), Database.ExecuteInt(StringTable.GetText(-820930529), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
 
         Else
@@ -131,17 +131,17 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820924314), Nothing), Database.ExecuteInt(StringTable.GetText(-820924196), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820924134), Nothing), Database.ExecuteInt(StringTable.GetText(-820924084), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820924026), Nothing), Database.ExecuteInt(StringTable.GetText(-820923905), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820923856), Nothing), Database.ExecuteInt(StringTable.GetText(-820923800), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820923744), Nothing), Database.ExecuteInt(StringTable.GetText(-820923627), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820924134), Nothing), Database.ExecuteInt(StringTable.GetText(-820924084), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820924026), Nothing), Database.ExecuteInt(StringTable.GetText(-820923905), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820923856), Nothing), Database.ExecuteInt(StringTable.GetText(-820923800), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820923744), Nothing), Database.ExecuteInt(StringTable.GetText(-820923627), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
 
         End If
 
         ' Type 5 is written after type 6, so its ids follow the type-6 units.
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820923574), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820923574), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820923574), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820923574), 0, 0, 0) - 1
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -150,15 +150,15 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930484), Nothing), Database.ExecuteInt(StringTable.GetText(-820930422), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930368), Nothing), Database.ExecuteInt(StringTable.GetText(-820930246), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930196), Nothing), Database.ExecuteInt(StringTable.GetText(-820930139), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930018), Nothing), Database.ExecuteInt(StringTable.GetText(-820929962), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929906), Nothing), Database.ExecuteInt(StringTable.GetText(-820929853), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930368), Nothing), Database.ExecuteInt(StringTable.GetText(-820930246), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930196), Nothing), Database.ExecuteInt(StringTable.GetText(-820930139), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820930018), Nothing), Database.ExecuteInt(StringTable.GetText(-820929962), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929906), Nothing), Database.ExecuteInt(StringTable.GetText(-820929853), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905585), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905585), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905585), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905585), 0, 0, 0) - 1
                 Dim a As Integer = Database.ExecuteInt(StringTable.GetText(-820921297), Nothing) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -167,10 +167,10 @@ Partial Public Class frmGame
                     GetRandomName(GameState.Rules.GetFaction()),
                     GetRandomCodeName(),
                     AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929744), Nothing), Database.ExecuteInt(StringTable.GetText(-820929682), Nothing)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929628), Nothing), Database.ExecuteInt(StringTable.GetText(-820931554), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931504), Nothing), Database.ExecuteInt(StringTable.GetText(-820931447), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931390), Nothing), Database.ExecuteInt(StringTable.GetText(-820931270), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
-                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931214), Nothing), Database.ExecuteInt(StringTable.GetText(-820931161), Nothing)), q0.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820929628), Nothing), Database.ExecuteInt(StringTable.GetText(-820931554), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931504), Nothing), Database.ExecuteInt(StringTable.GetText(-820931447), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931390), Nothing), Database.ExecuteInt(StringTable.GetText(-820931270), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0)),
+                    AddCapped(AppHelpers.RandomBetween(Database.ExecuteInt(StringTable.GetText(-820931214), Nothing), Database.ExecuteInt(StringTable.GetText(-820931161), Nothing)), pending.GetInt(StringTable.GetText(-820930737), 0, 0, 0))), Nothing)
             Next
         End If
 
@@ -183,14 +183,14 @@ Partial Public Class frmGame
     ''' </summary>
     Private Sub LoadAndReport()
 
-        Dim q0 As DataSet = Database.QueryDataSet(StringTable.GetText(-820930923) & CStr(CInt(GameState.Rules.GetPlayerId())), Nothing)
-        Dim cost As Integer = DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820919312), 0, 0, 0)
+        Dim pending As DataSet = Database.QueryDataSet(StringTable.GetText(-820930923) & CStr(CInt(GameState.Rules.GetPlayerId())), Nothing)
+        Dim cost As Integer = DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820919312), 0, 0, 0)
         ' Wood and cost are both read before any unit is created. The inserts below do not
         ' change the amount that is subtracted at the end.
         Dim wood As Integer = Database.ExecuteInt(StringTable.GetText(-820919328) & CStr(CInt(GameState.Rules.GetPlayerId())), Nothing)
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921291), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921291), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921291), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921291), 0, 0, 0) - 1
                 ' This is the same id query as in BuildReport, read here through ExecuteScalar
                 ' and CInt.
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
@@ -211,8 +211,8 @@ Partial Public Class frmGame
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820920416), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820920416), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820920416), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820920416), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -228,8 +228,8 @@ Partial Public Class frmGame
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921669), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820921669), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921669), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820921669), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -245,8 +245,8 @@ Partial Public Class frmGame
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905398), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905398), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905398), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905398), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -263,8 +263,8 @@ Partial Public Class frmGame
         End If
 
         ' The type-6 count here gets no getFort addition, unlike in BuildReport.
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820924298), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820924298), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820924298), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820924298), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -280,8 +280,8 @@ Partial Public Class frmGame
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820923574), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820923574), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820923574), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820923574), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,
@@ -297,8 +297,8 @@ Partial Public Class frmGame
             Next
         End If
 
-        If DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905585), 0, 0, 0) > 0 Then
-            For i As Integer = 0 To DataSetValues.GetIntOrDefault(q0, StringTable.GetText(-820905585), 0, 0, 0) - 1
+        If DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905585), 0, 0, 0) > 0 Then
+            For i As Integer = 0 To DataSetValues.GetIntOrDefault(pending, StringTable.GetText(-820905585), 0, 0, 0) - 1
                 Dim a As Integer = CInt(Database.ExecuteScalar(StringTable.GetText(-820921297), Nothing)) + 1
                 Database.ExecuteInTransaction(String.Format(StringTable.GetText(-820930860),
                     a,

@@ -3,7 +3,7 @@ Partial Public Class frmGame
 
     Private Sub AllocateResearchFunds()
         Dim lngMaxResearchValue As Integer
-        Dim h As Double
+        Dim probability As Double
         Dim intResult As Integer
         Dim strPlayerName As String
         Dim strPlayerCountryID As String
@@ -16,7 +16,7 @@ Partial Public Class frmGame
         objDialogBox.GetCaptionLabel().Text = MessageText.GetMessage(MessageText.MessageCode.ResearchFundsCaption)
         objDialogBox.CreateDialog(MessageText.GetMessage(MessageText.MessageCode.ResearchFundsTitle), MessageText.GetMessage(MessageText.MessageCode.ResearchFundsIntroduction), StringTable.GetString(-820940428), MessageText.GetMessage(MessageText.MessageCode.ButtonOk), False)
 
-        h = objDialogBox.CurrentProbability
+        probability = objDialogBox.CurrentProbability
         strPlayerName = GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820919693), 0, 0, String.Empty)
         strTargetFacilityID = GameState.GameVariables.GetStringOrDefault(StringTable.GetString(-820932475), 0, 0, String.Empty)
         intResult = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820932475), 0, 0, 0)
@@ -28,47 +28,48 @@ Partial Public Class frmGame
             _currentPhase = GameState.GamePhase.InfoAndResult
 
             Dim i As Integer = AppHelpers.RandomBetween(1, 100)
-            ' i runs from 1 to 100, so h works as a success percentage: h = 70 succeeds on rolls 1
-            ' to 70. h of 0 or less never succeeds, and h of 100 or more always does.
-            If i <= h Then
+            ' i runs from 1 to 100, so probability works as a success percentage: probability = 70
+            ' succeeds on rolls 1 to 70. probability of 0 or less never succeeds, and probability of
+            ' 100 or more always does.
+            If i <= probability Then
                 SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820941185)))
                 Database.AdjustCounter(StringTable.GetString(-820932805), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
 
                 'Define variables:
                 Dim playerAttitude As Double
                 Dim targetAttitude As Double
-                Dim T10 As Integer
+                Dim bribable As Integer
                 'Get some values
                 playerAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0#)
                 targetAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0#)
-                T10 = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                bribable = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                 'Modify the values
-                playerAttitude += (100 - h) / 10
+                playerAttitude += (100 - probability) / 10
                 If playerAttitude > 99 Then playerAttitude = 99
-                targetAttitude += (100 - h) / 10
+                targetAttitude += (100 - probability) / 10
                 If targetAttitude > 99 Then targetAttitude = 99
                 ' Lowered by one per successful theft and never below zero.
-                T10 -= 1
-                If T10 < 0 Then T10 = 0
+                bribable -= 1
+                If bribable < 0 Then bribable = 0
                 'Set the values
-                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
+                Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), bribable, strTargetFacilityID), Nothing)
 
-                Dim CPK As String
-                CPK = GetPendingEventName()
+                Dim pendingEvent As String
+                pendingEvent = GetPendingEventName()
                 ' When no pending event is found, the plain success event 39 is shown instead.
-                If CPK <> String.Empty Then
+                If pendingEvent <> String.Empty Then
 
                     Call ShowTurnEvent(33, intResult, StringTable.GetString(-820932312), strPlayerName, StringTable.GetString(-820932258), strPlayerCountryID)
 
-                    Call ShowEventDialog(CPK)
+                    Call ShowEventDialog(pendingEvent)
 
                     ' These writes run only after the event dialog has been closed.
-                    Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.GetSideKey() & StringTable.GetString(-820934223) & CPK, Nothing)
+                    Database.ExecuteInTransaction(StringTable.GetString(-820934250) & GameState.Session.GetSideKey() & StringTable.GetString(-820934223) & pendingEvent, Nothing)
                     Database.ExecuteProcedure(StringTable.GetString(-820934177), New String() {})
 
                     ' A follow-up form is shown only when the query counts at least one matching
                     ' row.
-                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820941209), GameState.Session.GetSideKey(), CPK), Nothing) > 0 Then
+                    If Database.ExecuteInt(String.Format(StringTable.GetString(-820941209), GameState.Session.GetSideKey(), pendingEvent), Nothing) > 0 Then
                         My.Forms.frmResearch.ShowDialog()
                     End If
                 Else
@@ -78,9 +79,9 @@ Partial Public Class frmGame
             Else
                 Dim k As Double
                 Dim j As Integer
-                ' k grows with the failure chance plus a bonus read from game variables. With h =
-                ' 70 and a bonus of 10, k = 40.
-                k = (100 - h) + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
+                ' k grows with the failure chance plus a bonus read from game variables. With
+                ' probability = 70 and a bonus of 10, k = 40.
+                k = (100 - probability) + GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820934428), 0, 0, 0)
                 ' This is a fresh roll that does not depend on i. With k = 40, rolls 1 to 19 land
                 ' in the first band, 20 to 40 in the second and 41 to 100 in the third. The three
                 ' checks below never overlap and always cover every roll.
@@ -105,7 +106,7 @@ Partial Public Class frmGame
                 End If
 
                 ' This is the outcome for rolls above k. Here the player's attitude rises by only
-                ' (100 - h) / 20, half the target's rise, so h = 70 gives +1.5 and +3.
+                ' (100 - probability) / 20, half the target's rise, so probability = 70 gives +1.5 and +3.
                 If j > k Then
 
                     Database.AdjustCounter(StringTable.GetString(-820934339), StringTable.GetString(-820932821), StringTable.GetString(-820932003) & strTargetFacilityID, 1)
@@ -117,20 +118,20 @@ Partial Public Class frmGame
                     'Define:
                     Dim playerAttitude As Double
                     Dim targetAttitude As Double
-                    Dim T10 As Integer
+                    Dim bribable As Integer
                     'Get some values:
                     playerAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820932775), 0, 0, 0.0#)
                     targetAttitude = GameState.GameVariables.GetDoubleValue(StringTable.GetString(-820908054), 0, 0, 0.0#)
-                    T10 = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
+                    bribable = GameState.GameVariables.GetIntOrDefault(StringTable.GetString(-820918069), 0, 0, 0)
                     'Modify values:
-                    playerAttitude += (100 - h) / 20
+                    playerAttitude += (100 - probability) / 20
                     If playerAttitude > 99 Then playerAttitude = 99
-                    targetAttitude += (100 - h) / 10
+                    targetAttitude += (100 - probability) / 10
                     If targetAttitude > 99 Then targetAttitude = 99
-                    T10 -= 1
-                    If T10 < 0 Then T10 = 0
+                    bribable -= 1
+                    If bribable < 0 Then bribable = 0
                     'Set the values
-                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), T10, strTargetFacilityID), Nothing)
+                    Database.ExecuteInTransaction(String.Format(StringTable.GetString(-820932787), CInt(playerAttitude), CInt(targetAttitude), bribable, strTargetFacilityID), Nothing)
 
                 End If
             End If
@@ -140,7 +141,7 @@ Partial Public Class frmGame
             Database.DecrementCounter(StringTable.GetString(-820934356), StringTable.GetString(-820934366), StringTable.GetString(-820932003) & CStr(GameState.Session.GetPlayerSide()), CInt(objDialogBox.Value))
 
             UpdateCountryStats(AppHelpers.GetEditionType())
-            ApplyFatigue(GameState.GameVariables, h)
+            ApplyFatigue(GameState.GameVariables, probability)
 
             GameState.PlainCountryClick = True
             ' A click is simulated at the selected country's stored map position so that the map
@@ -156,22 +157,22 @@ Partial Public Class frmGame
 
     Private Sub ShowEventDialog(ByVal lngAdvance As String)
 
-        Dim TZG As frmDialogLarge2
-        Dim UKT As RecordSet
-        TZG = New frmDialogLarge2
-        UKT = Database.QueryDataSet(StringTable.GetString(-820941139) & lngAdvance, Nothing)
-        With TZG
+        Dim eventDialog As frmDialogLarge2
+        Dim eventData As RecordSet
+        eventDialog = New frmDialogLarge2
+        eventData = Database.QueryDataSet(StringTable.GetString(-820941139) & lngAdvance, Nothing)
+        With eventDialog
             'Begin updating the form
             .SuspendLayout()
             'Set graphic
-            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820932418), 0, 0, String.Empty)))
+            .picEvent.Image = System.Drawing.Image.FromFile(AppHelpers.CombinePaths(GameState.DataPath, StringTable.GetString(-820916044), DataSetValues.GetStringOrDefault(eventData, StringTable.GetString(-820932418), 0, 0, String.Empty)))
             .GetHeadlineLabel().Text = MessageText.GetMessage(MessageText.MessageCode.EventDialogTitle)
             'Set text
-            .GetNameLabel().Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820920136), 0, 0, String.Empty)
+            .GetNameLabel().Text = DataSetValues.GetStringOrDefault(eventData, StringTable.GetString(-820920136), 0, 0, String.Empty)
             Dim i As Label = .GetInfoTextLabel()
-            i.Text = DataSetValues.GetStringOrDefault(UKT, StringTable.GetString(-820933216), 0, 0, String.Empty)
+            i.Text = DataSetValues.GetStringOrDefault(eventData, StringTable.GetString(-820933216), 0, 0, String.Empty)
             'Set position
-            i.Left = TZG.picEvent.Left + TZG.picEvent.Width + 8
+            i.Left = eventDialog.picEvent.Left + eventDialog.picEvent.Width + 8
             i.Width = 792 - 16 - i.Left
             'End updating the form
             i = Nothing
@@ -179,8 +180,8 @@ Partial Public Class frmGame
             'Activate the Continue button
             .CreateOKDialog()
         End With
-        TZG.picEvent.Image.Dispose()
-        TZG.Dispose()
+        eventDialog.picEvent.Image.Dispose()
+        eventDialog.Dispose()
     End Sub
 
     Private Function GetPendingEventName() As String
