@@ -46,6 +46,7 @@ Public Class frmBlocksInfo
     Private linGrad As Brush
     Private linCapitalistGrad As Brush
     Private blnOn As Boolean = False
+    Private blnErrorShown As Boolean = False
     Private intPlayer() As Integer
     Private sngHistogramY As Single
     Private sngMaxHistogramHeight As Single
@@ -162,17 +163,16 @@ Public Class frmBlocksInfo
     ''' tbInfo07 scaled to maxima from tbInfo05. Each chart ends with an axis line and the player
     ''' names from tbInfo10. Everything is redrawn on every paint, and the brushes are rebuilt for
     ''' each bar. The first exception stops all remaining drawing and shows a message box from
-    ''' inside the paint handler.
+    ''' inside the paint handler, on the first failing paint only.
     ''' </summary>
     Private Sub frmBlocksInfo_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles Me.Paint
         Dim strText As String = String.Empty
         Dim sngX As Single = 0.0F
         Try
             With e.Graphics
-                ' Reading imgLogo.Width needs a loaded logo. If the load in Me_Load failed,
-                ' imgLogo is still Nothing here, and the handler goes to its catch before either
-                ' chart is drawn.
-                .DrawImage(imgLogo, New Rectangle(0, 0, imgLogo.Width, imgLogo.Height), 0, 0, imgLogo.Width, imgLogo.Height, GraphicsUnit.Pixel)
+                ' If the load in Me_Load failed, imgLogo is still Nothing and only the logo is
+                ' left out.
+                If imgLogo IsNot Nothing Then .DrawImage(imgLogo, New Rectangle(0, 0, imgLogo.Width, imgLogo.Height), 0, 0, imgLogo.Width, imgLogo.Height, GraphicsUnit.Pixel)
 
                 .DrawString(MessageText.GetMessage(MessageText.MessageCode.FRM_BLOCKS_INFO_VALUES), fntTitle, Brushes.Blue, intPlayer(0), sngHistogramY)
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER01", 0, 0, 0.0))
@@ -182,12 +182,12 @@ Public Class frmBlocksInfo
                 ' pixels. For example, a value of 3,000 with a maximum of 12,000 gives 3000 * 200
                 ' / 12000 = 50 px. Single division never throws. A zero maximum gives Infinity for
                 ' a positive value, which the upper clamp turns into 200. A value of 0 over a
-                ' maximum of 0 gives NaN, which passes both clamps unchanged.
+                ' maximum of 0 gives NaN, which the lower clamp treats as zero.
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
 
-                ' Zero and negative results become a 1 px stub, so every player keeps a visible
+                ' Zero, negative and NaN results become a 1 px stub, so every player keeps a visible
                 ' bar and a label just above the baseline.
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
 
@@ -222,7 +222,7 @@ Public Class frmBlocksInfo
                 ' negative value there draws as tall as the matching positive value, while other
                 ' players' negative values get the 1 px stub.
                 sngBarHeight = Math.Abs(sngBarHeight * sngCapitalistY / sngMaxValue)
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -239,7 +239,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -256,7 +256,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -273,7 +273,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -290,7 +290,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -307,7 +307,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER07", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER07", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -324,7 +324,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER08", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER08", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -341,7 +341,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER09", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER09", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -358,7 +358,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo06.GetValue("MAX_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo08.GetValue("VAL_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -390,7 +390,7 @@ Public Class frmBlocksInfo
 
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
 
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
 
@@ -409,7 +409,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER02", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER02", 0, 0, 0.0))
                 sngBarHeight = Math.Abs(sngBarHeight * sngCapitalistY / sngMaxValue)
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -426,7 +426,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER03", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -443,7 +443,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER04", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -460,7 +460,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER05", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -477,7 +477,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER06", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -494,7 +494,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER07", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER07", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -511,7 +511,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER08", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER08", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -528,7 +528,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER09", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER09", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -545,7 +545,7 @@ Public Class frmBlocksInfo
                 sngMaxValue = CSng(tbInfo05.GetValue("MAX_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = CSng(tbInfo07.GetValue("VAL_PLAYER10", 0, 0, 0.0))
                 sngBarHeight = sngBarHeight * sngCapitalistY / sngMaxValue
-                If sngBarHeight < 1 Then
+                If Single.IsNaN(sngBarHeight) OrElse sngBarHeight < 1 Then
                     sngBarHeight = 1
                 End If
                 If sngBarHeight > sngCapitalistY Then
@@ -569,8 +569,8 @@ Public Class frmBlocksInfo
             End With
         Catch ex As System.Exception
             ' Drawing stops at the first failure, so bars and names after the failing step are not
-            ' drawn on this paint.
-            MsgBox(ex.Message, MsgBoxStyle.OkOnly, Nothing)
+            ' drawn on this paint. The box comes once: closing it repaints the form.
+            If Not blnErrorShown Then blnErrorShown = True : MsgBox(ex.Message, MsgBoxStyle.OkOnly, Nothing)
         End Try
 
     End Sub

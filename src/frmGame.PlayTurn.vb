@@ -285,10 +285,9 @@ Partial Public Class frmGame
                 If Not specialTurn Then
                     ApplyFatigue(GameState.GameVariables, Level)
                 End If
-                ' Runs once per pass on both success and failure. On special turns
-                ' PrimaryLevel is never read, so it stays -1 and that is the amount passed
-                ' here.
-                Database.DecrementCounter(StringTable.GetText(-820934356), StringTable.GetText(-820934366), StringTable.GetText(-820932003) & CStr(CInt(GameState.Session.GetPlayerSide())), PrimaryLevel)
+                ' Runs once per pass on both success and failure of a normal turn. On special
+                ' turns PrimaryLevel is never read and keeps -1, so nothing is taken.
+                If Not specialTurn Then Database.DecrementCounter(StringTable.GetText(-820934356), StringTable.GetText(-820934366), StringTable.GetText(-820932003) & CStr(CInt(GameState.Session.GetPlayerSide())), PrimaryLevel)
 
             End If
         Loop While dt.RowCount(0) <> 0

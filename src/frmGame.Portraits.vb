@@ -79,6 +79,7 @@ Partial Public Class frmGame
             theBarrageWrittenOnCurrentG.DrawImage(GameState.ExecutivesNeonImage, New Rectangle(0, 0, 96, 96), 96 * neonFrame, 0, 96, 96, GraphicsUnit.Pixel, GameState.NeonAttributes)
 
             xtheGraphics.DrawImage(frame, New Rectangle(400 - xi * 3, 200 + xi * 1, 96, 96), 0, 0, 96, 96, GraphicsUnit.Pixel, GameState.NeonAttributes)
+            currentg.Dispose() : theBarrageWrittenOnCurrentG.Dispose()
             System.Threading.Thread.Sleep(50)
             ' Pumps pending messages between frames, so clicks and other handlers can run in the
             ' middle of the animation.
@@ -90,6 +91,7 @@ Partial Public Class frmGame
             neonFrame = neonFrame + 1
             If neonFrame = 8 Then neonFrame = 1
         Next
+        xtheGraphics.Dispose() : frame.Dispose()
     End Sub
 
     Private Sub OnPortraitClick(ByVal sender As Object, ByVal e As System.EventArgs) _

@@ -104,9 +104,9 @@ Partial Public Class frmGame
                     defense = defense + (100 - killCount) / 10
                     If defense > 99 Then defense = 99
                     Database.ExecuteInTransaction(String.Format("UPDATE unit SET ATAK={0},DEFENS={1},PSY={2} WHERE ID={3}", CInt(attack), CInt(defense), psy - 1, GameState.GameVariables.GetString("ID", 0, 0, String.Empty)), Nothing)
-                    ShowTurnEvent(28, GameState.GameVariables.GetInt("ID", 0, 0, 0), New String() {"{unit}", GameState.GameVariables.GetString("Name", 0, 0, String.Empty), "{place}", Database.ExecuteString("SELECT PLACE FROM dp WHERE ID = " & unitName, Nothing), "{type}", unitLabel})
+                    ShowTurnEvent(28, GameState.GameVariables.GetInt("ID", 0, 0, 0), New String() {"{unit}", GameState.GameVariables.GetString("Name", 0, 0, String.Empty), "{place}", Database.ExecuteString("SELECT PLACE FROM dp WHERE ID = " & GameState.GameVariables.GetString("COUNTRY", 0, 0, String.Empty), Nothing), "{type}", unitLabel})
                 Else
-                    expNone = GameState.GameVariables.GetInt("Exp none", 0, 0, 0)
+                    expNone = GameState.GameVariables.GetInt("EXP_NONE", 0, 0, 0)
                     ' Worked example: killCount 30 and Exp none 10 give failChance 80. A roll
                     ' below 40 lowers defense and efficiency. A roll from 40 to 80 gives a warning
                     ' and lowers efficiency. A roll above 80 gives a bonus. Exactly one of the
@@ -116,7 +116,7 @@ Partial Public Class frmGame
                     If failRoll < failChance / 2 Then
                         SoundPlayer.PlayWmpIfEnabled(AppHelpers.CombinePaths(New String() {GameState.DataPath, "efficiency_down.wav"}))
                         ShowTurnEvent(41, GameState.GameVariables.GetInt("ID", 0, 0, 0), New String() {"{unit}", GameState.GameVariables.GetString("Name", 0, 0, String.Empty), "{place}", Database.ExecuteString("SELECT PLACE FROM dp WHERE ID = " & GameState.GameVariables.GetString("COUNTRY", 0, 0, String.Empty), Nothing)}) 'у юнита уменьшилась эффективность
-                        Database.ExecuteInTransaction(String.Format("UPDATE unit SET DEFENS = {0} - {3}, EXP_NONE = {1} WHERE COUNTRY = {2}", GameState.GameVariables.GetString("DEFENS", 0, 0, String.Empty), GameState.GameVariables.GetString("EXP_NONE", 0, 0, String.Empty), GameState.GameVariables.GetString("COUNTRY", 0, 0, String.Empty), 1), Nothing)
+                        Database.ExecuteInTransaction(String.Format("UPDATE unit SET DEFENS = {0} - {3}, EXP_NONE = {1} WHERE ID = {2}", GameState.GameVariables.GetString("DEFENS", 0, 0, String.Empty), GameState.GameVariables.GetString("EXP_NONE", 0, 0, String.Empty), GameState.GameVariables.GetString("ID", 0, 0, String.Empty), 1), Nothing)
                         Database.ExecuteInTransaction(String.Format("UPDATE unit SET EFFICIENCY = EFFICIENCY - 1 WHERE ID = {0}", GameState.GameVariables.GetString("ID", 0, 0, String.Empty)), Nothing)
                     End If
                     If failRoll <= failChance Then

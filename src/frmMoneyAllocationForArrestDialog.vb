@@ -55,6 +55,7 @@ Public Class frmMoneyAllocationForArrestDialog
         Return lblCancel
     End Function
     Public Sub CreateOKDialog(ByVal message As String)
+        lblMessage.Text = message
         ShowDialog()
     End Sub
     Public Sub CreateDialog(ByVal caption As String, ByVal message As String, ByVal value_label_text As String, ByVal button_caption As String, Optional ByVal big_fonts As Boolean = False)
@@ -140,14 +141,14 @@ Public Class frmMoneyAllocationForArrestDialog
         Value = _value
     End Sub
     ''' <summary>
-    ''' The setter never writes _value; it only refreshes both labels from _value, so callers change
-    ''' _value first.
+    ''' The setter stores the amount and refreshes both labels from it.
     ''' </summary>
     Public Property Value() As Int64
         Get
             Return _value
         End Get
         Set(ByVal val As Int64)
+            _value = val
             ' Groups digits in threes, e.g. 150000 shows as "150 000 рублей".
             lblValue.Text = val.ToString("### ### ##0") & " рублей"
             lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", GetArrestProbability())

@@ -78,6 +78,7 @@ Public Class frmMoneyAllocationForAssassinationDialog
     End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
+        lblMessage.Text = message
         Me.ShowDialog()
     End Sub
 

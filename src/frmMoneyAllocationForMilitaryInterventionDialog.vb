@@ -48,6 +48,7 @@ Partial Public Class frmMoneyAllocationForMilitaryInterventionDialog
     End If
   End Sub
   Public Sub CreateOKDialog(ByVal message As String)
+    lblMessage.Text = message
     ShowDialog()
   End Sub
   Public Sub CreateDialog(ByVal button_caption As String, Optional ByVal big_fonts As Boolean = False)

@@ -26,7 +26,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
     Private Sub frmMoneyAllocationForRevolutionDialog_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If Me.lblProceed.Text = String.Empty Then Me.lblProceed.Text = MessageText.GetMessage(MessageText.MessageCode.OK)
         ' Reassigning the property runs its setter, which redraws the amount and probability
-        ' labels. The setter never writes _value, so the amount itself stays unchanged.
+        ' labels. The amount itself stays unchanged.
         Value = Value
         ' This runs after the CenterScreen start position is applied, so the window ends up placed
         ' relative to CityWindow.
@@ -65,6 +65,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
     End Function
 
     Public Sub CreateOKDialog(ByVal message As String)
+        Me.lblMessage.Text = message
         Me.ShowDialog()
     End Sub
 
@@ -156,6 +157,7 @@ Partial Public Class frmMoneyAllocationForRevolutionDialog
             Return Me._value
         End Get
         Set(ByVal Value As Long)
+            Me._value = Value
             ' Example: 1250000 shows as "1 250 000$" and 0 shows as "0$". The trailing 0 in the
             ' pattern keeps zero from showing as blank.
             Me.lblValue.Text = Value.ToString("### ### ##0") & "$"

@@ -134,6 +134,7 @@ Public Class frmMoneyAllocationForSabotageDialog
     ''' <param name="message">text message</param>
     ''' <remarks></remarks>
     Public Sub CreateOKDialog(ByVal message As String)
+        lblMessage.Text = message
         Me.ShowDialog()
     End Sub
 
@@ -230,9 +231,9 @@ Public Class frmMoneyAllocationForSabotageDialog
             Return _value
         End Get
         Set(ByVal value As Long)
+            _value = value
             lblValue.Text = value.ToString("#,##0") & " €"
-            ' The setter only redraws and never stores into _value. Callers must update _value
-            ' before assigning Value. A Target other than 1, 2 or 3, such as the initial -1,
+            ' A Target other than 1, 2 or 3, such as the initial -1,
             ' leaves the probability text unchanged.
             Select Case Target
                 Case 1

@@ -89,6 +89,7 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
 
     Public Sub CreateOKDialog(ByVal message As String)
 
+        lblMessage.Text = message
         ShowDialog()
 
     End Sub
@@ -204,9 +205,8 @@ Partial Public Class frmMoneyAllocationForStealResearchDialog
             Return m_MoneyPerTurn
         End Get
         Set(ByVal newValue As Long)
-            ' The setter ignores newValue and only redraws the labels, so the arrow handlers
-            ' change m_MoneyPerTurn first and then assign Value. The thousands separator follows
-            ' the current culture.
+            m_MoneyPerTurn = newValue
+            ' The thousands separator follows the current culture.
             lblValue.Text = newValue.ToString("#,##0") + " ‡-"
             lblProbability.Text = MessageText.GetMessage(MessageText.MessageCode.Probability).Replace("%%%%", Format_Probability_Value())
         End Set

@@ -99,7 +99,8 @@ Public Class CovertTests
 
     ''' <summary>
     ''' The arrest dialog's arrows step the amount by 50,000 up to the caller's maximum and show
-    ''' the chance it buys; Enter proceeds and Escape cancels.
+    ''' the chance it buys; an amount the caller sets is kept; Enter proceeds and Escape cancels.
+    ''' The OK dialog shows its caller's message.
     ''' </summary>
     <Fact>
     Public Sub ArrestDialogArrowsRaiseTheChance()
@@ -115,11 +116,21 @@ Public Class CovertTests
         Click(d.picRightArrow)
         Assert.Equal(100000, d.Value)
         Assert.Equal("Chance of success: 23%", d.lblProbability.Text)
+        d.Value = 50000
+        Assert.Equal(50000, d.Value)
         Raise(d, "OnKeyUp", New KeyEventArgs(Keys.Enter))
         Assert.Equal(DialogResult.OK, d.DialogResult)
         Dim cancelled As New frmMoneyAllocationForArrestDialog()
         Raise(cancelled, "OnKeyUp", New KeyEventArgs(Keys.Escape))
         Assert.Equal(DialogResult.Cancel, cancelled.DialogResult)
+        Dim shown As String = Nothing
+        Dim message As New frmMoneyAllocationForArrestDialog()
+        Answering(Sub() message.CreateOKDialog("Not enough money."),
+                  Sub(box As Form)
+                      shown = message.lblMessage.Text
+                      Click(message.lblProceed)
+                  End Sub)
+        Assert.Equal("Not enough money.", shown)
     End Sub
 
     ''' <summary>

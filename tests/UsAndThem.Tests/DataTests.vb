@@ -61,6 +61,8 @@ Public Class DataTests
 
     ''' <summary>
     ''' The bloc screen's Load reads its charts from saved queries 5 to 10: maxima, values, names.
+    ''' Without its logo the screen still paints both charts, down to player 10's yellow bar, and
+    ''' raises no box (one raised from Paint comes back each time it is closed).
     ''' </summary>
     <Fact>
     Public Sub BlocChartsComeFromSavedQueries()
@@ -69,6 +71,23 @@ Public Class DataTests
         Assert.Equal(2000, Database.FillProcedureDataSet("6", New String() {}).GetValue("MAX_PLAYER01", 0, 0, 0.0))
         Assert.Equal(2000, Database.FillProcedureDataSet("5", New String() {}).GetValue("MAX_PLAYER10", 0, 0, 0.0))
         Assert.Equal("Player 10", Database.FillProcedureDataSet("10", New String() {}).GetInfo("PLAYER", 10, 0, String.Empty))
+        Dim screen As New frmBlocksInfo()
+        Raise(screen, "OnLoad", EventArgs.Empty)
+        GetType(frmBlocksInfo).GetField("imgLogo", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(screen, Nothing)
+        Dim boxes As Integer = 0
+        Dim closeBoxes As EventHandler = Sub(sender As Object, e As EventArgs)
+                                             For Each box As Form In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.Modal).ToArray()
+                                                 boxes += 1
+                                                 box.Close()
+                                             Next
+                                         End Sub
+        AddHandler Application.Idle, closeBoxes
+        Using picture As New Bitmap(1024, 768), g As Graphics = Graphics.FromImage(picture)
+            Raise(screen, "OnPaint", New PaintEventArgs(g, New Rectangle(0, 0, 1024, 768)))
+            RemoveHandler Application.Idle, closeBoxes
+            Assert.Equal(0, boxes)
+            Assert.Equal(Color.Yellow.ToArgb(), picture.GetPixel(885, 669).ToArgb())
+        End Using
     End Sub
 
     ''' <summary>

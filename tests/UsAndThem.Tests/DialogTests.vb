@@ -27,6 +27,12 @@ Public Class DialogTests
         Assert.Equal(100000, dialog.Value)
         For i As Integer = 1 To 3 : Click(dialog.picLeftArrow) : Next
         Assert.Equal(0, dialog.Value)
+        ' An amount the caller sets is the amount kept, also where the chance it buys needs the
+        ' game's records.
+        For Each other As Object In {New frmMoneyAllocationForRevolutionDialog(), New frmMoneyAllocationForSabotageDialog(), New frmMoneyAllocationForStealResearchDialog()}
+            Try : other.Value = 100000 : Catch ex As Exception : End Try
+            Assert.Equal(100000L, other.Value)
+        Next
         ' The assassination dialog reads its amount back from its label, also where digits are
         ' grouped with spaces. The chance its setter then works out needs the database.
         Dim culture As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
